@@ -82,8 +82,8 @@ Public Class ThermoChartScatter
         '1--------畫出每週散佈圖-------------
         Select Case CInt(Me.ThermoDataCondition1.BpChartGroupComboBox1.ComboBox1.SelectedValue)
             '    '---按星期份類---
-            Case PublicFunction.ChartGroup.MWeek
-                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(PublicFunction.ChartGroup.MWeek))
+            Case GetData.ChartGroup.MWeek
+                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(GetData.ChartGroup.MWeek))
                 Dim dt As DataTable
                 dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MWeek, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
                 Dim xAis_Label As String = ""
@@ -126,8 +126,8 @@ Public Class ThermoChartScatter
                     Me.thermo_ScatterAVGChart1.AddAVGPoint(PublicFunction.chFormValue_Thermo(CSng(avgDT.Rows(i).Item("MR_Avg"))))
                 Next
                 '2--------畫出每日散佈圖-------------
-            Case PublicFunction.ChartGroup.MTime
-                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(PublicFunction.ChartGroup.MTime))
+            Case GetData.ChartGroup.MTime
+                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(GetData.ChartGroup.MTime))
                 Dim dt As DataTable
                 dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MTime, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
                 Dim xAis_Label As String = ""
@@ -164,8 +164,8 @@ Public Class ThermoChartScatter
                 Next
 
                 '3--------畫出每日散佈圖-------------
-            Case PublicFunction.ChartGroup.MDate
-                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(PublicFunction.ChartGroup.MDate))
+            Case GetData.ChartGroup.MDate
+                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(GetData.ChartGroup.MDate))
                 Dim dt As DataTable
                 dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MDate, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
                 Dim xAis_Label As String = ""

@@ -1,6 +1,6 @@
 Namespace My
 
-    Partial Friend NotInheritable Class Settings
+    Partial Friend NotInheritable Class MySettings
         ''' <summary>
         ''' Setting e.Cancel here would reject the new value.
         ''' </summary>
