@@ -98,6 +98,14 @@ Friend NotInheritable Class PublicFunction
     End Enum
 
     ''' <summary>
+    ''' The SThermoUnit codes.
+    ''' </summary>
+    Public Enum ThermoUnit
+        Celsius = 1
+        Fahrenheit = 2
+    End Enum
+
+    ''' <summary>
     ''' Queries the database on each call. The thermometer targets are not handled here and return
     ''' 0; getUserTargetFloat covers them.
     ''' </summary>
