@@ -225,9 +225,10 @@ Public Class SoftwareSet
         End If
 
         oleDbcomm.Parameters.AddWithValue("US_BPUnit", CB_BPUnit.SelectedValue)
-        oleDbcomm.Parameters.AddWithValue("US_EARUnit", CB_EARUnit.SelectedValue)
+        If WType = SoftwareSetType.Edit Then oleDbcomm.Parameters.AddWithValue("US_EARUnit", CB_EARUnit.SelectedValue)
         oleDbcomm.Parameters.AddWithValue("US_HeightUnit", CB_HeightUnit.SelectedValue)
         oleDbcomm.Parameters.AddWithValue("US_WeightUnit", CB_WeightUnit.SelectedValue)
+        If WType = SoftwareSetType.AddNew Then oleDbcomm.Parameters.AddWithValue("US_EARUnit", CB_EARUnit.SelectedValue)
         If WType = SoftwareSetType.Edit Then
             oleDbcomm.Parameters.AddWithValue("US_AutoID", AutoID)
         End If

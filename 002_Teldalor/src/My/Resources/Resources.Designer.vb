@@ -10,22 +10,19 @@ Namespace My.Resources
     '''</summary>
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Friend Class Resources
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
+    Friend Module Resources
         
-        Private Shared resourceMan As Global.System.Resources.ResourceManager
+        Private resourceMan As Global.System.Resources.ResourceManager
         
-        Private Shared resourceCulture As Global.System.Globalization.CultureInfo
+        Private resourceCulture As Global.System.Globalization.CultureInfo
         
-        <Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")>  _
-        Friend Sub New()
-            MyBase.New
-        End Sub
         
         '''<summary>
         '''  Returns the cached ResourceManager instance used by this class.
         '''</summary>
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
                     Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Teldalor.Properties.Resources", GetType(Resources).Assembly)
@@ -40,7 +37,7 @@ Namespace My.Resources
         '''  resource lookups using this strongly typed resource class.
         '''</summary>
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
+        Friend Property Culture() As Global.System.Globalization.CultureInfo
             Get
                 Return resourceCulture
             End Get
@@ -52,7 +49,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property A1() As System.Drawing.Bitmap
+        Friend ReadOnly Property A1() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("A1", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -62,7 +59,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property A2() As System.Drawing.Bitmap
+        Friend ReadOnly Property A2() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("A2", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -72,7 +69,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property A3() As System.Drawing.Bitmap
+        Friend ReadOnly Property A3() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("A3", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -82,7 +79,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property A4() As System.Drawing.Bitmap
+        Friend ReadOnly Property A4() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("A4", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -92,7 +89,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property A5() As System.Drawing.Bitmap
+        Friend ReadOnly Property A5() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("A5", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -102,7 +99,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property about() As System.Drawing.Bitmap
+        Friend ReadOnly Property about() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("about", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -112,7 +109,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property B1() As System.Drawing.Bitmap
+        Friend ReadOnly Property B1() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("B1", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -122,7 +119,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property B2() As System.Drawing.Bitmap
+        Friend ReadOnly Property B2() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("B2", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -132,7 +129,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property B3() As System.Drawing.Bitmap
+        Friend ReadOnly Property B3() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("B3", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -142,7 +139,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property B4() As System.Drawing.Bitmap
+        Friend ReadOnly Property B4() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("B4", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -152,7 +149,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property B5() As System.Drawing.Bitmap
+        Friend ReadOnly Property B5() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("B5", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -162,7 +159,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_AddNew() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_AddNew() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_AddNew", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -172,7 +169,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_AddNew_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_AddNew_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_AddNew_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -182,7 +179,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_AddNew_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_AddNew_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_AddNew_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -192,7 +189,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_AddNew1() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_AddNew1() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_AddNew1", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -202,7 +199,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -212,7 +209,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -222,7 +219,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Enter_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Enter_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Enter_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -232,7 +229,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Enter_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Enter_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Enter_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -242,7 +239,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -252,7 +249,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Gif2() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Gif2() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Gif2", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -262,7 +259,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -272,7 +269,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Move_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Move_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Move_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -282,7 +279,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_Move_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_Move_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_Move_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -292,7 +289,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Back_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Back_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Back_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -302,7 +299,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Cancel() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Cancel() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Cancel", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -312,7 +309,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Cancel_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Cancel_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Cancel_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -322,7 +319,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Cancel_Enter_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Cancel_Enter_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Cancel_Enter_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -332,7 +329,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Cancel_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Cancel_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Cancel_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -342,7 +339,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Cancel_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Cancel_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Cancel_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -352,7 +349,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Cancel_Move_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Cancel_Move_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Cancel_Move_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -362,7 +359,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Cancel_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Cancel_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Cancel_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -372,7 +369,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Close_Enter_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Close_Enter_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Close_Enter_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -382,7 +379,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Close_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Close_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Close_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -392,7 +389,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Close_Move_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Close_Move_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Close_Move_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -402,7 +399,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Close1() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Close1() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Close1", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -412,7 +409,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Close1_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Close1_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Close1_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -422,7 +419,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Close1_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Close1_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Close1_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -432,7 +429,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Connect() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Connect() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Connect", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -442,7 +439,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Connect_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Connect_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Connect_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -452,7 +449,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Connect_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Connect_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Connect_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -462,7 +459,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Del() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Del() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Del", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -472,7 +469,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Del_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Del_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Del_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -482,7 +479,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Del_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Del_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Del_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -492,7 +489,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Down() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Down() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Down", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -502,7 +499,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Down_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Down_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Down_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -512,7 +509,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Down_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Down_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Down_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -522,7 +519,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Edit() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Edit() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Edit", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -532,7 +529,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Edit_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Edit_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Edit_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -542,7 +539,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Edit_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Edit_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Edit_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -552,7 +549,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Help() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Help() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Help", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -562,7 +559,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Help_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Help_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Help_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -572,7 +569,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Help_Enter_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Help_Enter_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Help_Enter_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -582,7 +579,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Help_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Help_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Help_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -592,7 +589,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Help_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Help_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Help_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -602,7 +599,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Help_Move_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Help_Move_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Help_Move_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -612,7 +609,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Min_Enter_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Min_Enter_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Min_Enter_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -622,7 +619,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Min_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Min_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Min_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -632,7 +629,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Min_Move_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Min_Move_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Min_Move_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -642,7 +639,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -652,7 +649,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -662,7 +659,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Enter_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Enter_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Enter_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -672,7 +669,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Enter_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Enter_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Enter_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -682,7 +679,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -692,7 +689,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Gif2() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Gif2() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Gif2", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -702,7 +699,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -712,7 +709,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Move_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Move_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Move_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -722,7 +719,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_Move_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_Move_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_Move_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -732,7 +729,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Next_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Next_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Next_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -742,7 +739,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_OK() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_OK() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_OK", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -752,7 +749,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_OK_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_OK_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_OK_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -762,7 +759,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_OK_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_OK_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_OK_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -772,7 +769,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -782,7 +779,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -792,7 +789,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_Enter_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_Enter_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_Enter_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -802,7 +799,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_Enter_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_Enter_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_Enter_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -812,7 +809,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -822,7 +819,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -832,7 +829,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_Move_Gif() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_Move_Gif() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_Move_Gif", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -842,7 +839,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_Move_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_Move_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_Move_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -852,7 +849,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Save_W() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Save_W() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Save_W", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -862,7 +859,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Update() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Update() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Update", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -872,7 +869,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Update_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Update_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Update_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -882,7 +879,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Update_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Update_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Update_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -892,7 +889,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_Update1() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_Update1() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_Update1", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -902,7 +899,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_View() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_View() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_View", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -912,7 +909,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_View_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_View_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_View_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -922,7 +919,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Button_View_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Button_View_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Button_View_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -932,7 +929,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Connecting() As System.Drawing.Bitmap
+        Friend ReadOnly Property Connecting() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Connecting", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -942,7 +939,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Copyright() As System.Drawing.Bitmap
+        Friend ReadOnly Property Copyright() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Copyright", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -952,7 +949,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Copyright_Enter() As System.Drawing.Bitmap
+        Friend ReadOnly Property Copyright_Enter() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Copyright_Enter", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -962,7 +959,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Copyright_Move() As System.Drawing.Bitmap
+        Friend ReadOnly Property Copyright_Move() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Copyright_Move", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -972,7 +969,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Copyright_Text() As System.Drawing.Bitmap
+        Friend ReadOnly Property Copyright_Text() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Copyright_Text", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -982,7 +979,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property Logo() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -992,7 +989,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property LogoA() As System.Drawing.Bitmap
+        Friend ReadOnly Property LogoA() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("LogoA", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -1002,7 +999,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property LogoB() As System.Drawing.Bitmap
+        Friend ReadOnly Property LogoB() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("LogoB", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -1012,7 +1009,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property MainForm() As System.Drawing.Bitmap
+        Friend ReadOnly Property MainForm() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("MainForm", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -1022,7 +1019,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property MainForm_Back() As System.Drawing.Bitmap
+        Friend ReadOnly Property MainForm_Back() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("MainForm_Back", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -1032,7 +1029,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property pop_window() As System.Drawing.Bitmap
+        Friend ReadOnly Property pop_window() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("pop_window", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
@@ -1042,7 +1039,7 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Icon similar to (Icon).
         '''</summary>
-        Friend Shared ReadOnly Property Teldalor_Desktop_() As System.Drawing.Icon
+        Friend ReadOnly Property Teldalor_Desktop_() As System.Drawing.Icon
             Get
                 Dim obj As Object = ResourceManager.GetObject("Teldalor_Desktop_", resourceCulture)
                 Return CType(obj,System.Drawing.Icon)
@@ -1052,11 +1049,11 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
-        Friend Shared ReadOnly Property welcome() As System.Drawing.Bitmap
+        Friend ReadOnly Property welcome() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("welcome", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
-    End Class
+    End Module
 End Namespace
