@@ -69,9 +69,9 @@ INSERT INTO LanguageItem (LI_Type, LI_Language, LI_Cde, LI_Context) VALUES
   ('WeekDayName', 'zh-TW', 4, '星期三'), ('WeekDayName', 'zh-TW', 5, '星期四'), ('WeekDayName', 'zh-TW', 6, '星期五'),
   ('WeekDayName', 'zh-TW', 7, '星期六'),
   ('chartgroup', 'en', 1, 'Date'), ('chartgroup', 'en', 2, 'Hour'), ('chartgroup', 'en', 3, 'Weekday'), ('chartgroup', 'en', 4, 'Slot'),
-  ('chartgroup', 'zh-TW', 1, '日期'), ('chartgroup', 'zh-TW', 2, '時段'), ('chartgroup', 'zh-TW', 3, '星期'), ('chartgroup', 'zh-TW', 4, '餐別'),
+  ('chartgroup', 'zh-TW', 1, '日期'), ('chartgroup', 'zh-TW', 2, '小時'), ('chartgroup', 'zh-TW', 3, '星期'), ('chartgroup', 'zh-TW', 4, '餐別'),
   ('BPChartGroup', 'en', 1, 'Date'), ('BPChartGroup', 'en', 2, 'Hour'), ('BPChartGroup', 'en', 3, 'Weekday'),
-  ('BPChartGroup', 'zh-TW', 1, '日期'), ('BPChartGroup', 'zh-TW', 2, '時段'), ('BPChartGroup', 'zh-TW', 3, '星期'),
+  ('BPChartGroup', 'zh-TW', 1, '日期'), ('BPChartGroup', 'zh-TW', 2, '小時'), ('BPChartGroup', 'zh-TW', 3, '星期'),
   ('BGReportName', 'en', 1, 'Blood Glucose Report'), ('BGReportName', 'zh-TW', 1, '血糖報表'),
   ('BPReportName', 'en', 1, 'Blood Pressure Report'), ('BPReportName', 'zh-TW', 1, '血壓報表'),
   ('ThermoReportName', 'en', 1, 'Temperature Report'), ('ThermoReportName', 'zh-TW', 1, '體溫報表');
