@@ -11,20 +11,8 @@ Imports Xunit
 Public Class DataTests
 
     Public Sub New()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "TeldalorDataTests", Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(dir, "TeldalorData"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TeldalorData", "Result.teldalor"), Path.Combine(dir, "TeldalorData", "Result.teldalor"))
-        Environment.CurrentDirectory = dir
+        FreshDatabase()
     End Sub
-
-    ' The stand-in's parameter collection, made through its OleDbCommand as the program's forms do.
-    Private Shared Function Params(ByVal ParamArray pairs() As Object) As Object
-        Dim cmd As Object = Activator.CreateInstance(GetType(GetData).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        For i As Integer = 0 To pairs.Length - 1 Step 2
-            cmd.Parameters.AddWithValue(CStr(pairs(i)), pairs(i + 1))
-        Next
-        Return cmd.Parameters
-    End Function
 
     Private Shared Sub AddReading(ByVal gd As GetData, ByVal at As Date, ByVal slot As Integer, ByVal type As Integer, ByVal v1 As Single, ByVal v2 As Single, ByVal bgType As Integer)
         Assert.Equal(1, gd.AddResult(Params("MR_UserID", "u1", "MR_Date", at.Date, "MR_Time", at, "MR_Slot", slot, "MR_Type", type, "MR_Value1", v1, "MR_Value2", v2, "MR_Value3", 0, "MR_BGType", bgType, "MR_Note", "", "MR_Now", Date.Now)))

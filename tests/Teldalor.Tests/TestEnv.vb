@@ -9,11 +9,24 @@ Imports System.Reflection
 Public Module TestEnv
 
     ''' <summary>
-    ''' Puts back the database as the build ships it, with no user.
+    ''' Makes a fresh copy of the shipped database (no user) the current directory's TeldalorData,
+    ''' as the program expects.
     ''' </summary>
     Public Sub FreshDatabase()
-        File.Copy(Path.Combine("TeldalorData", "Result.teldalor.shipped"), Path.Combine("TeldalorData", "Result.teldalor"), True)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "TeldalorTests", Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(dir, "TeldalorData"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TeldalorData", "Result.teldalor"), Path.Combine(dir, "TeldalorData", "Result.teldalor"))
+        Environment.CurrentDirectory = dir
     End Sub
+
+    ' The stand-in's parameter collection, made through its OleDbCommand as the program's forms do.
+    Public Function Params(ByVal ParamArray pairs() As Object) As Object
+        Dim cmd As Object = Activator.CreateInstance(GetType(GetData).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
+        For i As Integer = 0 To pairs.Length - 1 Step 2
+            cmd.Parameters.AddWithValue(CStr(pairs(i)), pairs(i + 1))
+        Next
+        Return cmd.Parameters
+    End Function
 
     ''' <summary>
     ''' Runs action while every modal window that opens is closed again at once; returns the
