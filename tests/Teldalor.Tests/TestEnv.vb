@@ -8,6 +8,12 @@ Imports System.Reflection
 ''' </summary>
 Public Module TestEnv
 
+    Friend ReadOnly Property Settings() As Global.Teldalor.My.MySettings
+        Get
+            Return Global.Teldalor.My.MySettings.Default
+        End Get
+    End Property
+
     ''' <summary>
     ''' Makes a fresh copy of the shipped database (no user) the current directory's TeldalorData,
     ''' as the program expects.
@@ -17,6 +23,8 @@ Public Module TestEnv
         Directory.CreateDirectory(Path.Combine(dir, "TeldalorData"))
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TeldalorData", "Result.teldalor"), Path.Combine(dir, "TeldalorData", "Result.teldalor"))
         Environment.CurrentDirectory = dir
+        Settings.Reset()
+        MainForm.rm = New Resources.ResourceManager("Teldalor.Lang_en", GetType(MainForm).Assembly)
     End Sub
 
     ' The stand-in's parameter collection, made through its OleDbCommand as the program's forms do.
@@ -27,6 +35,13 @@ Public Module TestEnv
         Next
         Return cmd.Parameters
     End Function
+
+    ''' <summary>
+    ''' Calls one of a control's own event handlers, as a click on it would.
+    ''' </summary>
+    Public Sub Raise(ByVal target As Object, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
+        target.GetType.GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {target, If(e, EventArgs.Empty)})
+    End Sub
 
     ''' <summary>
     ''' Runs action while every modal window that opens is closed again at once; returns the
