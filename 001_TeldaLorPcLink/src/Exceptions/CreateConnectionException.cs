@@ -1,0 +1,16 @@
+namespace TeldaLor.PcLink.Exceptions
+{
+    /// <summary>
+    /// exception when the connection (port or device) can not be created
+    /// </summary>
+    public class CreateConnectionException : System.Exception
+    {
+        public CreateConnectionException() : base()
+        {
+        }
+
+        public CreateConnectionException(string message) : base(message)
+        {
+        }
+    }
+}
