@@ -12,10 +12,8 @@ Public Class ListTests
     Private ExportFile As String = Path.Combine(Path.GetTempPath(), "listtest.csv")
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        Dim db As New DBAccess_OleDB("TeldalorData\Result.teldalor")
-        db.ExecuteCmd("delete from MResult where MR_UserID = 'listtest'")
-        If New GetData().getUserDataTable(Uid).Rows.Count = 0 Then db.ExecuteCmd("insert into UserProfile (UP_UserID, UP_Name) values ('listtest', 'List Test')")
+        FreshDatabase()
+        Call New DBAccess_OleDB("TeldalorData\Result.teldalor").ExecuteCmd("insert into UserProfile (UP_UserID, UP_Name) values ('listtest', 'List Test')")
         Settings.SLang = 1
         Settings.SBGUnit = 1
         Settings.SBPUnit = 1
@@ -57,11 +55,10 @@ Public Class ListTests
     End Function
 
     ''' <summary>
-    ''' A reading as the meter download stores it (the pressure and temperature lists add none).
+    ''' A reading stored as the meter download stores it (the pressure and temperature lists add none).
     ''' </summary>
     Private Shared Sub AddReading(ByVal at As Date, ByVal type As Integer, ByVal v1 As Single, ByVal v2 As Single, ByVal v3 As Integer)
-        Call New DBAccess_OleDB("TeldalorData\Result.teldalor").ExecuteCmd(String.Format(Globalization.CultureInfo.InvariantCulture,
-            "insert into MResult (MR_UserID,MR_Date,MR_Time,MR_Slot,MR_Type,MR_Value1,MR_Value2,MR_Value3,MR_BGType,MR_Note) values ('listtest',#{0:yyyy/MM/dd}#,#{0:yyyy/MM/dd HH:mm}#,0,{1},{2},{3},{4},0,'')", at, type, v1, v2, v3))
+        Assert.Equal(1, New GetData(Uid).AddResult(Params("MR_UserID", Uid, "MR_Date", at.Date, "MR_Time", at, "MR_Slot", 0, "MR_Type", type, "MR_Value1", v1, "MR_Value2", v2, "MR_Value3", v3, "MR_BGType", 0, "MR_Note", "", "MR_Now", Date.Now)))
     End Sub
 
     Private Function Exported() As String()
