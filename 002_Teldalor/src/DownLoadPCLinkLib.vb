@@ -254,8 +254,8 @@ Public Class DownLoadPCLinkLib
                         Case 1 : dBGR(2) = "61"
                         Case Else : dBGR(2) = "60"
                     End Select
-                    dBGR(3) = TempBGR.ObjectTemperature.ToString
-                    dBGR(4) = TempBGR.AmbientTemperature.ToString
+                    dBGR(3) = Convert.ToString(Convert.ToSingle(TempBGR.ObjectTemperature) * 10)
+                    dBGR(4) = Convert.ToString(Convert.ToSingle(TempBGR.AmbientTemperature) * 10)
                     dBGR(5) = "0"
                     dBGR(6) = "0"
                     dBGR(7) = ""
