@@ -1,0 +1,120 @@
+Imports System.IO
+Imports System.Data.OleDb
+Imports Xunit
+
+''' <summary>
+''' Download (J6), clear (J7) and clock (J8) through the program's meter classes against the meter
+''' stand-ins, each reading the meter file named by TELDALOR_METER.
+''' </summary>
+Public Class MeterTests
+    Implements IDisposable
+
+    Private ReadOnly MeterFile As String = Path.GetTempFileName()
+    Private ReadOnly UserID As String = "mt" & Guid.NewGuid.ToString("N").Substring(0, 8)
+    Private SerialName As String
+    Private SerialID As String
+
+    Public Sub New()
+        Environment.SetEnvironmentVariable("TELDALOR_METER", MeterFile)
+        Dim obj As New GetData
+        ' A single-user serial meter of the seed, sent by its own ID.
+        For Each row As DataRow In obj.getMeterInfo.Rows
+            Dim order As Integer = Convert.ToInt32(row("OrderNo"))
+            If Not obj.getMeterType(order) AndAlso obj.getMeterUserNo(order) <= 1 AndAlso row("MeterID").ToString.Length = 6 AndAlso SerialName Is Nothing Then
+                SerialName = row("MeterName").ToString
+                SerialID = row("MeterID").ToString
+            End If
+        Next
+        ' A user whose slot times end at 06:00, 08:00, 11:00, 13:00, 17:00, 19:00 and 22:00.
+        Dim user As New OleDbCommand
+        For Each v As Object In New Object() {UserID, UserID, #1/1/1980#, 0, 170, 0, 0, 70, 180, 10, 70, 3.9, #6:00:00 AM#, #8:00:00 AM#, #11:00:00 AM#, #1:00:00 PM#, #5:00:00 PM#, #7:00:00 PM#, #10:00:00 PM#, 140, 90, 90, 60, 37.5, 35.5}
+            user.Parameters.AddWithValue("@p" & user.Parameters.Count, v)
+        Next
+        obj.AddUser(user.Parameters)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("TELDALOR_METER", Nothing)
+        File.Delete(MeterFile)
+    End Sub
+
+    Private Sub WriteMeter(ByVal ParamArray lines() As String)
+        File.WriteAllLines(MeterFile, lines)
+    End Sub
+
+    ''' <summary>
+    ''' Runs act, closing each message box it shows; returns their texts.
+    ''' </summary>
+    Private Function Answering(ByVal act As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                   If f.GetType.Name = "MessageBoxForm" Then
+                                       texts.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        act()
+        t.Stop()
+        Return texts
+    End Function
+
+    Private Function Linked() As DownLoadDataClass
+        Dim dl As New DownLoadDataClass(SerialName, 3)
+        Assert.True(dl.OpenComPort)
+        Return dl
+    End Function
+
+    <Fact>
+    Public Sub J6_DownloadStoresNewReadingsOnce()
+        WriteMeter(SerialID, "2026/12/01,07:30,1,126,AC", "2026/12/01,08:00,2,128,84,70", "2026/12/02,21:10,60,36.6,25.0")
+        Dim dl As DownLoadDataClass = Linked()
+        Dim panel As New DownLoadData(UserID)
+        Assert.Equal(3, panel.SaveReadings(dl.getLastNRecord(100)))
+        Assert.Equal(0, panel.SaveReadings(dl.getLastNRecord(100)))
+        Dim bp As DataRow = New GetData(UserID).getBPData(Nothing, Nothing, Nothing, Nothing, True, True).Rows(0)
+        Assert.Equal({128.0F, 84.0F, 70.0F}, {CSng(bp("MR_Value1")), CSng(bp("MR_Value2")), CSng(bp("MR_Value3"))})
+    End Sub
+
+    ''' <summary>
+    ''' Between the first and third slot times the meal flag picks the slot (AC the first of the
+    ''' pair, PC the second); without one the time does. Temperatures are kept in tenths.
+    ''' </summary>
+    <Fact>
+    Public Sub DownloadSlotsAndThermometerTenths()
+        WriteMeter(SerialID, "2026/12/01,07:30,1,101,AC", "2026/12/02,07:30,1,102,PC", "2026/12/03,09:00,1,103,Gen", "2026/12/04,05:00,1,104,Gen", "2026/12/05,21:10,60,36.6,25.0")
+        Dim panel As New DownLoadData(UserID)
+        Assert.Equal(5, panel.SaveReadings(Linked().getLastNRecord(100)))
+        Dim data As New GetData(UserID)
+        Dim slots = data.getBGData(Nothing, Nothing, 0, "en", True).Rows.Cast(Of DataRow).OrderBy(Function(r) CSng(r("MR_Value1"))).Select(Function(r) Convert.ToInt32(r("MR_Slot")))
+        Assert.Equal({2, 3, 3, 1}, slots.ToArray)
+        Assert.Equal(366.0F, CSng(data.getThermoData(Nothing, Nothing, Nothing, Nothing, True, True).Rows(0)("MR_Value1")))
+    End Sub
+
+    <Fact>
+    Public Sub J7_ClearEmptiesTheMeter()
+        WriteMeter(SerialID, "2026/12/01,07:30,1,126,AC")
+        Dim dl As DownLoadDataClass = Linked()
+        Assert.True(dl.ClearMemory())
+        Assert.Equal({SerialID}, File.ReadAllLines(MeterFile))
+        Dim shown As List(Of String) = Answering(Sub() Assert.Null(dl.getLastNRecord(100)))
+        Assert.Equal({MainForm.rm.GetString("Msg_NoDataInMeter")}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub J8_ClockIsKeptAndEchoed()
+        WriteMeter(SerialID)
+        Dim dl As DownLoadDataClass = Linked()
+        Assert.True(dl.setMeterDateTime(2027, 3, 4, 5, 6))
+        Assert.Contains("clock,2027/03/04 05:06", File.ReadAllLines(MeterFile))
+        ' A meter that stops answering echoes nothing, which fails the check.
+        File.Delete(MeterFile)
+        Dim shown As List(Of String) = Answering(Sub() Assert.False(dl.setMeterDateTime(2027, 3, 4, 5, 6)))
+        Assert.Equal({MainForm.rm.GetString("Msg_SetMeterDate")}, shown)
+        Assert.False(New DownLoadDataClass(SerialName, 3).OpenComPort)
+    End Sub
+
+End Class
