@@ -1,11 +1,10 @@
 ' Stand-in for the TDSPortX COM library (TDICLib / TDICLibClass), which reaches a serial meter
 ' through a COM port. Only the members DownLoadDataClass and AboutBox1 call are here. The meter is
 ' simulated from the meter file named by the environment variable TELDALOR_METER (no file: no
-' meter attached). The file holds the model on its first line, then one reading a line as
-' TDIC_ReadStorageData returns it, e.g. "2026/12/01,07:30,1,126,AC". A line "user,N" starts the
-' readings of user slot N of a multi-user meter (readings before it are user 1's), and the line
-' "clock,yyyy/MM/dd HH:mm" holds the clock last set. The meter answers on any port number; a
-' detect (port 0) finds it on port 1.
+' meter attached), the same file the HID stand-in (stubs/hid) reads: line 1 the model, after a
+' comma the clock last set ("TD3223,2026/12/05 10:30"); then one reading a line, oldest first, as
+' TDIC_ReadStorageData returns it, e.g. "2026/12/01,07:30,1,126,AC" (index 0 is the newest). The
+' meter keeps one user. It answers on any port number; a detect (port 0) finds it on port 1.
 Imports System.Globalization
 Imports System.IO
 
@@ -37,7 +36,8 @@ Namespace Global.TDSPortX
         Private Opened As Boolean = False
 
         ''' <summary>
-        ''' The meter file's lines, or Nothing when no meter is attached.
+        ''' The meter file's lines with line 1 split in two, the model and the clock (maybe ""), or
+        ''' Nothing when no meter is attached.
         ''' </summary>
         Private Function MeterLines() As List(Of String)
             Dim path As String = Environment.GetEnvironmentVariable("TELDALOR_METER")
@@ -46,44 +46,30 @@ Namespace Global.TDSPortX
             For Each line As String In File.ReadAllLines(path)
                 If line.Trim <> "" Then lines.Add(line.Trim)
             Next
-            If lines.Count = 0 Then Return Nothing
+            If lines.Count = 0 Then lines.Add("")
+            Dim first() As String = lines(0).Split(New Char() {","c}, 2)
+            lines(0) = first(0)
+            lines.Insert(1, If(first.Length > 1, first(1), ""))
             Return lines
         End Function
 
         Private Sub SaveLines(ByVal lines As List(Of String))
-            File.WriteAllLines(Environment.GetEnvironmentVariable("TELDALOR_METER"), lines.ToArray)
+            Dim text As New List(Of String)(lines)
+            If text(1) <> "" Then text(0) &= "," & text(1)
+            text.RemoveAt(1)
+            File.WriteAllLines(Environment.GetEnvironmentVariable("TELDALOR_METER"), text.ToArray)
         End Sub
 
         ''' <summary>
-        ''' The user slot a line belongs to: 0 for the model, clock and user lines, else the slot
-        ''' of the last "user,N" line above it (1 before any).
-        ''' </summary>
-        Private Function LineUsers(ByVal lines As List(Of String)) As Integer()
-            Dim users(lines.Count - 1) As Integer
-            Dim user As Integer = 1
-            For i As Integer = 1 To lines.Count - 1
-                Dim f() As String = lines(i).Split(","c)
-                If f(0).Trim.ToLower = "user" Then
-                    user = Convert.ToInt32(f(1).Trim)
-                ElseIf f(0).Trim.ToLower <> "clock" Then
-                    users(i) = user
-                End If
-            Next
-            Return users
-        End Function
-
-        ''' <summary>
-        ''' The readings of one user slot (0: every slot), when the port is open and the model
-        ''' matches the meter's; Nothing otherwise.
+        ''' The readings, newest first, when the port is open and the model matches the meter's;
+        ''' Nothing otherwise. The meter keeps one user, so another user slot holds none.
         ''' </summary>
         Private Function Readings(ByVal ModelNo As String, ByVal UserNo As Integer) As List(Of String)
             Dim lines As List(Of String) = MeterLines()
             If Not Opened OrElse lines Is Nothing OrElse Not SameModel(lines, ModelNo) Then Return Nothing
-            Dim users() As Integer = LineUsers(lines)
             Dim result As New List(Of String)
-            For i As Integer = 1 To lines.Count - 1
-                If users(i) > 0 AndAlso (UserNo = 0 OrElse users(i) = UserNo) Then result.Add(lines(i))
-            Next
+            If UserNo <= 1 Then result.AddRange(lines.GetRange(2, lines.Count - 2))
+            result.Reverse()
             Return result
         End Function
 
@@ -94,10 +80,7 @@ Namespace Global.TDSPortX
         Private Function Clear(ByVal ModelNo As String, ByVal UserNo As Integer) As Boolean
             Dim lines As List(Of String) = MeterLines()
             If Not Opened OrElse lines Is Nothing OrElse Not SameModel(lines, ModelNo) Then Return False
-            Dim users() As Integer = LineUsers(lines)
-            For i As Integer = lines.Count - 1 To 1 Step -1
-                If users(i) > 0 AndAlso (UserNo = 0 OrElse users(i) = UserNo) Then lines.RemoveAt(i)
-            Next
+            If UserNo <= 1 Then lines.RemoveRange(2, lines.Count - 2)
             SaveLines(lines)
             Return True
         End Function
@@ -213,11 +196,9 @@ Namespace Global.TDSPortX
             Catch
                 Return ""
             End Try
-            lines.RemoveAll(Function(l) l.ToLower.StartsWith("clock,"))
-            lines.Insert(1, "clock," & clock.ToString("yyyy/MM/dd HH:mm", CultureInfo.InvariantCulture))
+            lines(1) = clock.ToString("yyyy/MM/dd HH:mm", CultureInfo.InvariantCulture)
             SaveLines(lines)
-            Dim kept As String = MeterLines().Find(Function(l) l.ToLower.StartsWith("clock,"))
-            Return kept.Substring(6)
+            Return MeterLines()(1)
         End Function
 
         Public Function TDIC_ClearAllMemory(ByVal ModelNo As String) As Boolean Implements TDICLib.TDIC_ClearAllMemory

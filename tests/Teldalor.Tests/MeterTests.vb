@@ -109,7 +109,7 @@ Public Class MeterTests
         WriteMeter(SerialID)
         Dim dl As DownLoadDataClass = Linked()
         Assert.True(dl.setMeterDateTime(2027, 3, 4, 5, 6))
-        Assert.Contains("clock,2027/03/04 05:06", File.ReadAllLines(MeterFile))
+        Assert.Equal({SerialID & ",2027/03/04 05:06"}, File.ReadAllLines(MeterFile))
         ' A meter that stops answering echoes nothing, which fails the check.
         File.Delete(MeterFile)
         Dim shown As List(Of String) = Answering(Sub() Assert.False(dl.setMeterDateTime(2027, 3, 4, 5, 6)))
