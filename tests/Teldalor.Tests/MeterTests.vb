@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Data.OleDb
 Imports Xunit
 
 ''' <summary>
@@ -15,20 +14,22 @@ Public Class MeterTests
     Private SerialID As String
 
     Public Sub New()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        FreshDatabase()
         Environment.SetEnvironmentVariable("TELDALOR_METER", MeterFile)
         Dim obj As New GetData
-        ' A single-user serial meter of the seed, sent by its own ID.
+        ' A single-user serial meter of the seed that takes its own ID as model (not TD4225/TD3215).
         For Each row As DataRow In obj.getMeterInfo.Rows
             Dim order As Integer = Convert.ToInt32(row("OrderNo"))
-            If Not obj.getMeterType(order) AndAlso obj.getMeterUserNo(order) <= 1 AndAlso row("MeterID").ToString.Length = 6 AndAlso SerialName Is Nothing Then
+            If Not obj.getMeterType(order) AndAlso obj.getMeterUserNo(order) <= 1 AndAlso Not {"TD4225", "TD3215"}.Contains(row("MeterID").ToString) AndAlso SerialName Is Nothing Then
                 SerialName = row("MeterName").ToString
                 SerialID = row("MeterID").ToString
             End If
         Next
         ' A user whose slot times end at 06:00, 08:00, 11:00, 13:00, 17:00, 19:00 and 22:00.
-        Dim user As New OleDbCommand
+        Dim user As Object = Activator.CreateInstance(GetType(GetData).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
         For Each v As Object In New Object() {UserID, UserID, #1/1/1980#, 0, 170, 0, 0, 70, 180, 10, 70, 3.9, #6:00:00 AM#, #8:00:00 AM#, #11:00:00 AM#, #1:00:00 PM#, #5:00:00 PM#, #7:00:00 PM#, #10:00:00 PM#, 140, 90, 90, 60, 37.5, 35.5}
-            user.Parameters.AddWithValue("@p" & user.Parameters.Count, v)
+            user.Parameters.AddWithValue("@p", v)
         Next
         obj.AddUser(user.Parameters)
     End Sub
@@ -42,24 +43,8 @@ Public Class MeterTests
         File.WriteAllLines(MeterFile, lines)
     End Sub
 
-    ''' <summary>
-    ''' Runs act, closing each message box it shows; returns their texts.
-    ''' </summary>
-    Private Function Answering(ByVal act As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                   If f.GetType.Name = "MessageBoxForm" Then
-                                       texts.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                       f.Close()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        act()
-        t.Stop()
-        Return texts
+    Private Function Said(ByVal key As String) As String
+        Return MainForm.rm.GetString("FormTitle") & ": " & MainForm.rm.GetString(key)
     End Function
 
     Private Function Linked() As DownLoadDataClass
@@ -94,14 +79,45 @@ Public Class MeterTests
         Assert.Equal(366.0F, CSng(data.getThermoData(Nothing, Nothing, Nothing, Nothing, True, True).Rows(0)("MR_Value1")))
     End Sub
 
+    ''' <summary>
+    ''' A HID meter through the library: the same readings in the same form, temperatures in
+    ''' tenths too.
+    ''' </summary>
+    <Fact>
+    Public Sub J6_HidDownload()
+        WriteMeter("TD4243", "2026/12/01,07:30,1,126,AC", "2026/12/01,08:00,2,128,84,70", "2026/12/02,21:10,60,36.6,25.0")
+        Dim hid As New DownLoadPCLinkLib("TD-4243")
+        Assert.True(hid.ComWithMeter)
+        Dim panel As New DownLoadData(UserID)
+        Assert.Equal(3, panel.SaveReadings(hid.getLastNRecord(100)))
+        Assert.Equal(0, panel.SaveReadings(hid.getLastNRecord(100)))
+        hid.disConnect()
+        Assert.Equal(366.0F, CSng(New GetData(UserID).getThermoData(Nothing, Nothing, Nothing, Nothing, True, True).Rows(0)("MR_Value1")))
+    End Sub
+
+    ''' <summary>
+    ''' A TD4255 tells the index of its last reading, 65535 when it holds none.
+    ''' </summary>
+    <Fact>
+    Public Sub EmptyMeterCounts()
+        WriteMeter("TD4255", "2026/12/01,07:30,1,126,AC", "2026/12/01,09:30,1,127,PC")
+        Dim hid As New DownLoadPCLinkLib("TD-4255")
+        Assert.True(hid.ComWithMeter)
+        Assert.Equal(2, hid.getLastNRecord(100).Rows.Count)
+        Assert.True(hid.clearMemory(0))
+        Dim shown As List(Of String) = CloseDialogs(Sub() Assert.Null(hid.getLastNRecord(100)))
+        hid.disConnect()
+        Assert.Equal({Said("Msg_NoDataInMeter")}, shown)
+    End Sub
+
     <Fact>
     Public Sub J7_ClearEmptiesTheMeter()
         WriteMeter(SerialID, "2026/12/01,07:30,1,126,AC")
         Dim dl As DownLoadDataClass = Linked()
         Assert.True(dl.ClearMemory())
         Assert.Equal({SerialID}, File.ReadAllLines(MeterFile))
-        Dim shown As List(Of String) = Answering(Sub() Assert.Null(dl.getLastNRecord(100)))
-        Assert.Equal({MainForm.rm.GetString("Msg_NoDataInMeter")}, shown)
+        Dim shown As List(Of String) = CloseDialogs(Sub() Assert.Null(dl.getLastNRecord(100)))
+        Assert.Equal({Said("Msg_NoDataInMeter")}, shown)
     End Sub
 
     <Fact>
@@ -112,8 +128,8 @@ Public Class MeterTests
         Assert.Equal({SerialID & ",2027/03/04 05:06"}, File.ReadAllLines(MeterFile))
         ' A meter that stops answering echoes nothing, which fails the check.
         File.Delete(MeterFile)
-        Dim shown As List(Of String) = Answering(Sub() Assert.False(dl.setMeterDateTime(2027, 3, 4, 5, 6)))
-        Assert.Equal({MainForm.rm.GetString("Msg_SetMeterDate")}, shown)
+        Dim shown As List(Of String) = CloseDialogs(Sub() Assert.False(dl.setMeterDateTime(2027, 3, 4, 5, 6)))
+        Assert.Equal({Said("Msg_SetMeterDate")}, shown)
         Assert.False(New DownLoadDataClass(SerialName, 3).OpenComPort)
     End Sub
 
