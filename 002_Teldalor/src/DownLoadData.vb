@@ -22,7 +22,8 @@ Public Class DownLoadData
     End Sub
 
     Private Sub DownLoadData_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
+        ' The gradient spans the whole panel, so a repainted part (or a see-through label) matches it.
+        Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
         e.Graphics.FillRectangle(brush, e.ClipRectangle)
     End Sub
 
