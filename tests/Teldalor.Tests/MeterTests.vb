@@ -14,7 +14,6 @@ Public Class MeterTests
     Private SerialID As String
 
     Public Sub New()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
         FreshDatabase()
         Environment.SetEnvironmentVariable("TELDALOR_METER", MeterFile)
         Dim obj As New GetData
@@ -27,11 +26,10 @@ Public Class MeterTests
             End If
         Next
         ' A user whose slot times end at 06:00, 08:00, 11:00, 13:00, 17:00, 19:00 and 22:00.
-        Dim user As Object = Activator.CreateInstance(GetType(GetData).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        For Each v As Object In New Object() {UserID, UserID, #1/1/1980#, 0, 170, 0, 0, 70, 180, 10, 70, 3.9, #6:00:00 AM#, #8:00:00 AM#, #11:00:00 AM#, #1:00:00 PM#, #5:00:00 PM#, #7:00:00 PM#, #10:00:00 PM#, 140, 90, 90, 60, 37.5, 35.5}
-            user.Parameters.AddWithValue("@p", v)
-        Next
-        obj.AddUser(user.Parameters)
+        obj.AddUser(Params("UP_UserID", UserID, "UP_Name", UserID, "UP_Birthdat", #1/1/1980#, "UP_Sex", 0, "UP_Height", 170, "UP_Height1", 0, "UP_Height2", 0,
+            "UP_Weight", 70, "UP_TargetU", 180, "UP_TargetU1", 10, "UP_TargetL", 70, "UP_TargetL1", 3.9, "UP_Time1", #6:00:00 AM#, "UP_Time2", #8:00:00 AM#,
+            "UP_Time3", #11:00:00 AM#, "UP_Time4", #1:00:00 PM#, "UP_Time5", #5:00:00 PM#, "UP_Time6", #7:00:00 PM#, "UP_Time7", #10:00:00 PM#,
+            "UP_Sys_TargetU", 140, "UP_Sys_TargetL", 90, "UP_Dia_TargetU", 90, "UP_Dia_TargetL", 60, "UP_ThermoTargetU", 37.5, "UP_ThermoTargetL", 35.5))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
