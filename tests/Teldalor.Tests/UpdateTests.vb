@@ -1,25 +1,19 @@
-Imports System.IO
 Imports System.Net.Sockets
 Imports My_AutoUpdate_TEST
-Imports Xunit
-
-<CollectionDefinition("WorkingFolder", DisableParallelization:=True)>
-Public Class WorkingFolderCollection
-End Class
 
 ''' <summary>
 ''' The update check of the about box, through Teldalor_AutoUpdate against the update server
 ''' stand-in (python3 http.server on a loopback port). The check downloads into the working folder
 ''' and reads and starts from Application.StartupPath, as when the program runs from its folder.
 ''' </summary>
-<Collection("WorkingFolder")>
 Public Class UpdateTests
+    Implements IDisposable
 
     Private ReadOnly site As String = Path.Combine(Path.GetTempPath(), "TeldalorUpdate" & Guid.NewGuid().ToString("N"))
     Private ReadOnly served As String = Path.Combine(site, "Teldalor_Update")
     Private ReadOnly updater As String = Path.Combine(Application.StartupPath, "Teldalor_AutoUpdate_EXE.exe")
     Private ReadOnly updaterLog As String = Path.Combine(Application.StartupPath, "Teldalor_AutoUpdate.log")
-    Private dialogs As Integer
+    Private dialogs As New List(Of String)
     Private address As String
 
     Private Sub Serve(ByVal version As String, ByVal withUpdater As Boolean)
@@ -35,25 +29,17 @@ Public Class UpdateTests
         End If
     End Sub
 
-    ' Runs the check from the program's folder; a timer on this thread closes the message boxes the
-    ' check shows, counting them.
+    ' Runs the check from the program's folder, keeping what its message boxes said.
     Private Function Check(ByVal remotePath As String) As Integer
         Dim folder As String = Environment.CurrentDirectory
-        Dim closer As New Timer With {.Interval = 300}
-        AddHandler closer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        dialogs += 1
-                                        f.Close()
-                                    Next
-                                End Sub
+        Dim result As Integer
         Environment.CurrentDirectory = Application.StartupPath
-        closer.Start()
         Try
-            Return New Teldalor_AutoUpdate().AutoUpdate(remotePath, "Teldalor_Update")
+            dialogs.AddRange(CloseDialogs(Sub() result = New Teldalor_AutoUpdate().AutoUpdate(remotePath, "Teldalor_Update")))
         Finally
-            closer.Dispose()
             Environment.CurrentDirectory = folder
         End Try
+        Return result
     End Function
 
     Private Function StartServer() As Process
@@ -75,10 +61,11 @@ Public Class UpdateTests
         Return server
     End Function
 
-    Private Sub Clean()
+    Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As String In {updater, updaterLog, Path.Combine(Application.StartupPath, "Teldalor_Update.xml")}
             File.Delete(f)
         Next
+        If Directory.Exists(site) Then Directory.Delete(site, True)
     End Sub
 
     <Fact>
@@ -98,18 +85,13 @@ Public Class UpdateTests
                 Threading.Thread.Sleep(100)
             Next
             Assert.Contains("version 9.9.9.9", File.ReadAllText(updaterLog))
-            Assert.Equal(0, dialogs)
+            Assert.Empty(dialogs)
         Finally
             server.Kill()
             server.WaitForExit()
         End Try
-        Try
-            Assert.Equal(-2, Check(remote))
-            Assert.Equal(1, dialogs)
-        Finally
-            Clean()
-            Directory.Delete(site, True)
-        End Try
+        Assert.Equal(-2, Check(remote))
+        Assert.Contains("Teldalor_Update.xml", Assert.Single(dialogs))
     End Sub
 
     <Fact>
@@ -124,12 +106,10 @@ Public Class UpdateTests
             Serve("9.9.9.9", False)
             Assert.Equal(-3, Check(remote))
             Assert.Equal("old updater", File.ReadAllText(updater))
-            Assert.Equal(1, dialogs)
+            Assert.Contains("AutoUpdate", Assert.Single(dialogs))
         Finally
             server.Kill()
             server.WaitForExit()
-            Clean()
-            Directory.Delete(site, True)
         End Try
     End Sub
 
