@@ -1,0 +1,192 @@
+Imports System.Data.OleDb
+Imports System.Reflection
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.Windows.Forms
+Imports Teldalor
+Imports Xunit
+
+''' <summary>
+''' The glucose, pressure and temperature reports (J15-J17): each panel builds its report for a user
+''' with readings on both sides of the targets, from 2026/12/01 to 2026/12/03, and hands it to the
+''' viewer.
+''' </summary>
+Public Class ReportTests
+    Private Shared ReadOnly UserID As String = "rpt" & DateTime.Now.Ticks.ToString()
+    Private Shared ReadOnly Setup As Boolean = AddUserWithReadings()
+    Private Shared ReadOnly Settings As Teldalor.My.MySettings = Teldalor.My.MySettings.Default
+
+    ''' <summary>Targets: glucose 70-180, systolic 90-140, diastolic 60-90, temperature 36.0-37.5.</summary>
+    Private Shared Function AddUserWithReadings() As Boolean
+        Dim gd As New GetData()
+        Dim user As New OleDbCommand()
+        For Each v As Object In New Object() {UserID, "Report Tester", #1/2/1980#, 0, 170, 0, 0, 65,
+                                              180, 10, 70, 3.9, "07:00", "09:00", "11:00", "13:00", "17:00", "19:00", "22:00",
+                                              140, 90, 90, 60, 37.5, 36}
+            user.Parameters.AddWithValue("p" & user.Parameters.Count, v)
+        Next
+        gd.AddUser(user.Parameters)
+        ' type, day, hour, values; the 2026/11/20 readings lie outside the range the tests ask for
+        Dim readings As Object(,) = {{1, 1, 7, 60, 0, 0}, {1, 1, 12, 70, 0, 0}, {1, 2, 7, 100, 0, 0}, {1, 2, 12, 180, 0, 0},
+                                     {1, 3, 7, 200, 0, 0}, {1, -11, 7, 300, 0, 0},
+                                     {2, 1, 8, 150, 95, 80}, {2, 2, 8, 120, 80, 70}, {2, 3, 8, 85, 55, 61}, {2, -11, 8, 200, 120, 90},
+                                     {60, 1, 21, 355, 0, 0}, {60, 2, 21, 366, 0, 0}, {60, 3, 21, 380, 0, 0}, {60, -11, 21, 400, 0, 0}}
+        For i As Integer = 0 To readings.GetLength(0) - 1
+            Dim day As Date = #12/1/2026#.AddDays(CInt(readings(i, 1)) - 1)
+            Dim r As New OleDbCommand()
+            For Each v As Object In New Object() {UserID, day, day.AddHours(CInt(readings(i, 2))), 1, readings(i, 0),
+                                                  readings(i, 3), readings(i, 4), readings(i, 5), 0, "", Date.Now}
+                r.Parameters.AddWithValue("p" & r.Parameters.Count, v)
+            Next
+            gd.AddResult(r.Parameters)
+        Next
+        Return True
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return CType(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>
+    ''' Shows the panel, sets the date range (all hours), presses OK and returns the report the viewer
+    ''' was given.
+    ''' </summary>
+    Private Shared Function MakeReport(ByVal panel As UserControl, ByVal condition As String, Optional ByVal dateFrom As Date = #12/1/2026#, Optional ByVal dateTo As Date = #12/3/2026#) As ReportDocument
+        Assert.True(Setup)
+        Using host As New Form()
+            host.Controls.Add(panel)
+            host.Show()
+            Dim cond As Control = Find(Of Control)(panel, condition)
+            Find(Of RadioButton)(cond, "RadioButton2").Checked = True
+            Find(Of DateTimePicker)(cond, "DTP_BGFrom").Value = dateFrom
+            Find(Of DateTimePicker)(cond, "DTP_BGTo").Value = dateTo
+            If cond.Controls.Find("RadioButton4", True).Length > 0 Then
+                Find(Of RadioButton)(cond, "RadioButton4").Checked = True
+                Find(Of DateTimePicker)(cond, "DateTimePicker1").Value = #12:00:00 AM#
+                Find(Of DateTimePicker)(cond, "DateTimePicker2").Value = #11:59:00 PM#
+            End If
+            Dim report As ReportDocument = Nothing
+            Dim timer As New Timer() With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       Dim viewer As Form = Application.OpenForms.OfType(Of ReportViewForm)().FirstOrDefault()
+                                       If viewer Is Nothing Then Return
+                                       timer.Stop()
+                                       report = CType(Find(Of CrystalReportViewer)(viewer, "CrystalReportViewer1").ReportSource, ReportDocument)
+                                       viewer.Close()
+                                   End Sub
+            timer.Start()
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Find(Of PictureBox)(panel, "PB_OK"), {EventArgs.Empty})
+            timer.Dispose()
+            Assert.NotNull(report)
+            Return report
+        End Using
+    End Function
+
+    Private Shared Function Column(ByVal report As ReportDocument, ByVal name As String) As String()
+        Return report.DataSource.Tables("DataResult").Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(name))).ToArray()
+    End Function
+
+    ''' <summary>Checks the count, average, max, min and SD of one statistics set.</summary>
+    Private Shared Sub AssertStats(ByVal report As ReportDocument, ByVal n As String, ByVal avg As String, ByVal max As String, ByVal min As String, ByVal sd As String, ByVal expected As Double())
+        Dim names As String() = {n, avg, max, min, sd}
+        For i As Integer = 0 To 4
+            Assert.Equal(expected(i), Convert.ToDouble(report.GetParameterValue(names(i))), 1)
+        Next
+    End Sub
+
+    ''' <summary>Sets units for one action and puts them back after.</summary>
+    Private Shared Sub WithUnits(ByVal bg As Integer, ByVal bp As Integer, ByVal thermo As Integer, ByVal action As Action)
+        Dim old As Integer() = {Settings.SBGUnit, Settings.SBPUnit, Settings.SThermoUnit}
+        Settings.SBGUnit = bg : Settings.SBPUnit = bp : Settings.SThermoUnit = thermo
+        Try
+            action()
+        Finally
+            Settings.SBGUnit = old(0) : Settings.SBPUnit = old(1) : Settings.SThermoUnit = old(2)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GlucoseReportHoldsReadingsProfileAndStatistics()
+        WithUnits(1, 1, 1, Sub()
+                               Dim report As ReportDocument = MakeReport(New BGPrintReport(UserID), "BgDataCondition1")
+                               Assert.Equal({"200", "180", "100", "70", "60"}, Column(report, "MR_Value1"))
+                               Assert.NotNull(report.DataSource.Tables("Images").Rows(0)("img"))
+                               Assert.Equal("Report Tester", report.GetParameterValue("UserName"))
+                               Assert.Equal(180.0, Convert.ToDouble(report.GetParameterValue("UTraget")))
+                               Assert.Equal(70.0, Convert.ToDouble(report.GetParameterValue("LTraget")))
+                               ' the targets themselves count as within
+                               AssertStats(report, "N1", "AVG1", "Max1", "Min1", "SD1", {5, 122, 200, 60, 64.19})
+                               AssertStats(report, "N2", "AVG2", "Max2", "Min2", "SD2", {1, 200, 200, 200, 0})
+                               AssertStats(report, "N3", "AVG3", "Max3", "Min3", "SD3", {3, 116.67, 180, 70, 56.86})
+                               AssertStats(report, "N4", "AVG4", "Max4", "Min4", "SD4", {1, 60, 60, 60, 0})
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PressureReportHoldsReadingsProfileAndStatistics()
+        WithUnits(1, 1, 1, Sub()
+                               Dim report As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1")
+                               Assert.Equal({"85", "120", "150"}, Column(report, "MR_Value1"))
+                               Assert.Equal({"55", "80", "95"}, Column(report, "MR_Value2"))
+                               Assert.Equal({"61", "70", "80"}, Column(report, "MR_Value3"))
+                               AssertStats(report, "S_N1", "S_AVG1", "S_Max1", "S_Min1", "S_SD1", {3, 118.33, 150, 85, 32.53})
+                               AssertStats(report, "S_N2", "S_AVG2", "S_Max2", "S_Min2", "S_SD2", {1, 150, 150, 150, 0})
+                               AssertStats(report, "S_N3", "S_AVG3", "S_Max3", "S_Min3", "S_SD3", {1, 120, 120, 120, 0})
+                               AssertStats(report, "S_N4", "S_AVG4", "S_Max4", "S_Min4", "S_SD4", {1, 85, 85, 85, 0})
+                               AssertStats(report, "D_N1", "D_AVG1", "D_Max1", "D_Min1", "D_SD1", {3, 76.67, 95, 55, 20.21})
+                               AssertStats(report, "D_N2", "D_AVG2", "D_Max2", "D_Min2", "D_SD2", {1, 95, 95, 95, 0})
+                               AssertStats(report, "D_N3", "D_AVG3", "D_Max3", "D_Min3", "D_SD3", {1, 80, 80, 80, 0})
+                               AssertStats(report, "D_N4", "D_AVG4", "D_Max4", "D_Min4", "D_SD4", {1, 55, 55, 55, 0})
+                               AssertStats(report, "H_N", "H_AVG", "H_Max", "H_Min", "H_SD", {3, 70.33, 80, 61, 9.5})
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TemperatureReportHoldsReadingsProfileAndStatistics()
+        WithUnits(1, 1, 1, Sub()
+                               Dim report As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
+                               Assert.Equal({"38", "36.6", "35.5"}, Column(report, "MR_Value1"))
+                               Assert.Equal("37.5", report.GetParameterValue("UTraget"))
+                               AssertStats(report, "N1", "AVG1", "Max1", "Min1", "SD1", {3, 36.7, 38, 35.5, 1.25})
+                               AssertStats(report, "N2", "AVG2", "Max2", "Min2", "SD2", {1, 38, 38, 38, 0})
+                               AssertStats(report, "N3", "AVG3", "Max3", "Min3", "SD3", {1, 36.6, 36.6, 36.6, 0})
+                               AssertStats(report, "N4", "AVG4", "Max4", "Min4", "SD4", {1, 35.5, 35.5, 35.5, 0})
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RangeWithoutReadingsGivesZeros()
+        WithUnits(1, 1, 1, Sub()
+                               For Each report As ReportDocument In {MakeReport(New BGPrintReport(UserID), "BgDataCondition1", #1/1/2027#, #1/31/2027#),
+                                                                     MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1", #1/1/2027#, #1/31/2027#)}
+                                   Assert.Empty(Column(report, "MR_Value1"))
+                                   For Each s As String In {"1", "2", "3", "4"}
+                                       AssertStats(report, "N" & s, "AVG" & s, "Max" & s, "Min" & s, "SD" & s, {0, 0, 0, 0, 0})
+                                   Next
+                               Next
+                               Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1", #1/1/2027#, #1/31/2027#)
+                               AssertStats(bp, "S_N1", "S_AVG1", "S_Max1", "S_Min1", "S_SD1", {0, 0, 0, 0, 0})
+                               AssertStats(bp, "H_N", "H_AVG", "H_Max", "H_Min", "H_SD", {0, 0, 0, 0, 0})
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ValuesAndTargetsFollowTheUnitSettings()
+        ' mmol/L, kPa and degrees Fahrenheit; the statistics are still picked by the stored targets
+        WithUnits(2, 2, 2, Sub()
+                               Dim bg As ReportDocument = MakeReport(New BGPrintReport(UserID), "BgDataCondition1")
+                               Assert.Equal({"11.1", "10", "5.6", "3.9", "3.3"}, Column(bg, "MR_Value1"))
+                               Assert.Equal(10.0, Convert.ToDouble(bg.GetParameterValue("UTraget")), 1)
+                               Assert.Equal(3.9, Convert.ToDouble(bg.GetParameterValue("LTraget")), 1)
+                               AssertStats(bg, "N3", "AVG3", "Max3", "Min3", "SD3", {3, 6.5, 10, 3.9, 3.2})
+
+                               Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1")
+                               Assert.Equal({"11.3", "16", "20"}, Column(bp, "MR_Value1"))
+                               AssertStats(bp, "S_N2", "S_AVG2", "S_Max2", "S_Min2", "S_SD2", {1, 20, 20, 20, 0})
+
+                               Dim thermo As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
+                               Assert.Equal({"100.4", "97.9", "95.9"}, Column(thermo, "MR_Value1"))
+                               Assert.Equal(99.5, Convert.ToDouble(thermo.GetParameterValue("UTraget")), 1)
+                               AssertStats(thermo, "N4", "AVG4", "Max4", "Min4", "SD4", {1, 95.9, 95.9, 95.9, 0})
+                           End Sub)
+    End Sub
+End Class
