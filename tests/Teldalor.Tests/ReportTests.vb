@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Imports System.Reflection
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Windows.Forms
@@ -18,28 +17,31 @@ Public Class ReportTests
     ''' <summary>Targets: glucose 70-180, systolic 90-140, diastolic 60-90, temperature 36.0-37.5.</summary>
     Private Shared Function AddUserWithReadings() As Boolean
         Dim gd As New GetData()
-        Dim user As New OleDbCommand()
-        For Each v As Object In New Object() {UserID, "Report Tester", #1/2/1980#, 0, 170, 0, 0, 65,
-                                              180, 10, 70, 3.9, "07:00", "09:00", "11:00", "13:00", "17:00", "19:00", "22:00",
-                                              140, 90, 90, 60, 37.5, 36}
-            user.Parameters.AddWithValue("p" & user.Parameters.Count, v)
-        Next
-        gd.AddUser(user.Parameters)
-        ' type, day, hour, values; the 2026/11/20 readings lie outside the range the tests ask for
+        gd.AddUser(Params(UserID, "Report Tester", #1/2/1980#, 0, 170, 0, 0, 65, 180, 10, 70, 3.9,
+                          "07:00", "09:00", "11:00", "13:00", "17:00", "19:00", "22:00", 140, 90, 90, 60, 37.5, 36))
+        ' type, day, hour, values; the 2026/11/19 readings lie outside the range the tests ask for
         Dim readings As Object(,) = {{1, 1, 7, 60, 0, 0}, {1, 1, 12, 70, 0, 0}, {1, 2, 7, 100, 0, 0}, {1, 2, 12, 180, 0, 0},
                                      {1, 3, 7, 200, 0, 0}, {1, -11, 7, 300, 0, 0},
                                      {2, 1, 8, 150, 95, 80}, {2, 2, 8, 120, 80, 70}, {2, 3, 8, 85, 55, 61}, {2, -11, 8, 200, 120, 90},
                                      {60, 1, 21, 355, 0, 0}, {60, 2, 21, 366, 0, 0}, {60, 3, 21, 380, 0, 0}, {60, -11, 21, 400, 0, 0}}
         For i As Integer = 0 To readings.GetLength(0) - 1
             Dim day As Date = #12/1/2026#.AddDays(CInt(readings(i, 1)) - 1)
-            Dim r As New OleDbCommand()
-            For Each v As Object In New Object() {UserID, day, day.AddHours(CInt(readings(i, 2))), 1, readings(i, 0),
-                                                  readings(i, 3), readings(i, 4), readings(i, 5), 0, "", Date.Now}
-                r.Parameters.AddWithValue("p" & r.Parameters.Count, v)
-            Next
-            gd.AddResult(r.Parameters)
+            gd.AddResult(Params(UserID, day, day.AddHours(CInt(readings(i, 2))), 1, readings(i, 0),
+                                readings(i, 3), readings(i, 4), readings(i, 5), 0, "", Date.Now))
         Next
         Return True
+    End Function
+
+    ''' <summary>
+    ''' The program's OleDbParameterCollection, in order. Off Windows the name is also in System.Data, so the
+    ''' type is taken from the program's assembly.
+    ''' </summary>
+    Private Shared Function Params(ByVal ParamArray values As Object()) As Object
+        Dim cmd As Object = Activator.CreateInstance(GetType(GetData).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
+        For i As Integer = 0 To values.Length - 1
+            cmd.Parameters.AddWithValue("p" & i, values(i))
+        Next
+        Return cmd.Parameters
     End Function
 
     Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
@@ -61,8 +63,8 @@ Public Class ReportTests
             Find(Of DateTimePicker)(cond, "DTP_BGTo").Value = dateTo
             If cond.Controls.Find("RadioButton4", True).Length > 0 Then
                 Find(Of RadioButton)(cond, "RadioButton4").Checked = True
-                Find(Of DateTimePicker)(cond, "DateTimePicker1").Value = #12:00:00 AM#
-                Find(Of DateTimePicker)(cond, "DateTimePicker2").Value = #11:59:00 PM#
+                Find(Of DateTimePicker)(cond, "DateTimePicker1").Value = Date.Today
+                Find(Of DateTimePicker)(cond, "DateTimePicker2").Value = Date.Today.AddMinutes(1439)
             End If
             Dim report As ReportDocument = Nothing
             Dim timer As New Timer() With {.Interval = 50}
@@ -146,7 +148,7 @@ Public Class ReportTests
                                Dim report As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
                                Assert.Equal({"38", "36.6", "35.5"}, Column(report, "MR_Value1"))
                                Assert.Equal("37.5", report.GetParameterValue("UTraget"))
-                               AssertStats(report, "N1", "AVG1", "Max1", "Min1", "SD1", {3, 36.7, 38, 35.5, 1.25})
+                               AssertStats(report, "N1", "AVG1", "Max1", "Min1", "SD1", {3, 36.7, 38, 35.5, 1.253})
                                AssertStats(report, "N2", "AVG2", "Max2", "Min2", "SD2", {1, 38, 38, 38, 0})
                                AssertStats(report, "N3", "AVG3", "Max3", "Min3", "SD3", {1, 36.6, 36.6, 36.6, 0})
                                AssertStats(report, "N4", "AVG4", "Max4", "Min4", "SD4", {1, 35.5, 35.5, 35.5, 0})
@@ -186,7 +188,7 @@ Public Class ReportTests
                                Dim thermo As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
                                Assert.Equal({"100.4", "97.9", "95.9"}, Column(thermo, "MR_Value1"))
                                Assert.Equal(99.5, Convert.ToDouble(thermo.GetParameterValue("UTraget")), 1)
-                               AssertStats(thermo, "N4", "AVG4", "Max4", "Min4", "SD4", {1, 95.9, 95.9, 95.9, 0})
+                               AssertStats(thermo, "N1", "AVG1", "Max1", "Min1", "SD1", {3, 98.1, 100.4, 95.9, 2.3})
                            End Sub)
     End Sub
 End Class
