@@ -89,7 +89,7 @@ Namespace Global.CrystalDecisions.Windows.Forms
             Try
                 Dim img As Image = Image.FromStream(New MemoryStream(bytes))
                 _picture.Image = img
-                _picture.Height = img.Height
+                _picture.Height = Math.Min(img.Height, 320)
                 _picture.Visible = True
             Catch ex As ArgumentException
                 ' Not a picture: the row is left out.
