@@ -1,23 +1,22 @@
 Imports System.Reflection
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Windows.Forms
-Imports Teldalor
-Imports Xunit
 
 ''' <summary>
 ''' The glucose, pressure and temperature reports (J15-J17): each panel builds its report for a user
 ''' with readings on both sides of the targets, from 2026/12/01 to 2026/12/03, and hands it to the
 ''' viewer.
 ''' </summary>
+<Collection("Database")>
 Public Class ReportTests
-    Private Shared ReadOnly UserID As String = "rpt" & DateTime.Now.Ticks.ToString()
-    Private Shared ReadOnly Setup As Boolean = AddUserWithReadings()
+    Private Const UserID As String = "rpt"
     Private Shared ReadOnly Settings As Teldalor.My.MySettings = Teldalor.My.MySettings.Default
 
     ''' <summary>Targets: glucose 70-180, systolic 90-140, diastolic 60-90, temperature 36.0-37.5.</summary>
-    Private Shared Function AddUserWithReadings() As Boolean
+    Public Sub New()
+        FreshDatabase()
         Dim gd As New GetData()
-        gd.AddUser(Params(UserID, "Report Tester", #1/2/1980#, 0, 170, 0, 0, 65, 180, 10, 70, 3.9,
+        gd.AddUser(Values(UserID, "Report Tester", #1/2/1980#, 0, 170, 0, 0, 65, 180, 10, 70, 3.9,
                           "07:00", "09:00", "11:00", "13:00", "17:00", "19:00", "22:00", 140, 90, 90, 60, 37.5, 36))
         ' type, day, hour, values; the 2026/11/19 readings lie outside the range the tests ask for
         Dim readings As Object(,) = {{1, 1, 7, 60, 0, 0}, {1, 1, 12, 70, 0, 0}, {1, 2, 7, 100, 0, 0}, {1, 2, 12, 180, 0, 0},
@@ -26,22 +25,14 @@ Public Class ReportTests
                                      {60, 1, 21, 355, 0, 0}, {60, 2, 21, 366, 0, 0}, {60, 3, 21, 380, 0, 0}, {60, -11, 21, 400, 0, 0}}
         For i As Integer = 0 To readings.GetLength(0) - 1
             Dim day As Date = #12/1/2026#.AddDays(CInt(readings(i, 1)) - 1)
-            gd.AddResult(Params(UserID, day, day.AddHours(CInt(readings(i, 2))), 1, readings(i, 0),
+            gd.AddResult(Values(UserID, day, day.AddHours(CInt(readings(i, 2))), 1, readings(i, 0),
                                 readings(i, 3), readings(i, 4), readings(i, 5), 0, "", Date.Now))
         Next
-        Return True
-    End Function
+    End Sub
 
-    ''' <summary>
-    ''' The program's OleDbParameterCollection, in order. Off Windows the name is also in System.Data, so the
-    ''' type is taken from the program's assembly.
-    ''' </summary>
-    Private Shared Function Params(ByVal ParamArray values As Object()) As Object
-        Dim cmd As Object = Activator.CreateInstance(GetType(GetData).Assembly.GetType("System.Data.OleDb.OleDbCommand"))
-        For i As Integer = 0 To values.Length - 1
-            cmd.Parameters.AddWithValue("p" & i, values(i))
-        Next
-        Return cmd.Parameters
+    ''' <summary>The stand-in binds by position, so the values go in as p0, p1, ...</summary>
+    Private Shared Function Values(ByVal ParamArray v As Object()) As Object
+        Return Params(v.SelectMany(Function(x, i) New Object() {"p" & i, x}).ToArray())
     End Function
 
     Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
@@ -53,7 +44,6 @@ Public Class ReportTests
     ''' was given.
     ''' </summary>
     Private Shared Function MakeReport(ByVal panel As UserControl, ByVal condition As String, Optional ByVal dateFrom As Date = #12/1/2026#, Optional ByVal dateTo As Date = #12/3/2026#) As ReportDocument
-        Assert.True(Setup)
         Using host As New Form()
             host.Controls.Add(panel)
             host.Show()
