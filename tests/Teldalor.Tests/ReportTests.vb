@@ -16,8 +16,12 @@ Public Class ReportTests
     Public Sub New()
         FreshDatabase()
         Dim gd As New GetData()
-        gd.AddUser(Values(UserID, "Report Tester", #1/2/1980#, 0, 170, 0, 0, 65, 180, 10, 70, 3.9,
-                          "07:00", "09:00", "11:00", "13:00", "17:00", "19:00", "22:00", 140, 90, 90, 60, 37.5, 36))
+        Dim slot As Func(Of Integer, Date) = Function(h) Date.Today.AddHours(h)
+        gd.AddUser(Params("UP_UserID", UserID, "UP_Name", "Report Tester", "UP_Birthdat", #1/2/1980#, "UP_Sex", 0,
+                          "UP_Height", 170, "UP_Height1", 0, "UP_Height2", 0, "UP_Weight", 65,
+                          "UP_TargetU", 180, "UP_TargetU1", 10, "UP_TargetL", 70, "UP_TargetL1", 3.9, "UP_ThermoTargetU", 37.5, "UP_ThermoTargetL", 36,
+                          "UP_Time1", slot(7), "UP_Time2", slot(9), "UP_Time3", slot(11), "UP_Time4", slot(13), "UP_Time5", slot(17), "UP_Time6", slot(19), "UP_Time7", slot(22),
+                          "UP_Sys_TargetU", 140, "UP_Sys_TargetL", 90, "UP_Dia_TargetU", 90, "UP_Dia_TargetL", 60))
         ' type, day, hour, values; the 2026/11/19 readings lie outside the range the tests ask for
         Dim readings As Object(,) = {{1, 1, 7, 60, 0, 0}, {1, 1, 12, 70, 0, 0}, {1, 2, 7, 100, 0, 0}, {1, 2, 12, 180, 0, 0},
                                      {1, 3, 7, 200, 0, 0}, {1, -11, 7, 300, 0, 0},
@@ -25,15 +29,10 @@ Public Class ReportTests
                                      {60, 1, 21, 355, 0, 0}, {60, 2, 21, 366, 0, 0}, {60, 3, 21, 380, 0, 0}, {60, -11, 21, 400, 0, 0}}
         For i As Integer = 0 To readings.GetLength(0) - 1
             Dim day As Date = #12/1/2026#.AddDays(CInt(readings(i, 1)) - 1)
-            gd.AddResult(Values(UserID, day, day.AddHours(CInt(readings(i, 2))), 1, readings(i, 0),
-                                readings(i, 3), readings(i, 4), readings(i, 5), 0, "", Date.Now))
+            gd.AddResult(Params("MR_UserID", UserID, "MR_Date", day, "MR_Time", day.AddHours(CInt(readings(i, 2))), "MR_Slot", 1, "MR_Type", readings(i, 0),
+                                "MR_Value1", readings(i, 3), "MR_Value2", readings(i, 4), "MR_Value3", readings(i, 5), "MR_BGType", 0, "MR_Note", "", "MR_Now", Date.Now))
         Next
     End Sub
-
-    ''' <summary>The stand-in binds by position, so the values go in as p0, p1, ...</summary>
-    Private Shared Function Values(ByVal ParamArray v As Object()) As Object
-        Return Params(v.SelectMany(Function(x, i) New Object() {"p" & i, x}).ToArray())
-    End Function
 
     Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
         Return CType(parent.Controls.Find(name, True)(0), T)
