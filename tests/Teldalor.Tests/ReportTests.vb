@@ -76,11 +76,17 @@ Public Class ReportTests
         Return report.DataSource.Tables("DataResult").Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(name))).ToArray()
     End Function
 
-    ''' <summary>Checks the count, average, max, min and SD of one statistics set.</summary>
-    Private Shared Sub AssertStats(ByVal report As ReportDocument, ByVal n As String, ByVal avg As String, ByVal max As String, ByVal min As String, ByVal sd As String, ByVal expected As Double())
-        Dim names As String() = {n, avg, max, min, sd}
-        For i As Integer = 0 To 4
-            Assert.Equal(expected(i), Convert.ToDouble(report.GetParameterValue(names(i))), 1)
+    ''' <summary>
+    ''' Checks count, average, max, min and SD (prefix N set, prefix AVG set, ...) of the sets first,
+    ''' first + 1, ... against the rows; set 0 has no number.
+    ''' </summary>
+    Private Shared Sub AssertStats(ByVal report As ReportDocument, ByVal prefix As String, ByVal first As Integer, ByVal rows As Double(,))
+        Dim names As String() = {"N", "AVG", "Max", "Min", "SD"}
+        For r As Integer = 0 To rows.GetLength(0) - 1
+            For i As Integer = 0 To 4
+                Dim name As String = prefix & names(i) & If(first = 0, "", CStr(first + r))
+                Assert.Equal(rows(r, i), Convert.ToDouble(report.GetParameterValue(name)), 1)
+            Next
         Next
     End Sub
 
@@ -105,10 +111,7 @@ Public Class ReportTests
                                Assert.Equal(180.0, Convert.ToDouble(report.GetParameterValue("UTraget")))
                                Assert.Equal(70.0, Convert.ToDouble(report.GetParameterValue("LTraget")))
                                ' the targets themselves count as within
-                               AssertStats(report, "N1", "AVG1", "Max1", "Min1", "SD1", {5, 122, 200, 60, 64.19})
-                               AssertStats(report, "N2", "AVG2", "Max2", "Min2", "SD2", {1, 200, 200, 200, 0})
-                               AssertStats(report, "N3", "AVG3", "Max3", "Min3", "SD3", {3, 116.67, 180, 70, 56.86})
-                               AssertStats(report, "N4", "AVG4", "Max4", "Min4", "SD4", {1, 60, 60, 60, 0})
+                               AssertStats(report, "", 1, {{5, 122, 200, 60, 64.19}, {1, 200, 200, 200, 0}, {3, 116.67, 180, 70, 56.86}, {1, 60, 60, 60, 0}})
                            End Sub)
     End Sub
 
@@ -119,15 +122,9 @@ Public Class ReportTests
                                Assert.Equal({"85", "120", "150"}, Column(report, "MR_Value1"))
                                Assert.Equal({"55", "80", "95"}, Column(report, "MR_Value2"))
                                Assert.Equal({"61", "70", "80"}, Column(report, "MR_Value3"))
-                               AssertStats(report, "S_N1", "S_AVG1", "S_Max1", "S_Min1", "S_SD1", {3, 118.33, 150, 85, 32.53})
-                               AssertStats(report, "S_N2", "S_AVG2", "S_Max2", "S_Min2", "S_SD2", {1, 150, 150, 150, 0})
-                               AssertStats(report, "S_N3", "S_AVG3", "S_Max3", "S_Min3", "S_SD3", {1, 120, 120, 120, 0})
-                               AssertStats(report, "S_N4", "S_AVG4", "S_Max4", "S_Min4", "S_SD4", {1, 85, 85, 85, 0})
-                               AssertStats(report, "D_N1", "D_AVG1", "D_Max1", "D_Min1", "D_SD1", {3, 76.67, 95, 55, 20.21})
-                               AssertStats(report, "D_N2", "D_AVG2", "D_Max2", "D_Min2", "D_SD2", {1, 95, 95, 95, 0})
-                               AssertStats(report, "D_N3", "D_AVG3", "D_Max3", "D_Min3", "D_SD3", {1, 80, 80, 80, 0})
-                               AssertStats(report, "D_N4", "D_AVG4", "D_Max4", "D_Min4", "D_SD4", {1, 55, 55, 55, 0})
-                               AssertStats(report, "H_N", "H_AVG", "H_Max", "H_Min", "H_SD", {3, 70.33, 80, 61, 9.5})
+                               AssertStats(report, "S_", 1, {{3, 118.33, 150, 85, 32.53}, {1, 150, 150, 150, 0}, {1, 120, 120, 120, 0}, {1, 85, 85, 85, 0}})
+                               AssertStats(report, "D_", 1, {{3, 76.67, 95, 55, 20.21}, {1, 95, 95, 95, 0}, {1, 80, 80, 80, 0}, {1, 55, 55, 55, 0}})
+                               AssertStats(report, "H_", 0, {{3, 70.33, 80, 61, 9.5}})
                            End Sub)
     End Sub
 
@@ -137,10 +134,7 @@ Public Class ReportTests
                                Dim report As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
                                Assert.Equal({"38", "36.6", "35.5"}, Column(report, "MR_Value1"))
                                Assert.Equal("37.5", report.GetParameterValue("UTraget"))
-                               AssertStats(report, "N1", "AVG1", "Max1", "Min1", "SD1", {3, 36.7, 38, 35.5, 1.253})
-                               AssertStats(report, "N2", "AVG2", "Max2", "Min2", "SD2", {1, 38, 38, 38, 0})
-                               AssertStats(report, "N3", "AVG3", "Max3", "Min3", "SD3", {1, 36.6, 36.6, 36.6, 0})
-                               AssertStats(report, "N4", "AVG4", "Max4", "Min4", "SD4", {1, 35.5, 35.5, 35.5, 0})
+                               AssertStats(report, "", 1, {{3, 36.7, 38, 35.5, 1.253}, {1, 38, 38, 38, 0}, {1, 36.6, 36.6, 36.6, 0}, {1, 35.5, 35.5, 35.5, 0}})
                            End Sub)
     End Sub
 
@@ -150,13 +144,11 @@ Public Class ReportTests
                                For Each report As ReportDocument In {MakeReport(New BGPrintReport(UserID), "BgDataCondition1", #1/1/2027#, #1/31/2027#),
                                                                      MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1", #1/1/2027#, #1/31/2027#)}
                                    Assert.Empty(Column(report, "MR_Value1"))
-                                   For Each s As String In {"1", "2", "3", "4"}
-                                       AssertStats(report, "N" & s, "AVG" & s, "Max" & s, "Min" & s, "SD" & s, {0, 0, 0, 0, 0})
-                                   Next
+                                   AssertStats(report, "", 1, New Double(3, 4) {})
                                Next
                                Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1", #1/1/2027#, #1/31/2027#)
-                               AssertStats(bp, "S_N1", "S_AVG1", "S_Max1", "S_Min1", "S_SD1", {0, 0, 0, 0, 0})
-                               AssertStats(bp, "H_N", "H_AVG", "H_Max", "H_Min", "H_SD", {0, 0, 0, 0, 0})
+                               AssertStats(bp, "S_", 1, New Double(3, 4) {})
+                               AssertStats(bp, "H_", 0, New Double(0, 4) {})
                            End Sub)
     End Sub
 
@@ -168,16 +160,16 @@ Public Class ReportTests
                                Assert.Equal({"11.1", "10", "5.6", "3.9", "3.3"}, Column(bg, "MR_Value1"))
                                Assert.Equal(10.0, Convert.ToDouble(bg.GetParameterValue("UTraget")), 1)
                                Assert.Equal(3.9, Convert.ToDouble(bg.GetParameterValue("LTraget")), 1)
-                               AssertStats(bg, "N3", "AVG3", "Max3", "Min3", "SD3", {3, 6.5, 10, 3.9, 3.2})
+                               AssertStats(bg, "", 3, {{3, 6.5, 10, 3.9, 3.2}})
 
                                Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1")
                                Assert.Equal({"11.3", "16", "20"}, Column(bp, "MR_Value1"))
-                               AssertStats(bp, "S_N2", "S_AVG2", "S_Max2", "S_Min2", "S_SD2", {1, 20, 20, 20, 0})
+                               AssertStats(bp, "S_", 2, {{1, 20, 20, 20, 0}})
 
                                Dim thermo As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
                                Assert.Equal({"100.4", "97.9", "95.9"}, Column(thermo, "MR_Value1"))
                                Assert.Equal(99.5, Convert.ToDouble(thermo.GetParameterValue("UTraget")), 1)
-                               AssertStats(thermo, "N1", "AVG1", "Max1", "Min1", "SD1", {3, 98.1, 100.4, 95.9, 2.3})
+                               AssertStats(thermo, "", 1, {{3, 98.1, 100.4, 95.9, 2.3}})
                            End Sub)
     End Sub
 End Class
