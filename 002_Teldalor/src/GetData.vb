@@ -17,11 +17,11 @@ Public Class GetData
     Private DataDb As String = "TeldalorData\Result.teldalor"
 
     ''' <summary>
-    ''' The numeric values 0 to 3 are part of the public signature. MSlot is handled only by the
-    ''' glucose chart methods.
+    ''' The numeric values 1 to 4 are the LanguageItem codes of "chartgroup" (and "BPChartGroup"),
+    ''' which the chart panels compare them with. MSlot is handled only by the glucose chart methods.
     ''' </summary>
     Public Enum ChartGroup
-        MDate = 0
+        MDate = 1
         MTime
         MWeek
         MSlot
