@@ -199,7 +199,7 @@ Public Class BGChartScatter
                             Dim another_i As Integer
                             For another_i = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
                                 XLabel = ""
-                                XValue = DateAdd(DateInterval.Day, another_i, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis"))).ToString
+                                XValue = DateAdd(DateInterval.Day, another_i, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis"))).ToString("d")
                                 BG_ScatterAVGChart1.AddPoint(XValue, XLabel, 0)
                             Next
                         End If
@@ -239,7 +239,7 @@ Public Class BGChartScatter
                             Dim another_i As Integer
                             For another_i = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
                                 XLabel = ""
-                                XValue = DateAdd(DateInterval.Day, another_i, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")))
+                                XValue = DateAdd(DateInterval.Day, another_i, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis"))).ToString("d")
                                 BG_ScatterAVGChart1.AddPoint(XValue, XLabel, 0)
                             Next
                         End If

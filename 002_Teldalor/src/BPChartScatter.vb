@@ -139,7 +139,7 @@ Public Class BPChartScatter
                         If DateDiff(DateInterval.Day, CDate(aScatterData1.Rows(i - 1).Item("XAis")), CDate(aScatterData1.Rows(i).Item("XAis"))) > 1 Then
                             For j As Integer = 1 To (DateDiff(DateInterval.Day, CDate(aScatterData1.Rows(i - 1).Item("XAis")), CDate(aScatterData1.Rows(i).Item("XAis"))) - 1)
                                 PrevDate = ""
-                                BP_ScatterAVGChart1.AddPoint(DateAdd(DateInterval.Day, j, CDate(aScatterData1.Rows(i - 1).Item("XAis"))).ToString, PrevDate, 0, 0)
+                                BP_ScatterAVGChart1.AddPoint(DateAdd(DateInterval.Day, j, CDate(aScatterData1.Rows(i - 1).Item("XAis"))).ToString("d"), PrevDate, 0, 0)
                             Next
                         End If
                     End If
