@@ -21,10 +21,12 @@ Public Class ListTests
     End Sub
 
     ''' <summary>
-    ''' Clicks a picture button while a timer answers what opens: the message boxes (their texts
-    ''' are kept in Said) and the export dialog (given ExportFile).
+    ''' Clicks a shown button while a timer answers what opens: the message boxes (their texts
+    ''' are kept in Said), the export dialog (given ExportFile) and other dialogs (closed, their
+    ''' class names kept in Said).
     ''' </summary>
     Private Sub Click(ByVal button As Control)
+        Assert.True(button.Visible, button.Name & " is hidden")
         Dim answer As New Timer With {.Interval = 50}
         AddHandler answer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -33,6 +35,9 @@ Public Class ListTests
                                             f.DialogResult = DialogResult.OK
                                         ElseIf f.GetType().Name = "MessageBoxForm" Then
                                             Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                            f.Close()
+                                        ElseIf f.Modal Then
+                                            Said.Add(f.GetType().Name)
                                             f.Close()
                                         End If
                                     Next
@@ -55,11 +60,21 @@ Public Class ListTests
     End Function
 
     ''' <summary>
-    ''' A reading stored as the meter download stores it (the pressure and temperature lists add none).
+    ''' Fills an edit form's date, time and value boxes (in name order) and saves it; returns the
+    ''' form, which stays open when refused.
     ''' </summary>
-    Private Shared Sub AddReading(ByVal at As Date, ByVal type As Integer, ByVal v1 As Single, ByVal v2 As Single, ByVal v3 As Integer)
-        Assert.Equal(1, New GetData(Uid).AddResult(Params("MR_UserID", Uid, "MR_Date", at.Date, "MR_Time", at, "MR_Slot", 0, "MR_Type", type, "MR_Value1", v1, "MR_Value2", v2, "MR_Value3", v3, "MR_BGType", 0, "MR_Note", "", "MR_Now", Date.Now)))
-    End Sub
+    Private Function SaveNew(Of T As Form)(ByVal form As T, ByVal at As Date, ByVal ParamArray values() As String) As T
+        If Not form.Visible Then form.Show()
+        Dim all As Control() = form.Controls.Cast(Of Control).ToArray()
+        CType(all.Single(Function(c) c.Name.EndsWith("EditDate")), DateTimePicker).Value = at.Date
+        CType(all.Single(Function(c) c.Name.EndsWith("EditTime")), DateTimePicker).Value = at
+        Dim boxes As Control() = all.Where(Function(c) c.Name.Contains("Value")).OrderBy(Function(c) c.Name).ToArray()
+        For i As Integer = 0 To values.Length - 1
+            boxes(i).Text = values(i)
+        Next
+        Click(form.Controls("PB_Save"))
+        Return form
+    End Function
 
     Private Function Exported() As String()
         Return File.ReadAllLines(ExportFile, Text.Encoding.Unicode).Skip(1).ToArray()
@@ -70,13 +85,9 @@ Public Class ListTests
     ''' </summary>
     Private Function SaveGlucose(ByVal form As BGResultEditForm, ByVal at As Date, ByVal value As String, ByVal slot As Integer, ByVal note As String) As BGResultEditForm
         If Not form.Visible Then form.Show()
-        form.DTP_BGEditDate.Value = at.Date
-        form.DTP_BGEditTime.Value = at
-        form.TB_BGEditValue.Text = value
         form.SlotComboBox1.ComboBox1.SelectedValue = slot
         form.TB_Note.Text = note
-        Click(form.PB_Save)
-        Return form
+        Return SaveNew(form, at, value)
     End Function
 
     <Fact>
@@ -142,10 +153,13 @@ Public Class ListTests
     End Sub
 
     <Fact>
-    Public Sub PressureList_UnitHourFilterEditExport()
-        AddReading(Today.AddDays(-1).AddHours(8), 2, 120, 80, 70)
-        AddReading(Today.AddDays(-1).AddHours(20), 2, 150, 90, 75)
-        AddReading(Today.AddMonths(-2), 2, 135, 85, 72)
+    Public Sub PressureList_AddUnitHourFilterEditDeleteExport()
+        Dim refused As BPResultEditForm = SaveNew(New BPResultEditForm(Uid), Today.AddDays(-1).AddHours(8), "120", "x", "70")
+        Assert.Equal(MainForm.rm.GetString("MSG_Numeric"), Said.Last())
+        SaveNew(refused, Today.AddDays(-1).AddHours(8), "120", "80", "70")
+        Assert.True(refused.IsDisposed)
+        SaveNew(New BPResultEditForm(Uid), Today.AddDays(-1).AddHours(20), "150", "90", "75")
+        SaveNew(New BPResultEditForm(Uid), Today.AddMonths(-2), "135", "85", "72")
         Settings.SBPUnit = 2
         Dim list As BPDataList = Shown(New BPDataList(Uid))
         Dim rows As DataGridView = list.BPDataGridView1
@@ -167,18 +181,28 @@ Public Class ListTests
 
         Click(list.PB_Export)
         Assert.Equal({"=""20""", "=""12""", "=""75""", "=""late"""}, Exported().Single().Split(ControlChars.Tab).Skip(3).Take(4))
+
+        rows.Rows(0).Selected = True
+        Click(list.Button4)
+        Assert.Equal("OK!", Said.Last())
+        Assert.Equal(0, rows.RowCount)
     End Sub
 
     <Fact>
-    Public Sub TemperatureList_UnitHourRangeEditExport()
-        AddReading(Today.AddDays(-1).AddHours(7), 60, 365, 0, 0)
-        AddReading(Today.AddDays(-1).AddHours(22), 61, 380, 0, 0)
-        AddReading(Today.AddYears(-2).AddHours(8), 60, 370, 0, 0)
+    Public Sub TemperatureList_AddUnitHourRangeEditDeleteExport()
+        Dim refused As ThermoResultEditForm1 = SaveNew(New ThermoResultEditForm1(Uid), Today.AddDays(-1).AddHours(7), "")
+        Assert.Equal(MainForm.rm.GetString("Msg_NotEmpty"), Said.Last())
+        SaveNew(refused, Today.AddDays(-1).AddHours(7), "36")
+        Assert.True(refused.IsDisposed)
+        SaveNew(New ThermoResultEditForm1(Uid), Today.AddDays(-1).AddHours(22), "38")
+        SaveNew(New ThermoResultEditForm1(Uid), Today.AddYears(-2).AddHours(8), "37")
         Settings.SThermoUnit = 2
         Dim list As ThermoDataList = Shown(New ThermoDataList(Uid))
         Dim rows As DataGridView = list.BPDataGridView1
-        ' Stored in tenths of a degree Celsius, shown in Fahrenheit.
-        Assert.Equal({100.4F, 97.7F}, Values(rows, "MR_Value1"))
+        ' Typed in Celsius, stored in tenths of a degree, shown in Fahrenheit.
+        Assert.Equal({100.4F, 96.8F}, Values(rows, "MR_Value1"))
+        Click(list.Button2)
+        Assert.Equal("ThermoResultEditForm1", Said.Last())
 
         ' 06:00 to 09:59 over all dates ("All" is DataRange 5).
         Dim condition As BPDataCondition = list.BpDataCondition1
@@ -187,7 +211,7 @@ Public Class ListTests
         condition.DateTimePicker1.Value = Today.AddHours(6)
         condition.DateTimePicker2.Value = Today.AddHours(9)
         Click(list.PB_OK)
-        Assert.Equal({97.7F, 98.6F}, Values(rows, "MR_Value1"))
+        Assert.Equal({96.8F, 98.6F}, Values(rows, "MR_Value1"))
 
         Dim edit As New ThermoResultEditForm1(rows.Rows(1))
         edit.Show()
@@ -198,6 +222,11 @@ Public Class ListTests
 
         ExportFile = Path.ChangeExtension(ExportFile, ".txt")
         Click(list.PB_Export)
-        Assert.Equal({"List Test," & Today.AddDays(-1).ToString("yyyy/MM/dd") & ",07:00,97.7,", "List Test," & Today.AddYears(-2).ToString("yyyy/MM/dd") & ",08:00,98.6,fever?"}, Exported())
+        Assert.Equal({"List Test," & Today.AddDays(-1).ToString("yyyy/MM/dd") & ",07:00,96.8,", "List Test," & Today.AddYears(-2).ToString("yyyy/MM/dd") & ",08:00,98.6,fever?"}, Exported())
+
+        rows.Rows(0).Selected = True
+        Click(list.Button4)
+        Assert.Equal("OK!", Said.Last())
+        Assert.Equal({98.6F}, Values(rows, "MR_Value1"))
     End Sub
 End Class
