@@ -28,14 +28,16 @@ Public Class AddNewUser
         B_Next.Text = MainForm.rm.GetString("Button_Next")
         B_Cancel.Text = MainForm.rm.GetString("Button_Cancel")
         B_Cancel.Visible = (WType = FType.AddNew)
-        Profile = New UserProfile("", UserProfile.UserProfileType.AddNew)
+        ' The profile's ID box is hidden, so the new user's ID is made here.
+        UserID = Guid.NewGuid().ToString("N")
+        Profile = New UserProfile(UserID, UserProfile.UserProfileType.AddNew)
+        Profile.TB_UserID.Text = UserID
         P_Step.Controls.Add(Profile)
     End Sub
 
     Private Sub B_Next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_Next.Click
         Dim G As New GetData
         If SystemSet Is Nothing Then
-            UserID = Profile.TB_UserID.Text.Trim
             If Not G.ifUserIDExist(UserID) Then
                 MsgBox(MainForm.rm.GetString("AddNewUser_SaveFirst"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Exit Sub

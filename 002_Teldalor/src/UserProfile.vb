@@ -494,7 +494,6 @@ Public Class UserProfile
             r = Convert.ToInt16(OBJ.EditUser(getParameters()))
         ElseIf WType = UserProfileType.AddNew Then
             r = Convert.ToInt16(OBJ.AddUser(getParameters()))
-            UserID = TB_UserID.Text.Trim
         End If
         If r > 0 Then
             MsgBox(MainForm.rm.GetString("SoftwareSet_SaveOK"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))

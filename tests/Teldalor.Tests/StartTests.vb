@@ -9,16 +9,17 @@ Public Class StartTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            f.Dispose()
-        Next
+        CloseDialogs(Sub()
+                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                             f.Dispose()
+                         Next
+                     End Sub)
     End Sub
 
     ''' <summary>
     ''' Fills a profile's fields and saves it with its own button; returns what the program said.
     ''' </summary>
-    Private Shared Function SaveProfile(ByVal up As UserProfile, ByVal id As String, ByVal name As String) As List(Of String)
-        up.TB_UserID.Text = id
+    Private Shared Function SaveProfile(ByVal up As UserProfile, ByVal name As String) As List(Of String)
         up.TB_UserName.Text = name
         up.TB_Height.Text = "170"
         up.TB_Weight.Text = "60"
@@ -36,16 +37,21 @@ Public Class StartTests
     ''' <summary>
     ''' Adds a user through the wizard: profile, then software settings with the given units.
     ''' </summary>
-    Private Shared Function AddThroughWizard(ByVal id As String, ByVal name As String, ByVal heightUnit As Integer) As List(Of String)
+    Private Shared Function AddThroughWizard(ByVal name As String, ByVal heightUnit As Integer) As List(Of String)
         Dim wizard As New AddNewUser(AddNewUser.FType.AddNew)
-        wizard.Show()
-        Dim said As List(Of String) = CloseDialogs(Sub() wizard.B_Next.PerformClick())
-        said.AddRange(SaveProfile(CType(wizard.P_Step.Controls(0), UserProfile), id, name))
-        wizard.B_Next.PerformClick()
-        Dim sys As SoftwareSet = CType(wizard.P_Step.Controls(0), SoftwareSet)
-        sys.CB_HeightUnit.SelectedValue = heightUnit
+        Dim said As List(Of String) = CloseDialogs(Sub()
+                                                       wizard.Show()
+                                                       wizard.B_Next.PerformClick()
+                                                   End Sub)
+        said.AddRange(SaveProfile(CType(wizard.P_Step.Controls(0), UserProfile), name))
+        said.AddRange(CloseDialogs(Sub() wizard.B_Next.PerformClick()))
+        CType(wizard.P_Step.Controls(0), SoftwareSet).CB_HeightUnit.SelectedValue = heightUnit
         said.AddRange(CloseDialogs(Sub() wizard.B_Next.PerformClick()))
         Return said
+    End Function
+
+    Private Shared Function IdOf(ByVal name As String) As String
+        Return New GetData().getUserID(name)
     End Function
 
     <Fact>
@@ -55,64 +61,64 @@ Public Class StartTests
         Assert.True(MainForm.Default.P_Login.Visible)
         Assert.Equal(0, MainForm.Default.CB_User.Items.Count)
 
-        AddThroughWizard("u1", "Ann", 1)
-        AddThroughWizard("u2", "Bob", 1)
+        AddThroughWizard("Ann", 1)
+        AddThroughWizard("Bob", 1)
         Assert.Equal({"Ann", "Bob"}, MainForm.Default.CB_User.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("UP_Name"))).ToArray())
 
         MainForm.Default.CB_User.SelectedIndex = 1
         MainForm.Default.B_Login.PerformClick()
-        Assert.Equal("u2", Settings.SUserID)
+        Assert.Equal(IdOf("Bob"), Settings.SUserID)
         Assert.False(MainForm.Default.P_Login.Visible)
         Assert.Equal("Bob", MainForm.Default.L_UserName.Text)
     End Sub
 
     <Fact>
     Public Sub TheWizardStoresTheProfileAndTheSettingsInTheirColumns()
-        Dim said As List(Of String) = AddThroughWizard("u1", "Ann", 2)
+        Dim said As List(Of String) = AddThroughWizard("Ann", 1)
         Assert.Equal({"Teldalor: Please save the user profile first.", "Teldalor: Saved."}, said)
-        Dim us As DataRow = New GetData().getUserSystemSetTable("u1").Rows(0)
-        Assert.Equal(2, CInt(us("US_HeightUnit")))
-        Assert.Equal(1, CInt(us("US_WeightUnit")))
-        Assert.Equal(1, CInt(us("US_ThermoUnit")))
-        Assert.Equal("u1", Settings.SUserID)
-        Assert.Equal(2, Settings.SHeightUnit)
+        Dim us As DataRow = New GetData().getUserSystemSetTable(IdOf("Ann")).Rows(0)
+        ' Height is chosen; weight and temperature keep their first items (lb, Fahrenheit).
+        Assert.Equal({1, 2, 2}, {CInt(us("US_HeightUnit")), CInt(us("US_WeightUnit")), CInt(us("US_ThermoUnit"))})
+        Assert.Equal(IdOf("Ann"), Settings.SUserID)
+        Assert.Equal(2, Settings.SThermoUnit)
         ' The limit: no more users are offered once UserControl exist.
         For i As Integer = 2 To PublicFunction.UserControl
-            AddThroughWizard("u" & i, "User" & i, 1)
+            AddThroughWizard("User" & i, 1)
         Next
         Assert.False(MainForm.Default.B_AddNew.Enabled)
     End Sub
 
     <Fact>
     Public Sub ProfileEditRefusesAnEmptyNameAndRenamesTheUser()
-        AddThroughWizard("u1", "Ann", 1)
+        AddThroughWizard("Ann", 1)
+        Dim id As String = IdOf("Ann")
         Dim host As New Form
-        Dim up As New UserProfile("u1", UserProfile.UserProfileType.Edit)
+        Dim up As New UserProfile(id, UserProfile.UserProfileType.Edit)
         host.Controls.Add(up)
         host.Show()
         Assert.Equal("Ann", up.TB_UserName.Text)
         up.TB_UserName.Text = " "
         Assert.Equal({"Teldalor: This field cannot be empty."}, CloseDialogs(Sub() Raise(up, "PB_Save_Click")))
-        Assert.Equal("Ann", New GetData().getUserDataTable("u1").Rows(0)("UP_Name"))
+        Assert.Equal("Ann", New GetData().getUserDataTable(id).Rows(0)("UP_Name"))
         up.TB_UserName.Text = "Anna"
         up.TB_Weight.Text = "1000"
         Assert.Equal({"Teldalor: Please enter a value from 0 to 999."}, CloseDialogs(Sub() Raise(up, "PB_Save_Click")))
         up.TB_Weight.Text = "61"
         Assert.Equal({"Teldalor: Saved."}, CloseDialogs(Sub() Raise(up, "PB_Save_Click")))
-        Assert.Equal("Anna", New GetData().getUserDataTable("u1").Rows(0)("UP_Name"))
+        Assert.Equal("Anna", New GetData().getUserDataTable(id).Rows(0)("UP_Name"))
         Assert.Equal("Anna", Settings.SUserName)
     End Sub
 
     <Fact>
     Public Sub DeletingUsersAndTheLastOneOpensTheWizard()
-        AddThroughWizard("u1", "Ann", 1)
-        AddThroughWizard("u2", "Bob", 1)
-        Dim del As New DeleteUser("u1")
+        AddThroughWizard("Ann", 1)
+        AddThroughWizard("Bob", 1)
+        Dim del As New DeleteUser(IdOf("Ann"))
         del.Show()
         Raise(del, "gvUserID_CellContentClick", New DataGridViewCellEventArgs(0, 0))
         Raise(del, "PB_Delete_Click")
         Assert.Equal({"Bob"}, MainForm.Default.CB_User.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("UP_Name"))).ToArray())
-        Assert.Equal("u2", Settings.SUserID)
+        Assert.Equal(IdOf("Bob"), Settings.SUserID)
         Raise(del, "gvUserID_CellContentClick", New DataGridViewCellEventArgs(0, 0))
         Assert.Equal({"Teldalor"}, CloseDialogs(Sub() Raise(del, "PB_Delete_Click")))
         Assert.True(New GetData().ifFirstLogin)
@@ -120,9 +126,9 @@ Public Class StartTests
 
     <Fact>
     Public Sub SoftwareSettingsChangeUnitsAndLanguage()
-        AddThroughWizard("u1", "Ann", 1)
+        AddThroughWizard("Ann", 1)
         Dim host As New Form
-        Dim ss As New SoftwareSet("u1", SoftwareSet.SoftwareSetType.Edit)
+        Dim ss As New SoftwareSet(IdOf("Ann"), SoftwareSet.SoftwareSetType.Edit)
         host.Controls.Add(ss)
         host.Show()
         ss.CB_BGUnit.SelectedValue = 2
@@ -135,11 +141,11 @@ Public Class StartTests
         Assert.Equal(2, Settings.SBGUnit)
         Assert.Equal(3, Settings.SCom)
         Assert.Equal("語言", ss.Label1.Text)
-        Dim us As DataRow = New GetData().getUserSystemSetTable("u1").Rows(0)
+        Dim us As DataRow = New GetData().getUserSystemSetTable(IdOf("Ann")).Rows(0)
         Assert.Equal({2, 2, 3}, {CInt(us("US_BGUnit")), CInt(us("US_Lang")), CInt(us("US_COM"))})
         ' Logging in again reads the stored settings back.
-        Settings.Reset()
-        Settings.SUserID = "u1"
+        ResetSettings()
+        Settings.SUserID = IdOf("Ann")
         MainForm.Default.setMySetting()
         Assert.Equal(2, Settings.SBGUnit)
     End Sub

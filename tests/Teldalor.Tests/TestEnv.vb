@@ -15,6 +15,15 @@ Public Module TestEnv
     End Property
 
     ''' <summary>
+    ''' Puts every setting back to its default (Reset does not, under Mono).
+    ''' </summary>
+    Public Sub ResetSettings()
+        For Each p As Configuration.SettingsProperty In Settings.Properties
+            Settings(p.Name) = Convert.ChangeType(p.DefaultValue, p.PropertyType, Globalization.CultureInfo.InvariantCulture)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Makes a fresh copy of the shipped database (no user) the current directory's TeldalorData,
     ''' as the program expects.
     ''' </summary>
@@ -23,7 +32,7 @@ Public Module TestEnv
         Directory.CreateDirectory(Path.Combine(dir, "TeldalorData"))
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TeldalorData", "Result.teldalor"), Path.Combine(dir, "TeldalorData", "Result.teldalor"))
         Environment.CurrentDirectory = dir
-        Settings.Reset()
+        ResetSettings()
         MainForm.rm = New Resources.ResourceManager("Teldalor.Lang_en", GetType(MainForm).Assembly)
     End Sub
 
@@ -49,15 +58,18 @@ Public Module TestEnv
     ''' </summary>
     Public Function CloseDialogs(ByVal action As Action) As List(Of String)
         Dim said As New List(Of String)
+        Dim closing As New HashSet(Of Form)
         Dim closer As New Timer With {.Interval = 100}
+        ' Each window is closed from the message loop, not inside Tick, so a message box that its
+        ' closing opens is closed in turn.
         AddHandler closer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                        If Not f.Modal Then Continue For
+                                        If Not f.Modal OrElse Not closing.Add(f) Then Continue For
                                         Dim text As String = f.Text
                                         Dim msg As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                         If msg IsNot Nothing Then text &= ": " & CStr(msg.GetValue(f))
                                         said.Add(text)
-                                        f.Close()
+                                        f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                                     Next
                                 End Sub
         closer.Start()
