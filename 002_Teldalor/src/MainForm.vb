@@ -201,8 +201,9 @@ Public Class MainForm
         setMySetting()
         setLocalResource(getGroupContext("en", "Language", My.Settings.SLang))
         REflashUserName()
-        AdjustObj()
         OpenPanel(FormPanel.DownLoadData)
+        ' Laid out once the menu shows; a hidden menu loses the item positions.
+        AdjustObj()
     End Sub
 
     Private Sub B_Logout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_Logout.Click

@@ -24,7 +24,6 @@ Public Class ChartTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         host.Dispose()
-        Settings.Reset()
     End Sub
 
     ' 1 Mar 2026 is a Sunday.
