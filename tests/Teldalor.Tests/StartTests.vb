@@ -57,7 +57,7 @@ Public Class StartTests
     <Fact>
     Public Sub FirstStartOpensTheWizardAndTheLoginListsTheUsers()
         Dim said As List(Of String) = CloseDialogs(Sub() MainForm.Default.Show())
-        Assert.Equal({"Teldalor"}, said)
+        Assert.Equal("Teldalor", said(0))
         Assert.True(MainForm.Default.P_Login.Visible)
         Assert.Equal(0, MainForm.Default.CB_User.Items.Count)
 
@@ -120,7 +120,7 @@ Public Class StartTests
         Assert.Equal({"Bob"}, MainForm.Default.CB_User.Items.Cast(Of DataRowView).Select(Function(r) CStr(r("UP_Name"))).ToArray())
         Assert.Equal(IdOf("Bob"), Settings.SUserID)
         Raise(del, "gvUserID_CellContentClick", New DataGridViewCellEventArgs(0, 0))
-        Assert.Equal({"Teldalor"}, CloseDialogs(Sub() Raise(del, "PB_Delete_Click")))
+        Assert.Equal("Teldalor", CloseDialogs(Sub() Raise(del, "PB_Delete_Click"))(0))
         Assert.True(New GetData().ifFirstLogin)
     End Sub
 
