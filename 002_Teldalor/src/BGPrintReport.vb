@@ -210,7 +210,7 @@ Public Class BGPrintReport
                         If x3 > 0 AndAlso DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) > 1 Then
                             For u1 As Integer = 1 To DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) - 1
                                 Dim bgname As String = ""
-                                graph.AddPoint(DateAdd(DateInterval.Day, u1, CType(dt1.Rows(x3 - 1).Item("XAis"), Date)).ToString, bgname, CSng(0))
+                                graph.AddPoint(DateAdd(DateInterval.Day, u1, CType(dt1.Rows(x3 - 1).Item("XAis"), Date)).ToString("d"), bgname, CSng(0))
                             Next
                         End If
                         Dim bgname1 As String = Format(dt1.Rows(x3).Item("MR_Date"), "d") & " " & Format(dt1.Rows(x3).Item("MR_Time"), "t")
@@ -242,7 +242,7 @@ Public Class BGPrintReport
                         If x3 > 0 AndAlso DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) > 1 Then
                             For u1 As Integer = 1 To DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) - 1
                                 bg = ""
-                                graph.AddPoint(CStr(DateAdd(DateInterval.Day, u1, CType(dt1.Rows(x3 - 1).Item("XAis"), Date))), bg, CSng(0))
+                                graph.AddPoint(DateAdd(DateInterval.Day, u1, CType(dt1.Rows(x3 - 1).Item("XAis"), Date)).ToString("d"), bg, CSng(0))
                             Next
                         End If
                         bg = Format(dt1.Rows(x3).Item("MR_Date"), "d") & " " & Format(dt1.Rows(x3).Item("MR_Time"), "t")

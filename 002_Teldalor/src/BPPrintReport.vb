@@ -195,10 +195,8 @@ Public Class BPPrintReport
                             If DateDiff(DateInterval.Day, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis")), Convert.ToDateTime(dt.Rows(i).Item("XAis"))) > 1 Then
                                 For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis")), Convert.ToDateTime(dt.Rows(i).Item("XAis"))) - 1
                                     Dim jxax1 As String = ""
-                                    ' The placeholder label here comes from DateAdd(...).ToString,
-                                    ' while real points at 305 use Format(..., "d"). The two label
-                                    ' strings are therefore formatted differently.
-                                    Dim jxax2 As String = DateAdd(DateInterval.Day, j, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis"))).ToString
+                                    ' The placeholder label takes the short date form of the real points.
+                                    Dim jxax2 As String = DateAdd(DateInterval.Day, j, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis"))).ToString("d")
                                     chart.AddPoint(jxax2, jxax1, 0, 0)
                                 Next
                             End If
