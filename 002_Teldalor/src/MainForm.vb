@@ -195,7 +195,6 @@ Public Class MainForm
     End Sub
 
     Private Sub B_Login_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_Login.Click
-        My.Settings.SUserName = CB_User.Text
         My.Settings.SUserID = New GetData().getUserID(CB_User.Text)
         My.Settings.Save()
         setMySetting()

@@ -7,17 +7,12 @@ Imports System.Reflection
 <Collection("Database")>
 Public Class ListTests
     Private Const Uid As String = "listtest"
-    Private Shared ReadOnly Settings As Teldalor.My.MySettings = Teldalor.My.MySettings.Default
     Private ReadOnly Said As New List(Of String)
     Private ExportFile As String = Path.Combine(Path.GetTempPath(), "listtest.csv")
 
     Public Sub New()
         FreshDatabase()
         Call New DBAccess_OleDB("TeldalorData\Result.teldalor").ExecuteCmd("insert into UserProfile (UP_UserID, UP_Name) values ('listtest', 'List Test')")
-        Settings.SLang = 1
-        Settings.SBGUnit = 1
-        Settings.SBPUnit = 1
-        Settings.SThermoUnit = 1
     End Sub
 
     ''' <summary>
