@@ -173,7 +173,7 @@ Friend Class AboutBox1
         sRemoteString = meta.GetLiveUpdateRemotePath
         Dim myautoupdate = New Teldalor_AutoUpdate
         ' The name passed is the product name plus "_Update", e.g. "Meter" gives "Meter_Update".
-        ' Result 2 exits the application; any value not listed shows nothing.
+        ' Result 2 exits the application, on the UI thread; any value not listed shows nothing.
         Select Case myautoupdate.AutoUpdate(sRemoteString, Application.ProductName + "_Update")
             Case -3
                 MessageBox.Show(" 線上更新失敗，請與客服連絡 !!")
@@ -186,7 +186,7 @@ Friend Class AboutBox1
             Case 1
                 MessageBox.Show("已是最新版本，不需更新 !!")
             Case 2
-                Application.Exit()
+                Me.Invoke(New MethodInvoker(AddressOf Application.Exit))
             Case Else
         End Select
     End Sub

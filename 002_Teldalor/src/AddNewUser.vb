@@ -60,4 +60,16 @@ Public Class AddNewUser
             MsgBox(MainForm.rm.GetString("SoftwareSet_SaveFail"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         End If
     End Sub
+
+    ''' <summary>
+    ''' A wizard left before its OK (Cancel, or the window closed) removes the profile it saved, so
+    ''' no user is left without software settings.
+    ''' </summary>
+    Private Sub AddNewUser_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If Me.DialogResult <> DialogResult.OK Then
+            Dim OdC As New OleDb.OleDbCommand()
+            OdC.Parameters.AddWithValue("UP_UserID", UserID)
+            Call New DBAccess_OleDB("TeldalorData\Result.teldalor").ExecuteCmd("Delete from UserProfile where UP_UserID = ?", OdC.Parameters)
+        End If
+    End Sub
 End Class

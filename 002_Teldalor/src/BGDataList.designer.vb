@@ -124,7 +124,7 @@ Partial Class BGDataList
         Me.PB_Del.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
         Me.PB_Del.TabIndex = 9
         Me.PB_Del.TabStop = False
-        Me.PB_Del.Visible = True
+        Me.PB_Del.Visible = False
         '
         'PB_Edit
         '
@@ -136,7 +136,7 @@ Partial Class BGDataList
         Me.PB_Edit.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
         Me.PB_Edit.TabIndex = 8
         Me.PB_Edit.TabStop = False
-        Me.PB_Edit.Visible = True
+        Me.PB_Edit.Visible = False
         '
         'pictureBox1
         '
@@ -148,7 +148,7 @@ Partial Class BGDataList
         Me.pictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
         Me.pictureBox1.TabIndex = 7
         Me.pictureBox1.TabStop = False
-        Me.pictureBox1.Visible = True
+        Me.pictureBox1.Visible = False
         '
         'l_ExportStatus
         '

@@ -80,7 +80,7 @@ Partial Class BPDataList
         Me.Button2.TabIndex = 3
         Me.Button2.Text = "Button2"
         Me.Button2.UseVisualStyleBackColor = True
-        Me.Button2.Visible = True
+        Me.Button2.Visible = False
         '
         'Button3
         '
@@ -91,7 +91,7 @@ Partial Class BPDataList
         Me.Button3.TabIndex = 4
         Me.Button3.Text = "Button3"
         Me.Button3.UseVisualStyleBackColor = True
-        Me.Button3.Visible = True
+        Me.Button3.Visible = False
         '
         'Button4
         '
@@ -102,7 +102,7 @@ Partial Class BPDataList
         Me.Button4.TabIndex = 5
         Me.Button4.Text = "Button4"
         Me.Button4.UseVisualStyleBackColor = True
-        Me.Button4.Visible = True
+        Me.Button4.Visible = False
         '
         'l_ExportStatus
         '

@@ -35,9 +35,6 @@ Public Class BPDataList
     Private Sub setToolTip()
         Me.TT_BPDataList.SetToolTip(Me.PB_OK, MainForm.rm.GetString("Button_Query"))
         Me.TT_BPDataList.SetToolTip(Me.PB_Export, MainForm.rm.GetString("Button_Export"))
-        Me.Button2.Text = MainForm.rm.GetString("Button_AddNew")
-        Me.Button3.Text = MainForm.rm.GetString("Button_Edit")
-        Me.Button4.Text = MainForm.rm.GetString("Button_Delete")
     End Sub
 
     Private Sub Apply_Data(ByVal bShow As Boolean)

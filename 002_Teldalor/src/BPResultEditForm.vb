@@ -69,12 +69,6 @@ Public Class BPResultEditForm
         ElseIf Me.WorkType = FormType.AddNew Then
             Me.DTP_BPEditDate.Value = Today
             Me.DTP_BPEditTime.Value = Date.Now
-            ' A new reading takes its date, time and values from the user.
-            Me.DTP_BPEditDate.Enabled = True
-            Me.DTP_BPEditTime.Enabled = True
-            Me.TB_Value1.ReadOnly = False
-            Me.TB_Value2.ReadOnly = False
-            Me.TB_Value3.ReadOnly = False
         End If
 
         Me.TB_Note.Focus()
@@ -100,14 +94,6 @@ Public Class BPResultEditForm
         tmp.Parameters.AddWithValue("MR_UserID", Me.MR_UserID)
         tmp.Parameters.AddWithValue("MR_Date", Me.DTP_BPEditDate.Value.Date)
         tmp.Parameters.AddWithValue("MR_Time", MR_TimeDT)
-        ' A new reading is a pressure reading (type 2), typed in the unit the list shows and
-        ' stored in mmHg.
-        If Me.WorkType = FormType.AddNew Then
-            tmp.Parameters.AddWithValue("MR_Type", 2)
-            tmp.Parameters.AddWithValue("MR_Value1", chDBValue_BP(Convert.ToSingle(Me.TB_Value1.Text)))
-            tmp.Parameters.AddWithValue("MR_Value2", chDBValue_BP(Convert.ToSingle(Me.TB_Value2.Text)))
-            tmp.Parameters.AddWithValue("MR_Value3", Convert.ToInt32(Me.TB_Value3.Text))
-        End If
 
         Dim NOTE As String = Me.TB_Note.Text
         Dim iLeght As Integer = NOTE.Length
@@ -161,16 +147,6 @@ Public Class BPResultEditForm
     End Sub
 
     Private Sub PB_Save_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PB_Save.Click
-        ' A new reading's values must be numbers; a refused one keeps the form open.
-        If Me.WorkType = FormType.AddNew Then
-            For Each tb As TextBox In {Me.TB_Value1, Me.TB_Value2, Me.TB_Value3}
-                If Not PublicFunction.IsNumeric(tb.Text.Trim) Then
-                    MsgBox(MainForm.Default.rm.GetString("MSG_Numeric"), MsgBoxStyle.OkOnly, MainForm.Default.rm.GetString("FormTitle"))
-                    tb.Focus()
-                    Return
-                End If
-            Next
-        End If
         Me.BPDataTable = New GetData(Me.MR_UserID)
         Dim Result As Integer = 0
         If Me.WorkType = FormType.AddNew Then

@@ -1587,11 +1587,11 @@ Public Class GetData
     Public Function AddUser(ByVal Para As System.Data.OleDb.OleDbParameterCollection) As Integer
         Try
             Dim da As New DBAccess_OleDB(DataDb)
-            ' Twenty-five placeholders bind by position in the order listed, the same order as
-            ' EditUser, since UserProfile builds one collection for both.
+            ' Twenty-five placeholders bind by position in the order listed, with the thermo
+            ' targets last.
             Dim cmd As String = "Insert into UserProfile " & _
-                                "        (UP_UserID,UP_Name,UP_Birthdat,UP_Sex,UP_Height,UP_Height1,UP_Height2,UP_Weight,UP_TargetU,UP_TargetU1,UP_TargetL,UP_TargetL1,UP_ThermoTargetU,UP_ThermoTargetL,UP_Time1,UP_Time2,UP_Time3,UP_Time4,UP_Time5,UP_Time6,UP_Time7,UP_Sys_TargetU,UP_Sys_TargetL,UP_Dia_TargetU,UP_Dia_TargetL) " & _
-                                " values (@UP_UserID,@UP_Name,@UP_Birthdat,@UP_Sex,@UP_Height,@UP_Height1,@UP_Height2,@UP_Weight,@UP_TargetU,@UP_TargetU1,@UP_TargetL,@UP_TargetL1,@UP_ThermoTargetU,@UP_ThermoTargetL,@UP_Time1,@UP_Time2,@UP_Time3,@UP_Time4,@UP_Time5,@UP_Time6,@UP_Time7 ,@UP_Sys_TargetU,@UP_Sys_TargetL,@UP_Dia_TargetU,@UP_Dia_TargetL) "
+                                "        (UP_UserID,UP_Name,UP_Birthdat,UP_Sex,UP_Height,UP_Height1,UP_Height2,UP_Weight,UP_TargetU,UP_TargetU1,UP_TargetL,UP_TargetL1,UP_Time1,UP_Time2,UP_Time3,UP_Time4,UP_Time5,UP_Time6,UP_Time7,UP_Sys_TargetU,UP_Sys_TargetL,UP_Dia_TargetU,UP_Dia_TargetL,UP_ThermoTargetU,UP_ThermoTargetL) " & _
+                                " values (@UP_UserID,@UP_Name,@UP_Birthdat,@UP_Sex,@UP_Height,@UP_Height1,@UP_Height2,@UP_Weight,@UP_TargetU,@UP_TargetU1,@UP_TargetL,@UP_TargetL1,@UP_Time1,@UP_Time2,@UP_Time3,@UP_Time4,@UP_Time5,@UP_Time6,@UP_Time7 ,@UP_Sys_TargetU,@UP_Sys_TargetL,@UP_Dia_TargetU,@UP_Dia_TargetL,@UP_ThermoTargetU,@UP_ThermoTargetL) "
             Return da.ExecuteCmd(cmd, Para)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -1603,7 +1603,7 @@ Public Class GetData
         Try
             Dim da As New DBAccess_OleDB(DataDb)
             ' OLE DB binds these placeholders by position, not by name. The collection must follow
-            ' the order written here, as in AddUser: the thermo targets come right
+            ' the order written here, which differs from AddUser: the thermo targets come right
             ' after UP_TargetL1, and UP_AutoID comes last.
             Dim cmd As String = "Update UserProfile " & _
                                 "   Set UP_UserID   = @UP_UserID," & _

@@ -221,7 +221,8 @@ Public Class MainForm
     End Sub
 
     Private Sub B_About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_About.Click
-        Dim About As New AboutBox1
-        About.ShowDialog()
+        ' Shown without a modal loop, which its close button (Hide) would not end under Mono; the
+        ' same form is shown again next time.
+        AboutBox1.Show()
     End Sub
 End Class

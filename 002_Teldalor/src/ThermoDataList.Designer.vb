@@ -73,7 +73,7 @@ Partial Class ThermoDataList
         Me.Button4.TabIndex = 16
         Me.Button4.Text = "Button4"
         Me.Button4.UseVisualStyleBackColor = True
-        Me.Button4.Visible = True
+        Me.Button4.Visible = False
         '
         'Button3
         '
@@ -84,7 +84,7 @@ Partial Class ThermoDataList
         Me.Button3.TabIndex = 15
         Me.Button3.Text = "Button3"
         Me.Button3.UseVisualStyleBackColor = True
-        Me.Button3.Visible = True
+        Me.Button3.Visible = False
         '
         'Button2
         '
@@ -95,7 +95,7 @@ Partial Class ThermoDataList
         Me.Button2.TabIndex = 14
         Me.Button2.Text = "Button2"
         Me.Button2.UseVisualStyleBackColor = True
-        Me.Button2.Visible = True
+        Me.Button2.Visible = False
         '
         'BPDataGridView1
         '

@@ -37,9 +37,6 @@ Public Class ThermoDataList
     Private Sub setToolTip()
         TT_BPDataList.SetToolTip(PB_OK, My.Forms.MainForm.rm.GetString("Button_Query"))
         TT_BPDataList.SetToolTip(PB_Export, My.Forms.MainForm.rm.GetString("Button_Export"))
-        Button2.Text = My.Forms.MainForm.rm.GetString("Button_AddNew")
-        Button3.Text = My.Forms.MainForm.rm.GetString("Button_Edit")
-        Button4.Text = My.Forms.MainForm.rm.GetString("Button_Delete")
     End Sub
 
     ''' <summary>
@@ -116,13 +113,13 @@ Public Class ThermoDataList
         Me.Apply_Data(True)
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim oBPEditForm As ThermoResultEditForm1 = New ThermoResultEditForm1(Me.UserID)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim oBPEditForm As BPResultEditForm = New BPResultEditForm(Me.UserID)
         oBPEditForm.ShowDialog()
         Me.Apply_Data(True)
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If BPDataGridView1.SelectedRows.Count > 0 Then
             Dim oBPEditForm As ThermoResultEditForm1 = New ThermoResultEditForm1(Me.BPDataGridView1.SelectedRows(0))
             oBPEditForm.ShowDialog()
@@ -130,7 +127,7 @@ Public Class ThermoDataList
         Me.Apply_Data(True)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim retSuccess As Integer = BPDataTable.delBGData(Convert.ToInt32(Me.BPDataGridView1.SelectedRows(0).Cells("MR_AutoID").Value))
         If retSuccess > 0 Then
             MsgBox("OK!", MsgBoxStyle.OkOnly, My.Forms.MainForm.rm.GetString("FormTitle"))

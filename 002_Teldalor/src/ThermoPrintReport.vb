@@ -208,7 +208,7 @@ Public Class ThermoPrintReport
                            DateDiff(DateInterval.Day, Convert.ToDateTime(BGData.Rows(i - 1)("XAis")), Convert.ToDateTime(BGData.Rows(i)("XAis"))) > 1 Then
                             For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(BGData.Rows(i - 1)("XAis")), Convert.ToDateTime(BGData.Rows(i)("XAis"))) - 1
                                 XAis = ""
-                                Chart1.AddPoint(DateAdd(DateInterval.Day, j, Convert.ToDateTime(BGData.Rows(i - 1)("XAis"))).ToString, XAis, 0)
+                                Chart1.AddPoint(DateAdd(DateInterval.Day, j, Convert.ToDateTime(BGData.Rows(i - 1)("XAis"))).ToString("d"), XAis, 0)
                             Next
                         End If
 

@@ -76,10 +76,6 @@ Public Partial Class ThermoResultEditForm1
                 ' Today has no time part. The time picker supplies the hour and minute.
                 DTP_BGEditDate.Value = Today
                 DTP_BGEditTime.Value = Date.Now
-                ' A new reading takes its date, time and value from the user.
-                DTP_BGEditDate.Enabled = True
-                DTP_BGEditTime.Enabled = True
-                TB_BGEditValue.ReadOnly = False
         End Select
         setToolTip()
     End Sub
@@ -90,13 +86,12 @@ Public Partial Class ThermoResultEditForm1
     End Sub
 
     ''' <summary>
-    ''' For an edit the collection holds only MR_Date, MR_Time and MR_Note, in that order. A new
-    ''' reading adds the user, type 60 and the values, in the order of AddBPData's placeholders.
+    ''' The collection holds only MR_Date, MR_Time and MR_Note, in that order. The value box is not
+    ''' read here.
     ''' </summary>
     Private Function getParameters() As OleDbParameterCollection
 
         Dim Parameters As New OleDbCommand
-        If WorkType = FormType.AddNew Then Parameters.Parameters.AddWithValue("MR_UserID", MR_UserID)
         Dim BG_Time As Date
         ' Seconds are dropped, and the hour comes from the 24-hour Hour property, so the picker's
         ' "tt hh" display has no effect. A picker at 9:05 PM gives "21:5" after the date, read
@@ -104,16 +99,6 @@ Public Partial Class ThermoResultEditForm1
         BG_Time = Convert.ToDateTime(DTP_BGEditDate.Value.Date.ToShortDateString & " " & DTP_BGEditTime.Value.Hour.ToString & ":" & DTP_BGEditTime.Value.Minute.ToString)
         Parameters.Parameters.AddWithValue("MR_Date", DTP_BGEditDate.Value.Date)
         Parameters.Parameters.AddWithValue("MR_Time", BG_Time)
-        If WorkType = FormType.AddNew Then
-            ' Typed in the unit the list shows; stored in tenths of a degree Celsius, with no
-            ' ambient temperature.
-            Dim Thermo As Single = Convert.ToSingle(TB_BGEditValue.Text)
-            If My.Settings.SThermoUnit = 2 Then Thermo = changeThermoFtoC(Thermo)
-            Parameters.Parameters.AddWithValue("MR_Type", 60)
-            Parameters.Parameters.AddWithValue("MR_Value1", Thermo * 10)
-            Parameters.Parameters.AddWithValue("MR_Value2", 0)
-            Parameters.Parameters.AddWithValue("MR_Value3", 0)
-        End If
 
         Dim inputChar As String = TB_Note.Text
         Dim actualSize As Integer = inputChar.Length
@@ -219,14 +204,11 @@ Public Partial Class ThermoResultEditForm1
     End Sub
 
     Private Sub PB_Save_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_Save.Click
-        ' The value box's own check runs here too, since the picture button takes no focus; a
-        ' refused value keeps the form open.
-        If WorkType = FormType.AddNew AndAlso Not ValidateChildren() Then Return
         BGDataTable = New GetData(MR_UserID)
         Dim result As Integer = 0
         Select Case WorkType
             Case FormType.AddNew
-                result = BGDataTable.AddBPData(getParameters)
+                result = BGDataTable.AddGBData(MR_UserID, getParameters)
             Case FormType.Edit
                 result = BGDataTable.EditThermoData(MR_AutoID, getParameters)
         End Select

@@ -347,12 +347,18 @@ Public Class UserProfile
         End If
         ' In unit 1 the value is only rounded. Otherwise it goes through changeThermoFtoC, which
         ' must stay paired with the load path that multiplies by 10 and calls chFormValue_Thermo.
+        Dim ThermoU, ThermoL As Single
         If My.Settings.SThermoUnit = 1 Then
-            OdC.Parameters.AddWithValue("UP_ThermoTargetU", myRound(Convert.ToSingle(TB_Thermo_TargetU.Text)))
-            OdC.Parameters.AddWithValue("UP_ThermoTargetL", myRound(Convert.ToSingle(TB_Thermo_TargetL.Text)))
+            ThermoU = myRound(Convert.ToSingle(TB_Thermo_TargetU.Text))
+            ThermoL = myRound(Convert.ToSingle(TB_Thermo_TargetL.Text))
         Else
-            OdC.Parameters.AddWithValue("UP_ThermoTargetU", changeThermoFtoC(Convert.ToSingle(TB_Thermo_TargetU.Text)))
-            OdC.Parameters.AddWithValue("UP_ThermoTargetL", changeThermoFtoC(Convert.ToSingle(TB_Thermo_TargetL.Text)))
+            ThermoU = changeThermoFtoC(Convert.ToSingle(TB_Thermo_TargetU.Text))
+            ThermoL = changeThermoFtoC(Convert.ToSingle(TB_Thermo_TargetL.Text))
+        End If
+        ' EditUser takes the thermo targets right after UP_TargetL1, AddUser after UP_Dia_TargetL.
+        If WType = UserProfileType.Edit Then
+            OdC.Parameters.AddWithValue("UP_ThermoTargetU", ThermoU)
+            OdC.Parameters.AddWithValue("UP_ThermoTargetL", ThermoL)
         End If
         ' Only seven times are written. Slot 8 always ends at 23:59 and is rebuilt on load.
         OdC.Parameters.AddWithValue("UP_Time1", formatTime(DTP_Time1.Value))
@@ -366,6 +372,10 @@ Public Class UserProfile
         OdC.Parameters.AddWithValue("UP_Sys_TargetL", chDBValue_BP(Convert.ToSingle(TB_Sys_TragetL.Text)))
         OdC.Parameters.AddWithValue("UP_Dia_TargetU", chDBValue_BP(Convert.ToSingle(TB_Dia_TragetU.Text)))
         OdC.Parameters.AddWithValue("UP_Dia_TargetL", chDBValue_BP(Convert.ToSingle(TB_Dia_TragetL.Text)))
+        If WType = UserProfileType.AddNew Then
+            OdC.Parameters.AddWithValue("UP_ThermoTargetU", ThermoU)
+            OdC.Parameters.AddWithValue("UP_ThermoTargetL", ThermoL)
+        End If
         ' UP_AutoID is added last and only when editing. AddNew sends one parameter fewer.
         If WType = UserProfileType.Edit Then
             OdC.Parameters.AddWithValue("UP_AutoID", AutoID)

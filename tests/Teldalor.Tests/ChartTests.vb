@@ -5,8 +5,8 @@ Imports System.Reflection
 ''' The three chart panels (J12-J14) on a fresh database: readings stored for a user, the panel shown
 ''' and its OK pressed for a grouping, then the chart control's points and averages as the panel's
 ''' gap filling, the chart queries' grouping and averages and the unit conversion made them.
+''' 1 Mar 2026 is a Sunday.
 ''' </summary>
-<Collection("Database")>
 Public Class ChartTests
     Implements IDisposable
 
@@ -14,22 +14,11 @@ Public Class ChartTests
 
     Public Sub New()
         FreshDatabase()
-        Dim gd As New GetData
-        gd.AddUser(Params("UP_UserID", "ann", "UP_Name", "Ann", "UP_Birthdat", #5/6/1970#, "UP_Sex", 1,
-            "UP_Height", 160.0F, "UP_Height1", 0, "UP_Height2", 0, "UP_Weight", 55.0F,
-            "UP_TargetU", 180.0F, "UP_TargetU1", 10.0F, "UP_TargetL", 70.0F, "UP_TargetL1", 3.9F, "UP_ThermoTargetU", 37.5F, "UP_ThermoTargetL", 36.0F,
-            "UP_Time1", #6:00:00 AM#, "UP_Time2", #8:00:00 AM#, "UP_Time3", #10:00:00 AM#, "UP_Time4", #12:00:00 PM#, "UP_Time5", #2:00:00 PM#, "UP_Time6", #6:00:00 PM#, "UP_Time7", #8:00:00 PM#,
-            "UP_Sys_TargetU", 140.0F, "UP_Sys_TargetL", 90.0F, "UP_Dia_TargetU", 90.0F, "UP_Dia_TargetL", 60.0F))
+        AddTestUser("ann", "Ann", #6:00:00 AM#, #8:00:00 AM#, #10:00:00 AM#, #12:00:00 PM#, #2:00:00 PM#, #6:00:00 PM#, #8:00:00 PM#)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         host.Dispose()
-    End Sub
-
-    ' 1 Mar 2026 is a Sunday.
-    Private Shared Sub Reading(ByVal at As Date, ByVal slot As Integer, ByVal type As Integer, ByVal v1 As Single, Optional ByVal v2 As Single = 0)
-        Assert.Equal(1, New GetData("ann").AddResult(Params("MR_UserID", "ann", "MR_Date", at.Date, "MR_Time", at, "MR_Slot", slot, "MR_Type", type,
-            "MR_Value1", v1, "MR_Value2", v2, "MR_Value3", 0, "MR_BGType", 0, "MR_Note", "", "MR_Now", Date.Now)))
     End Sub
 
     ''' <summary>Shows the panel (its Load draws the first chart) with the date range set to 1-31 March 2026.</summary>
@@ -50,9 +39,9 @@ Public Class ChartTests
 
     <Fact>
     Public Sub GlucoseChartFillsMissingDaysHoursWeekdaysAndSlotsInMmolPerLitre()
-        Reading(#3/1/2026 7:30:00 AM#, 2, 1, 100)
-        Reading(#3/1/2026 10:15:00 AM#, 4, 1, 140)
-        Reading(#3/3/2026 7:10:00 AM#, 2, 1, 200)
+        AddReading("ann", #3/1/2026 7:30:00 AM#, 2, 1, 100)
+        AddReading("ann", #3/1/2026 10:15:00 AM#, 4, 1, 140)
+        AddReading("ann", #3/3/2026 7:10:00 AM#, 2, 1, 200)
         Settings.SBGUnit = 2
         Dim p As New BGChartScatter("ann")
         Open(p, p.BgDataCondition1.DTP_BGFrom, p.BgDataCondition1.DTP_BGTo)
@@ -71,9 +60,9 @@ Public Class ChartTests
 
     <Fact>
     Public Sub PressureChartAveragesBothSeriesByWeekdayAndSavesItsPicture()
-        Reading(#3/1/2026 8:00:00 AM#, 0, 2, 130, 85)
-        Reading(#3/1/2026 8:00:00 PM#, 0, 2, 150, 95)
-        Reading(#3/4/2026 8:30:00 AM#, 0, 2, 120, 80)
+        AddReading("ann", #3/1/2026 8:00:00 AM#, 0, 2, 130, 85)
+        AddReading("ann", #3/1/2026 8:00:00 PM#, 0, 2, 150, 95)
+        AddReading("ann", #3/4/2026 8:30:00 AM#, 0, 2, 120, 80)
         Dim p As New BPChartScatter("ann")
         Open(p, p.BpDataCondition1.DTP_BGFrom, p.BpDataCondition1.DTP_BGTo)
         Dim c As ChartBox.BP_ScatterAVGChart = p.BP_ScatterAVGChart1
@@ -87,8 +76,8 @@ Public Class ChartTests
 
     <Fact>
     Public Sub TemperatureChartInFahrenheitByHourAndEmptyForARangeWithoutReadings()
-        Reading(#3/1/2026 7:00:00 AM#, 0, 60, 365)
-        Reading(#3/2/2026 9:00:00 AM#, 0, 60, 380)
+        AddReading("ann", #3/1/2026 7:00:00 AM#, 0, 60, 365)
+        AddReading("ann", #3/2/2026 9:00:00 AM#, 0, 60, 380)
         Settings.SThermoUnit = PublicFunction.ThermoUnit.Fahrenheit
         Dim p As New ThermoChartScatter("ann")
         Dim cond As BPDataCondition = p.ThermoDataCondition1

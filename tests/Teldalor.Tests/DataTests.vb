@@ -1,37 +1,28 @@
-Imports System.IO
-Imports Teldalor
-Imports Xunit
-
 ''' <summary>
 ''' The data layer through the Jet stand-in: GetData's queries and DBobj's slots on a fresh copy of
 ''' the shipped database (TeldalorData/Result.teldalor beside the tests), made the current
 ''' directory's TeldalorData as the program expects.
 ''' </summary>
-<Collection("Database")>
 Public Class DataTests
 
     Public Sub New()
         FreshDatabase()
     End Sub
 
-    Private Shared Sub AddReading(ByVal gd As GetData, ByVal at As Date, ByVal slot As Integer, ByVal type As Integer, ByVal v1 As Single, ByVal v2 As Single, ByVal bgType As Integer)
-        Assert.Equal(1, gd.AddResult(Params("MR_UserID", "u1", "MR_Date", at.Date, "MR_Time", at, "MR_Slot", slot, "MR_Type", type, "MR_Value1", v1, "MR_Value2", v2, "MR_Value3", 0, "MR_BGType", bgType, "MR_Note", "", "MR_Now", Date.Now)))
-    End Sub
-
     <Fact>
     Public Sub ReadingQueriesCarryTheirJetSql()
         Dim gd As New GetData("u1")
-        AddReading(gd, #3/1/2026 7:30:00 AM#, 2, 1, 100, 0, 1)
-        AddReading(gd, #3/2/2026 12:00:00 PM#, 4, 1, 140, 0, 0)
-        AddReading(gd, #3/3/2026 6:00:00 PM#, 6, 1, 180, 0, 0)
-        AddReading(gd, #3/3/2026 6:05:00 PM#, 6, 1, 50, 0, 3)
-        AddReading(gd, #3/4/2026 8:00:00 AM#, 2, 1, 300, 0, 0)
-        AddReading(gd, #3/1/2026 8:15:00 AM#, 0, 2, 130, 85, 0)
-        AddReading(gd, #3/1/2026 8:45:00 PM#, 0, 2, 150, 95, 0)
+        AddReading("u1", #3/1/2026 7:30:00 AM#, 2, 1, 100, 0, bgType:=1)
+        AddReading("u1", #3/2/2026 12:00:00 PM#, 4, 1, 140, 0)
+        AddReading("u1", #3/3/2026 6:00:00 PM#, 6, 1, 180, 0)
+        AddReading("u1", #3/3/2026 6:05:00 PM#, 6, 1, 50, 0, bgType:=3)
+        AddReading("u1", #3/4/2026 8:00:00 AM#, 2, 1, 300, 0)
+        AddReading("u1", #3/1/2026 8:15:00 AM#, 0, 2, 130, 85)
+        AddReading("u1", #3/1/2026 8:45:00 PM#, 0, 2, 150, 95)
         ' A repeat is found by an open reader, and a write still goes through beside it.
         Assert.True(gd.ifExist(1, Params("MR_UserID", "u1", "MR_Date", #3/2/2026#, "MR_Time", #3/2/2026 12:00:00 PM#, "MR_Value1", 140)))
         Assert.False(gd.ifExist(1, Params("MR_UserID", "u1", "MR_Date", #3/2/2026#, "MR_Time", #3/2/2026 12:00:00 PM#, "MR_Value1", 141)))
-        AddReading(gd, #3/5/2026 8:00:00 AM#, 2, 1, 90, 0, 0)
+        AddReading("u1", #3/5/2026 8:00:00 AM#, 2, 1, 90, 0)
 
         ' #y/m/d# bounds take the whole last day; the control reading (MR_BGType 3) stays out.
         Dim bg As DataTable = gd.getBGData(#3/1/2026#, #3/3/2026 11:00:00 PM#, 0, "en", False)
@@ -58,12 +49,12 @@ Public Class DataTests
     Public Sub UserIsAddedReadBackSlottedAndDeleted()
         Dim gd As New GetData
         Assert.True(gd.ifFirstLogin())
-        ' The order UserProfile.getParameters builds for both AddUser and EditUser.
+        ' AddUser's order: the thermo targets last.
         Assert.Equal(1, gd.AddUser(Params("UP_UserID", "ann", "UP_Name", "Ann", "UP_Birthdat", #5/6/1970#, "UP_Sex", 1,
             "UP_Height", 160.0F, "UP_Height1", 0, "UP_Height2", 0, "UP_Weight", 55.0F,
-            "UP_TargetU", 180.0F, "UP_TargetU1", 10.0F, "UP_TargetL", 70.0F, "UP_TargetL1", 3.9F, "UP_ThermoTargetU", 375.0F, "UP_ThermoTargetL", 360.0F,
+            "UP_TargetU", 180.0F, "UP_TargetU1", 10.0F, "UP_TargetL", 70.0F, "UP_TargetL1", 3.9F,
             "UP_Time1", #6:00:00 AM#, "UP_Time2", #8:00:00 AM#, "UP_Time3", #10:00:00 AM#, "UP_Time4", #12:00:00 PM#, "UP_Time5", #2:00:00 PM#, "UP_Time6", #6:00:00 PM#, "UP_Time7", #8:00:00 PM#,
-            "UP_Sys_TargetU", 140.0F, "UP_Sys_TargetL", 90.0F, "UP_Dia_TargetU", 90.0F, "UP_Dia_TargetL", 60.0F)))
+            "UP_Sys_TargetU", 140.0F, "UP_Sys_TargetL", 90.0F, "UP_Dia_TargetU", 90.0F, "UP_Dia_TargetL", 60.0F, "UP_ThermoTargetU", 375.0F, "UP_ThermoTargetL", 360.0F)))
         Assert.False(gd.ifFirstLogin())
         Dim u As DataRow = gd.getUserDataTable("ann").Rows(0)
         Assert.Equal(#5/6/1970#, u("UP_Birthdat"))

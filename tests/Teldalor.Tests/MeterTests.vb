@@ -1,6 +1,3 @@
-Imports System.IO
-Imports Xunit
-
 ''' <summary>
 ''' Download (J6), clear (J7) and clock (J8) through the program's meter classes against the meter
 ''' stand-ins, each reading the meter file named by TELDALOR_METER.
@@ -26,10 +23,7 @@ Public Class MeterTests
             End If
         Next
         ' A user whose slot times end at 06:00, 08:00, 11:00, 13:00, 17:00, 19:00 and 22:00.
-        obj.AddUser(Params("UP_UserID", UserID, "UP_Name", UserID, "UP_Birthdat", #1/1/1980#, "UP_Sex", 0, "UP_Height", 170, "UP_Height1", 0, "UP_Height2", 0,
-            "UP_Weight", 70, "UP_TargetU", 180, "UP_TargetU1", 10, "UP_TargetL", 70, "UP_TargetL1", 3.9, "UP_ThermoTargetU", 37.5, "UP_ThermoTargetL", 35.5, "UP_Time1", #6:00:00 AM#, "UP_Time2", #8:00:00 AM#,
-            "UP_Time3", #11:00:00 AM#, "UP_Time4", #1:00:00 PM#, "UP_Time5", #5:00:00 PM#, "UP_Time6", #7:00:00 PM#, "UP_Time7", #10:00:00 PM#,
-            "UP_Sys_TargetU", 140, "UP_Sys_TargetL", 90, "UP_Dia_TargetU", 90, "UP_Dia_TargetL", 60))
+        AddTestUser(UserID, UserID, #6:00:00 AM#, #8:00:00 AM#, #11:00:00 AM#, #1:00:00 PM#, #5:00:00 PM#, #7:00:00 PM#, #10:00:00 PM#)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Windows.Forms
 
@@ -7,21 +6,13 @@ Imports CrystalDecisions.Windows.Forms
 ''' with readings on both sides of the targets, from 2026/12/01 to 2026/12/03, and hands it to the
 ''' viewer.
 ''' </summary>
-<Collection("Database")>
 Public Class ReportTests
     Private Const UserID As String = "rpt"
-    Private Shared ReadOnly Settings As Teldalor.My.MySettings = Teldalor.My.MySettings.Default
 
     ''' <summary>Targets: glucose 70-180, systolic 90-140, diastolic 60-90, temperature 36.0-37.5.</summary>
     Public Sub New()
         FreshDatabase()
-        Dim gd As New GetData()
-        Dim slot As Func(Of Integer, Date) = Function(h) Date.Today.AddHours(h)
-        gd.AddUser(Params("UP_UserID", UserID, "UP_Name", "Report Tester", "UP_Birthdat", #1/2/1980#, "UP_Sex", 0,
-                          "UP_Height", 170, "UP_Height1", 0, "UP_Height2", 0, "UP_Weight", 65,
-                          "UP_TargetU", 180, "UP_TargetU1", 10, "UP_TargetL", 70, "UP_TargetL1", 3.9, "UP_ThermoTargetU", 37.5, "UP_ThermoTargetL", 36,
-                          "UP_Time1", slot(7), "UP_Time2", slot(9), "UP_Time3", slot(11), "UP_Time4", slot(13), "UP_Time5", slot(17), "UP_Time6", slot(19), "UP_Time7", slot(22),
-                          "UP_Sys_TargetU", 140, "UP_Sys_TargetL", 90, "UP_Dia_TargetU", 90, "UP_Dia_TargetL", 60))
+        AddTestUser(UserID, "Report Tester", #7:00:00 AM#, #9:00:00 AM#, #11:00:00 AM#, #1:00:00 PM#, #5:00:00 PM#, #7:00:00 PM#, #10:00:00 PM#)
         ' type, day, hour, values; the 2026/11/19 readings lie outside the range the tests ask for
         Dim readings As Object(,) = {{1, 1, 7, 60, 0, 0}, {1, 1, 12, 70, 0, 0}, {1, 2, 7, 100, 0, 0}, {1, 2, 12, 180, 0, 0},
                                      {1, 3, 7, 200, 0, 0}, {1, -11, 7, 300, 0, 0},
@@ -29,8 +20,7 @@ Public Class ReportTests
                                      {60, 1, 21, 355, 0, 0}, {60, 2, 21, 366, 0, 0}, {60, 3, 21, 380, 0, 0}, {60, -11, 21, 400, 0, 0}}
         For i As Integer = 0 To readings.GetLength(0) - 1
             Dim day As Date = #12/1/2026#.AddDays(CInt(readings(i, 1)) - 1)
-            gd.AddResult(Params("MR_UserID", UserID, "MR_Date", day, "MR_Time", day.AddHours(CInt(readings(i, 2))), "MR_Slot", 1, "MR_Type", readings(i, 0),
-                                "MR_Value1", readings(i, 3), "MR_Value2", readings(i, 4), "MR_Value3", readings(i, 5), "MR_BGType", 0, "MR_Note", "", "MR_Now", Date.Now))
+            AddReading(UserID, day.AddHours(CInt(readings(i, 2))), 1, CInt(readings(i, 0)), CSng(readings(i, 3)), CSng(readings(i, 4)), CSng(readings(i, 5)))
         Next
     End Sub
 
@@ -56,17 +46,8 @@ Public Class ReportTests
                 Find(Of DateTimePicker)(cond, "DateTimePicker2").Value = Date.Today.AddMinutes(1439)
             End If
             Dim report As ReportDocument = Nothing
-            Dim timer As New Timer() With {.Interval = 50}
-            AddHandler timer.Tick, Sub()
-                                       Dim viewer As Form = Application.OpenForms.OfType(Of ReportViewForm)().FirstOrDefault()
-                                       If viewer Is Nothing Then Return
-                                       timer.Stop()
-                                       report = CType(Find(Of CrystalReportViewer)(viewer, "CrystalReportViewer1").ReportSource, ReportDocument)
-                                       viewer.Close()
-                                   End Sub
-            timer.Start()
-            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Find(Of PictureBox)(panel, "PB_OK"), {EventArgs.Empty})
-            timer.Dispose()
+            CloseDialogs(Sub() Raise(panel, "PB_OK_Click"),
+                         Sub(viewer) If TypeOf viewer Is ReportViewForm Then report = CType(Find(Of CrystalReportViewer)(viewer, "CrystalReportViewer1").ReportSource, ReportDocument))
             Assert.NotNull(report)
             Return report
         End Using
@@ -90,86 +71,66 @@ Public Class ReportTests
         Next
     End Sub
 
-    ''' <summary>Sets units for one action and puts them back after.</summary>
-    Private Shared Sub WithUnits(ByVal bg As Integer, ByVal bp As Integer, ByVal thermo As Integer, ByVal action As Action)
-        Dim old As Integer() = {Settings.SBGUnit, Settings.SBPUnit, Settings.SThermoUnit}
-        Settings.SBGUnit = bg : Settings.SBPUnit = bp : Settings.SThermoUnit = thermo
-        Try
-            action()
-        Finally
-            Settings.SBGUnit = old(0) : Settings.SBPUnit = old(1) : Settings.SThermoUnit = old(2)
-        End Try
-    End Sub
-
     <Fact>
     Public Sub GlucoseReportHoldsReadingsProfileAndStatistics()
-        WithUnits(1, 1, 1, Sub()
-                               Dim report As ReportDocument = MakeReport(New BGPrintReport(UserID), "BgDataCondition1")
-                               Assert.Equal({"200", "180", "100", "70", "60"}, Column(report, "MR_Value1"))
-                               Assert.NotNull(report.DataSource.Tables("Images").Rows(0)("img"))
-                               Assert.Equal("Report Tester", report.GetParameterValue("UserName"))
-                               Assert.Equal(180.0, Convert.ToDouble(report.GetParameterValue("UTraget")))
-                               Assert.Equal(70.0, Convert.ToDouble(report.GetParameterValue("LTraget")))
-                               ' the targets themselves count as within
-                               AssertStats(report, "", 1, {{5, 122, 200, 60, 64.19}, {1, 200, 200, 200, 0}, {3, 116.67, 180, 70, 56.86}, {1, 60, 60, 60, 0}})
-                           End Sub)
+        Dim report As ReportDocument = MakeReport(New BGPrintReport(UserID), "BgDataCondition1")
+        Assert.Equal({"200", "180", "100", "70", "60"}, Column(report, "MR_Value1"))
+        Assert.NotNull(report.DataSource.Tables("Images").Rows(0)("img"))
+        Assert.Equal("Report Tester", report.GetParameterValue("UserName"))
+        Assert.Equal(180.0, Convert.ToDouble(report.GetParameterValue("UTraget")))
+        Assert.Equal(70.0, Convert.ToDouble(report.GetParameterValue("LTraget")))
+        ' the targets themselves count as within
+        AssertStats(report, "", 1, {{5, 122, 200, 60, 64.19}, {1, 200, 200, 200, 0}, {3, 116.67, 180, 70, 56.86}, {1, 60, 60, 60, 0}})
     End Sub
 
     <Fact>
     Public Sub PressureReportHoldsReadingsProfileAndStatistics()
-        WithUnits(1, 1, 1, Sub()
-                               Dim report As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1")
-                               Assert.Equal({"85", "120", "150"}, Column(report, "MR_Value1"))
-                               Assert.Equal({"55", "80", "95"}, Column(report, "MR_Value2"))
-                               Assert.Equal({"61", "70", "80"}, Column(report, "MR_Value3"))
-                               AssertStats(report, "S_", 1, {{3, 118.33, 150, 85, 32.53}, {1, 150, 150, 150, 0}, {1, 120, 120, 120, 0}, {1, 85, 85, 85, 0}})
-                               AssertStats(report, "D_", 1, {{3, 76.67, 95, 55, 20.21}, {1, 95, 95, 95, 0}, {1, 80, 80, 80, 0}, {1, 55, 55, 55, 0}})
-                               AssertStats(report, "H_", 0, {{3, 70.33, 80, 61, 9.5}})
-                           End Sub)
+        Dim report As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1")
+        Assert.Equal({"85", "120", "150"}, Column(report, "MR_Value1"))
+        Assert.Equal({"55", "80", "95"}, Column(report, "MR_Value2"))
+        Assert.Equal({"61", "70", "80"}, Column(report, "MR_Value3"))
+        AssertStats(report, "S_", 1, {{3, 118.33, 150, 85, 32.53}, {1, 150, 150, 150, 0}, {1, 120, 120, 120, 0}, {1, 85, 85, 85, 0}})
+        AssertStats(report, "D_", 1, {{3, 76.67, 95, 55, 20.21}, {1, 95, 95, 95, 0}, {1, 80, 80, 80, 0}, {1, 55, 55, 55, 0}})
+        AssertStats(report, "H_", 0, {{3, 70.33, 80, 61, 9.5}})
     End Sub
 
     <Fact>
     Public Sub TemperatureReportHoldsReadingsProfileAndStatistics()
-        WithUnits(1, 1, 1, Sub()
-                               Dim report As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
-                               Assert.Equal({"38", "36.6", "35.5"}, Column(report, "MR_Value1"))
-                               Assert.Equal("37.5", report.GetParameterValue("UTraget"))
-                               AssertStats(report, "", 1, {{3, 36.7, 38, 35.5, 1.253}, {1, 38, 38, 38, 0}, {1, 36.6, 36.6, 36.6, 0}, {1, 35.5, 35.5, 35.5, 0}})
-                           End Sub)
+        Dim report As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
+        Assert.Equal({"38", "36.6", "35.5"}, Column(report, "MR_Value1"))
+        Assert.Equal("37.5", report.GetParameterValue("UTraget"))
+        AssertStats(report, "", 1, {{3, 36.7, 38, 35.5, 1.253}, {1, 38, 38, 38, 0}, {1, 36.6, 36.6, 36.6, 0}, {1, 35.5, 35.5, 35.5, 0}})
     End Sub
 
     <Fact>
     Public Sub RangeWithoutReadingsGivesZeros()
-        WithUnits(1, 1, 1, Sub()
-                               For Each report As ReportDocument In {MakeReport(New BGPrintReport(UserID), "BgDataCondition1", #1/1/2027#, #1/31/2027#),
-                                                                     MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1", #1/1/2027#, #1/31/2027#)}
-                                   Assert.Empty(Column(report, "MR_Value1"))
-                                   AssertStats(report, "", 1, New Double(3, 4) {})
-                               Next
-                               Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1", #1/1/2027#, #1/31/2027#)
-                               AssertStats(bp, "S_", 1, New Double(3, 4) {})
-                               AssertStats(bp, "H_", 0, New Double(0, 4) {})
-                           End Sub)
+        For Each report As ReportDocument In {MakeReport(New BGPrintReport(UserID), "BgDataCondition1", #1/1/2027#, #1/31/2027#),
+                                              MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1", #1/1/2027#, #1/31/2027#)}
+            Assert.Empty(Column(report, "MR_Value1"))
+            AssertStats(report, "", 1, New Double(3, 4) {})
+        Next
+        Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1", #1/1/2027#, #1/31/2027#)
+        AssertStats(bp, "S_", 1, New Double(3, 4) {})
+        AssertStats(bp, "H_", 0, New Double(0, 4) {})
     End Sub
 
     <Fact>
     Public Sub ValuesAndTargetsFollowTheUnitSettings()
         ' mmol/L, kPa and degrees Fahrenheit; the statistics are still picked by the stored targets
-        WithUnits(2, 2, 2, Sub()
-                               Dim bg As ReportDocument = MakeReport(New BGPrintReport(UserID), "BgDataCondition1")
-                               Assert.Equal({"11.1", "10", "5.6", "3.9", "3.3"}, Column(bg, "MR_Value1"))
-                               Assert.Equal(10.0, Convert.ToDouble(bg.GetParameterValue("UTraget")), 1)
-                               Assert.Equal(3.9, Convert.ToDouble(bg.GetParameterValue("LTraget")), 1)
-                               AssertStats(bg, "", 3, {{3, 6.5, 10, 3.9, 3.2}})
+        Settings.SBGUnit = 2 : Settings.SBPUnit = 2 : Settings.SThermoUnit = 2
+        Dim bg As ReportDocument = MakeReport(New BGPrintReport(UserID), "BgDataCondition1")
+        Assert.Equal({"11.1", "10", "5.6", "3.9", "3.3"}, Column(bg, "MR_Value1"))
+        Assert.Equal(10.0, Convert.ToDouble(bg.GetParameterValue("UTraget")), 1)
+        Assert.Equal(3.9, Convert.ToDouble(bg.GetParameterValue("LTraget")), 1)
+        AssertStats(bg, "", 3, {{3, 6.5, 10, 3.9, 3.2}})
 
-                               Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1")
-                               Assert.Equal({"11.3", "16", "20"}, Column(bp, "MR_Value1"))
-                               AssertStats(bp, "S_", 2, {{1, 20, 20, 20, 0}})
+        Dim bp As ReportDocument = MakeReport(New BPPrintReport(UserID), "BpDataCondition1")
+        Assert.Equal({"11.3", "16", "20"}, Column(bp, "MR_Value1"))
+        AssertStats(bp, "S_", 2, {{1, 20, 20, 20, 0}})
 
-                               Dim thermo As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
-                               Assert.Equal({"100.4", "97.9", "95.9"}, Column(thermo, "MR_Value1"))
-                               Assert.Equal(99.5, Convert.ToDouble(thermo.GetParameterValue("UTraget")), 1)
-                               AssertStats(thermo, "", 1, {{3, 98.1, 100.4, 95.9, 2.3}})
-                           End Sub)
+        Dim thermo As ReportDocument = MakeReport(New ThermoPrintReport(UserID), "ThermoDataCondition1")
+        Assert.Equal({"100.4", "97.9", "95.9"}, Column(thermo, "MR_Value1"))
+        Assert.Equal(99.5, Convert.ToDouble(thermo.GetParameterValue("UTraget")), 1)
+        AssertStats(thermo, "", 1, {{3, 98.1, 100.4, 95.9, 2.3}})
     End Sub
 End Class

@@ -17,9 +17,9 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' Fills a profile's fields and saves it with its own button; returns what the program said.
+    ''' Fills a profile's fields and saves it with its own button.
     ''' </summary>
-    Private Shared Function SaveProfile(ByVal up As UserProfile, ByVal name As String) As List(Of String)
+    Private Shared Sub SaveProfile(ByVal up As UserProfile, ByVal name As String)
         up.TB_UserName.Text = name
         up.TB_Height.Text = "170"
         up.TB_Weight.Text = "60"
@@ -31,23 +31,29 @@ Public Class StartTests
         up.TB_Dia_TragetU.Text = "90"
         up.TB_Thermo_TargetL.Text = "36"
         up.TB_Thermo_TargetU.Text = "37.5"
-        Return CloseDialogs(Sub() Raise(up, "PB_Save_Click"))
-    End Function
+        Raise(up, "PB_Save_Click")
+    End Sub
 
     ''' <summary>
-    ''' Adds a user through the wizard: profile, then software settings with the given units.
+    ''' Adds a user through the wizard that the login panel's Add New opens: Next before the
+    ''' profile is saved, the profile, then software settings with the given height unit and OK;
+    ''' or Cancel once the profile is saved. Returns what the program said.
     ''' </summary>
-    Private Shared Function AddThroughWizard(ByVal name As String, ByVal heightUnit As Integer) As List(Of String)
-        Dim wizard As New AddNewUser(AddNewUser.FType.AddNew)
-        Dim said As List(Of String) = CloseDialogs(Sub()
-                                                       wizard.Show()
-                                                       wizard.B_Next.PerformClick()
-                                                   End Sub)
-        said.AddRange(SaveProfile(CType(wizard.P_Step.Controls(0), UserProfile), name))
-        said.AddRange(CloseDialogs(Sub() wizard.B_Next.PerformClick()))
-        CType(wizard.P_Step.Controls(0), SoftwareSet).CB_HeightUnit.SelectedValue = heightUnit
-        said.AddRange(CloseDialogs(Sub() wizard.B_Next.PerformClick()))
-        Return said
+    Private Shared Function AddThroughWizard(ByVal name As String, ByVal heightUnit As Integer, Optional ByVal cancel As Boolean = False) As List(Of String)
+        Return CloseDialogs(Sub() Raise(MainForm.Default, "B_AddNew_Click"),
+                            Sub(f)
+                                Dim wizard As AddNewUser = TryCast(f, AddNewUser)
+                                If wizard Is Nothing Then Return
+                                wizard.B_Next.PerformClick()
+                                SaveProfile(CType(wizard.P_Step.Controls(0), UserProfile), name)
+                                If cancel Then
+                                    wizard.B_Cancel.PerformClick()
+                                    Return
+                                End If
+                                wizard.B_Next.PerformClick()
+                                CType(wizard.P_Step.Controls(0), SoftwareSet).CB_HeightUnit.SelectedValue = heightUnit
+                                wizard.B_Next.PerformClick()
+                            End Sub)
     End Function
 
     Private Shared Function IdOf(ByVal name As String) As String
@@ -75,7 +81,9 @@ Public Class StartTests
     <Fact>
     Public Sub TheWizardStoresTheProfileAndTheSettingsInTheirColumns()
         Dim said As List(Of String) = AddThroughWizard("Ann", 1)
-        Assert.Equal({"Teldalor: Please save the user profile first.", "Teldalor: Saved."}, said)
+        Assert.Equal({"Teldalor", "Teldalor: Please save the user profile first.", "Teldalor: Saved."}, said)
+        Dim up As DataRow = New GetData().getUserDataTable(IdOf("Ann")).Rows(0)
+        Assert.Equal({37.5, 36.0, 60.0}, {CDbl(up("UP_ThermoTargetU")), CDbl(up("UP_ThermoTargetL")), CDbl(up("UP_Dia_TargetL"))})
         Dim us As DataRow = New GetData().getUserSystemSetTable(IdOf("Ann")).Rows(0)
         ' Height is chosen; weight and temperature keep their first items (lb, Fahrenheit).
         Assert.Equal({1, 2, 2}, {CInt(us("US_HeightUnit")), CInt(us("US_WeightUnit")), CInt(us("US_ThermoUnit"))})
@@ -86,6 +94,13 @@ Public Class StartTests
             AddThroughWizard("User" & i, 1)
         Next
         Assert.False(MainForm.Default.B_AddNew.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub TheWizardLeftBeforeOkLeavesNoUser()
+        AddThroughWizard("Ann", 1)
+        AddThroughWizard("Bob", 1, cancel:=True)
+        Assert.Equal({"Ann"}, New GetData().getUserName().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("UP_Name"))).ToArray())
     End Sub
 
     <Fact>
@@ -131,6 +146,10 @@ Public Class StartTests
         Dim ss As New SoftwareSet(IdOf("Ann"), SoftwareSet.SoftwareSetType.Edit)
         host.Controls.Add(ss)
         host.Show()
+        ' A meter with two users (TD-3261) offers both; the one chosen is saved.
+        ss.CB_Meter.SelectedValue = 12
+        Assert.Equal({"User 1", "User 2"}, ss.cb_UserNo.Items.Cast(Of String).ToArray())
+        ss.cb_UserNo.SelectedIndex = 1
         ss.CB_BGUnit.SelectedValue = 2
         ss.CB_Language.SelectedValue = 2
         ss.CB_Auto.Checked = False
@@ -142,7 +161,8 @@ Public Class StartTests
         Assert.Equal(3, Settings.SCom)
         Assert.Equal("語言", ss.Label1.Text)
         Dim us As DataRow = New GetData().getUserSystemSetTable(IdOf("Ann")).Rows(0)
-        Assert.Equal({2, 2, 3}, {CInt(us("US_BGUnit")), CInt(us("US_Lang")), CInt(us("US_COM"))})
+        Assert.Equal({2, 2, 3, 12, 2}, {CInt(us("US_BGUnit")), CInt(us("US_Lang")), CInt(us("US_COM")), CInt(us("US_Meter")), CInt(us("US_UserNo"))})
+        Assert.Equal(2, Settings.SUserNo)
         ' Logging in again reads the stored settings back.
         ResetSettings()
         Settings.SUserID = IdOf("Ann")

@@ -7,7 +7,6 @@ namespace TeldaLor.PcLink.Connection
     public enum BaudRateType
     {
         Baud9600 = 9600,
-        Baud19200 = 19200,
-        Baud57600 = 57600
+        Baud19200 = 19200
     }
 }

@@ -8,9 +8,5 @@ namespace TeldaLor.PcLink.Exceptions
         public CheckSumException() : base()
         {
         }
-
-        public CheckSumException(string message) : base(message)
-        {
-        }
     }
 }

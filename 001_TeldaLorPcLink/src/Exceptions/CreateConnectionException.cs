@@ -5,10 +5,6 @@ namespace TeldaLor.PcLink.Exceptions
     /// </summary>
     public class CreateConnectionException : System.Exception
     {
-        public CreateConnectionException() : base()
-        {
-        }
-
         public CreateConnectionException(string message) : base(message)
         {
         }

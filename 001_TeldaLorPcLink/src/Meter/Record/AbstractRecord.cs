@@ -25,11 +25,6 @@ namespace TeldaLor.PcLink.Meter.Record
             this.measureDateTime = ToDateTime(rawRecord, 0);
         }
 
-        public byte[] RecordRawBytes
-        {
-            get { return recordRawBytes; }
-        }
-
         public System.DateTime MeasureDateTime
         {
             get { return measureDateTime; }

@@ -22,19 +22,9 @@ namespace TeldaLor.PcLink.Meter.Record
             get { return projectNo; }
         }
 
-        public string SerialNo
-        {
-            get { return serialNo; }
-        }
-
         public int UserAmount
         {
             get { return userAmount; }
-        }
-
-        public override string ToString()
-        {
-            return "ProjectNo:" + ProjectNo + ",SerialNo:" + SerialNo + ",UserAmount:" + UserAmount;
         }
     }
 }
