@@ -122,6 +122,7 @@ Public Class BGDataList
         If e.RowIndex >= 0 Then
             Dim BGForm As New BGResultEditForm(BGDataGridView1.Rows(e.RowIndex))
             BGForm.ShowDialog()
+            BGForm.Dispose()
         End If
         Apply_Data(True)
     End Sub

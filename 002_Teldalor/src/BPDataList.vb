@@ -121,6 +121,7 @@ Public Class BPDataList
             ' rewritten by chFormValue_BP.
             Dim bpResultEditForm As New BPResultEditForm(BPDataGridView1.Rows(e.RowIndex))
             bpResultEditForm.ShowDialog()
+            bpResultEditForm.Dispose()
         End If
         ' The list reloads even after a header double-click, so edits saved in the dialog always
         ' appear.

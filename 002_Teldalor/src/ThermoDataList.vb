@@ -107,6 +107,7 @@ Public Class ThermoDataList
         If e.RowIndex >= 0 Then 'avoid double click on the header
             Dim oBPEditForm As ThermoResultEditForm1 = New ThermoResultEditForm1(Me.BPDataGridView1.Rows(e.RowIndex))
             oBPEditForm.ShowDialog()
+            oBPEditForm.Dispose()
         End If
         ' The list reloads after the dialog closes so edits show, and also after a header
         ' double-click.

@@ -43,8 +43,8 @@ Public Class ListTests
     End Sub
 
     ''' <summary>
-    ''' Double-clicks a row; its edit form is changed by edit and saved, then disposed (the list
-    ''' leaves that to the finalizer, which fails under Mono).
+    ''' Double-clicks a row; its edit form is changed by edit and saved, and the list disposes it
+    ''' (left to the finalizer, that fails under Mono and ends the program).
     ''' </summary>
     Private Sub EditRow(ByVal list As Control, ByVal handler As String, ByVal row As Integer, ByVal edit As Action(Of Form))
         Dim form As Form = Nothing
@@ -52,7 +52,7 @@ Public Class ListTests
                                                                         edit(f)
                                                                         form = f
                                                                     End Sub)
-        form.Dispose()
+        Assert.True(form.IsDisposed)
         Assert.Equal("Teldalor: OK!", Said.Last())
     End Sub
 
