@@ -370,29 +370,28 @@ Public Class ThermoPrintReport
         ThermoReport1.SetParameterValue("AVG1", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max1", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))
         ThermoReport1.SetParameterValue("Min1", If(IsDBNull(thermoSummary.Rows(0)("VMIN")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMIN")))))
-        ' A spread in Fahrenheit takes the 9/5 scale but not the 32 degree offset.
-        ThermoReport1.SetParameterValue("SD1", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, If(My.Settings.SThermoUnit = 2, Round4To5(Convert.ToSingle(thermoSummary.Rows(0)("VSD")) / 10 * 9 / 5), chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD"))))))
+        ThermoReport1.SetParameterValue("SD1", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, chFormSpread_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD")))))
 
         thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange, upperTarget, 0)
         ThermoReport1.SetParameterValue("N2", If(IsDBNull(thermoSummary.Rows(0)("VCOU")), 0, thermoSummary.Rows(0)("VCOU")))
         ThermoReport1.SetParameterValue("AVG2", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max2", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))
         ThermoReport1.SetParameterValue("Min2", If(IsDBNull(thermoSummary.Rows(0)("VMIN")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMIN")))))
-        ThermoReport1.SetParameterValue("SD2", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, If(My.Settings.SThermoUnit = 2, Round4To5(Convert.ToSingle(thermoSummary.Rows(0)("VSD")) / 10 * 9 / 5), chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD"))))))
+        ThermoReport1.SetParameterValue("SD2", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, chFormSpread_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD")))))
 
         thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange, upperTarget, lowerTarget)
         ThermoReport1.SetParameterValue("N3", If(IsDBNull(thermoSummary.Rows(0)("VCOU")), 0, thermoSummary.Rows(0)("VCOU")))
         ThermoReport1.SetParameterValue("AVG3", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max3", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))
         ThermoReport1.SetParameterValue("Min3", If(IsDBNull(thermoSummary.Rows(0)("VMIN")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMIN")))))
-        ThermoReport1.SetParameterValue("SD3", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, If(My.Settings.SThermoUnit = 2, Round4To5(Convert.ToSingle(thermoSummary.Rows(0)("VSD")) / 10 * 9 / 5), chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD"))))))
+        ThermoReport1.SetParameterValue("SD3", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, chFormSpread_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD")))))
 
         thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange, 0, lowerTarget)
         ThermoReport1.SetParameterValue("N4", If(IsDBNull(thermoSummary.Rows(0)("VCOU")), 0, thermoSummary.Rows(0)("VCOU")))
         ThermoReport1.SetParameterValue("AVG4", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max4", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))
         ThermoReport1.SetParameterValue("Min4", If(IsDBNull(thermoSummary.Rows(0)("VMIN")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMIN")))))
-        ThermoReport1.SetParameterValue("SD4", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, If(My.Settings.SThermoUnit = 2, Round4To5(Convert.ToSingle(thermoSummary.Rows(0)("VSD")) / 10 * 9 / 5), chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD"))))))
+        ThermoReport1.SetParameterValue("SD4", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, chFormSpread_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD")))))
 
         ThermoReport1.SetParameterValue("TName", MainForm.rm.GetString("UserProfile_Name"))
         ThermoReport1.SetParameterValue("TBirthday", MainForm.rm.GetString("UserProfile_Birthday"))
@@ -454,4 +453,13 @@ Public Class ThermoPrintReport
     Private Sub BgDataCondition1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
+
+    ''' <summary>
+    ''' A spread (SD) in the unit shown: in Fahrenheit it takes the 9/5 scale but not the 32 degree
+    ''' offset of chFormValue_Thermo.
+    ''' </summary>
+    Private Shared Function chFormSpread_Thermo(ByVal IValue As Single) As Single
+        If My.Settings.SThermoUnit = 2 Then Return Round4To5(IValue / 10 * 9 / 5)
+        Return chFormValue_Thermo(IValue)
+    End Function
 End Class

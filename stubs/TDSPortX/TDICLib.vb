@@ -119,7 +119,8 @@ Namespace Global.TDSPortX
             Dim lines As List(Of String) = MeterLines()
             Dim f() As String = Frame.Split(","c)
             If Not Opened OrElse lines Is Nothing OrElse f.Length <> 7 OrElse f(0) <> "51" OrElse f(6) <> "A3" Then Return ""
-            Dim count As Integer = Readings(lines(0), 0).Count
+            ' Lines 0 and 1 are the model and the clock; the rest are the readings.
+            Dim count As Integer = lines.Count - 2
             Dim reply As New List(Of Integer) From {&H51, Convert.ToInt32(f(1), 16), count And &HFF, (count >> 8) And &HFF, 0, 0, &HA5}
             Dim sum As Integer = 0
             For Each b As Integer In reply
