@@ -192,6 +192,8 @@ Friend Class AboutBox1
     End Sub
 
     Private Sub PBConnectTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PBConnectTest.Click
+        ' The scan shares one port object, so a click while it runs starts no second one.
+        If bgWork1 IsNot Nothing AndAlso bgWork1.IsBusy Then Exit Sub
         PB1.Visible = True
         bgWork1 = New BackgroundWorker
         AddHandler bgWork1.DoWork, AddressOf Me.bgWork1_DoWork
@@ -369,14 +371,16 @@ Friend Class AboutBox1
 
     ''' <summary>
     ''' Runs on the UI thread once the work ends, even if it threw, so the busy picture always gets
-    ''' hidden.
+    ''' hidden and an error is shown.
     ''' </summary>
     Private Sub bgWork1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         PB1.Visible = False
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     Private Sub bgWork_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         PB1.Visible = False
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
 End Class

@@ -195,8 +195,9 @@ Public Class BGDataList
     Private Sub PB_Del_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_Del.Click
 
         Dim iresult As Integer
-        ' Requires a selected row, and only the first is used. The grid allows one (MultiSelect is
-        ' False).
+        ' Does nothing without a selected row, and only the first is used. The grid allows one
+        ' (MultiSelect is False).
+        If BGDataGridView1.SelectedRows.Count = 0 Then Exit Sub
         iresult = BGDataTable.delBGData(CInt(BGDataGridView1.SelectedRows.Item(0).Cells("MR_AutoID").Value))
         ' A result of zero or less is reported as an error, and the grid is reloaded either way.
         If iresult > 0 Then
@@ -273,7 +274,7 @@ Public Class BGDataList
                         ' and the outer Catch reports Export_Fail.
                         For i As Int16 = 0 To Me.BGDataGridView1.RowCount - 1
                             sExCSV = String.Empty
-                            sExCSV += (UserName & sDelimiter)
+                            sExCSV += (PublicFunction.CsvField(UserName) & sDelimiter)
 
                             dt = CDate(Me.BGDataGridView1.Rows(i).Cells("MR_Date").Value)
                             ' Dates are written as yyyy/MM/dd whatever the culture, padded with
@@ -288,8 +289,8 @@ Public Class BGDataList
                             sExCSV += (PublicFunction.Round4To5(CType(Me.BGDataGridView1.Rows(i).Cells("MR_Value1").Value.ToString.Trim, Single)) & sDelimiter)
 
                             ' A DBNull cell turns into empty text through ToString.
-                            sExCSV += (Me.BGDataGridView1.Rows(i).Cells("LI_Context").Value.ToString.Trim & sDelimiter)
-                            sExCSV += (Me.BGDataGridView1.Rows(i).Cells("MR_Note").Value.ToString.Trim)
+                            sExCSV += (PublicFunction.CsvField(Me.BGDataGridView1.Rows(i).Cells("LI_Context").Value.ToString.Trim) & sDelimiter)
+                            sExCSV += (PublicFunction.CsvField(Me.BGDataGridView1.Rows(i).Cells("MR_Note").Value.ToString.Trim))
 
                             sExData += sExCSV + System.Environment.NewLine
 
@@ -313,7 +314,7 @@ Public Class BGDataList
                             sExCSV += ("=""" & dt.Hour.ToString("D2") & ":" & dt.Minute.ToString("D2") & """" & sDelimiter)
                             sExCSV += (PublicFunction.Round4To5(CType(Me.BGDataGridView1.Rows(i).Cells("MR_Value1").Value.ToString.Trim, Single)) & sDelimiter)
                             sExCSV += ("=""" & Me.BGDataGridView1.Rows(i).Cells("LI_Context").Value.ToString.Trim & """" & sDelimiter)
-                            sExCSV += ("=""" & Me.BGDataGridView1.Rows(i).Cells("MR_Note").Value.ToString.Trim & """" & sDelimiter)
+                            sExCSV += ("=""" & Me.BGDataGridView1.Rows(i).Cells("MR_Note").Value.ToString.Trim & """")
 
                             sExData += sExCSV + System.Environment.NewLine
                         Next

@@ -448,6 +448,8 @@ Public Class BGPrintReport
         Dim frp As New ReportViewForm(report)
         ' ShowDialog blocks until the viewer closes. Focus then returns to the button.
         frp.ShowDialog()
+        frp.Dispose()
+        report.Dispose()
         PB_OK.Focus()
     End Sub
 

@@ -199,8 +199,9 @@ Public Class BPDataCondition
         Return ResultMaxX
     End Function
     ''' <summary>
-    ''' The input column starts at the widest radio button plus 15 px, but never left of 194. A
-    ''' widest button of 170 gives 194, and one of 200 gives 215.
+    ''' The input column starts at 194 while the widest radio button plus 5 px stays left of it, and
+    ''' at the widest button plus 15 px otherwise. A widest button of 170 gives 194, and one of 200
+    ''' gives 215.
     ''' </summary>
     Protected Sub AdjustObject()
         Dim ResultMaxX As Integer = 0

@@ -147,6 +147,7 @@ Public Class BPDataList
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        If Me.BPDataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim iResultTmp As Int32 = Me.BPDataTable.delBGData(Convert.ToInt32(Me.BPDataGridView1.SelectedRows(0).Cells("MR_AutoID").Value))
         If (iResultTmp > 0) Then
             MsgBox("OK!", , MainForm.rm.GetString("FormTitle"))
@@ -230,7 +231,7 @@ Public Class BPDataList
 
                             'User Name
                             FirstLine = String.Empty
-                            FirstLine = FirstLine + UserName + sDelimiter
+                            FirstLine = FirstLine + PublicFunction.CsvField(UserName) + sDelimiter
 
                             dtValue = Convert.ToDateTime(BPDataGridView1.Rows(j).Cells("MR_Date").Value)
                             ' Dates are always written as yyyy/MM/dd and times as 24-hour HH:mm
@@ -246,7 +247,7 @@ Public Class BPDataList
                             FirstLine = FirstLine & Round4To5(System.Convert.ToSingle(Me.BPDataGridView1.Rows(j).Cells("MR_Value1").Value.ToString.Trim)) & sDelimiter
                             FirstLine = FirstLine & Round4To5(System.Convert.ToSingle(Me.BPDataGridView1.Rows(j).Cells("MR_Value2").Value.ToString.Trim)) & sDelimiter
                             FirstLine = FirstLine + Me.BPDataGridView1.Rows(j).Cells("MR_Value3").Value.ToString.Trim + sDelimiter
-                            FirstLine = FirstLine + Me.BPDataGridView1.Rows(j).Cells("MR_Note").Value.ToString.Trim
+                            FirstLine = FirstLine + PublicFunction.CsvField(Me.BPDataGridView1.Rows(j).Cells("MR_Note").Value.ToString.Trim)
 
                             contents = contents + FirstLine & (Environment.NewLine)
                         Next
@@ -280,7 +281,7 @@ Public Class BPDataList
                             FirstLine = FirstLine & "=""" & Round4To5(System.Convert.ToSingle(Me.BPDataGridView1.Rows(k).Cells("MR_Value2").Value.ToString.Trim)) & """" & sDelimiter
 
                             FirstLine = FirstLine + "=""" + Me.BPDataGridView1.Rows(k).Cells("MR_Value3").Value.ToString.Trim + """" + sDelimiter
-                            FirstLine = FirstLine + "=""" + Me.BPDataGridView1.Rows(k).Cells("MR_Note").Value.ToString.Trim + """" + sDelimiter
+                            FirstLine = FirstLine + "=""" + Me.BPDataGridView1.Rows(k).Cells("MR_Note").Value.ToString.Trim + """"
                             contents = contents + FirstLine & (Environment.NewLine)
                         Next
 

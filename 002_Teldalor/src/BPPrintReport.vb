@@ -332,15 +332,15 @@ Public Class BPPrintReport
         ' getUserTargetFloat.
         If My.Settings.SBPUnit = 1 Then '單位為mmHg
             ' The report always receives the target values as strings.
-            BPRpt.SetParameterValue("Sys_LTraget", chFormValue_BP(getUserTarget(UserID, TargetType.UpperSysTarget)).ToString)
-            BPRpt.SetParameterValue("Sys_UTraget", chFormValue_BP(getUserTarget(UserID, TargetType.LowerSysTarget)).ToString)
-            BPRpt.SetParameterValue("Dia_LTraget", chFormValue_BP(getUserTarget(UserID, TargetType.UpperDiaTarget)).ToString)
-            BPRpt.SetParameterValue("Dia_UTraget", chFormValue_BP(getUserTarget(UserID, TargetType.LowerDiaTarget)).ToString)
+            BPRpt.SetParameterValue("Sys_LTraget", chFormValue_BP(getUserTarget(UserID, TargetType.LowerSysTarget)).ToString)
+            BPRpt.SetParameterValue("Sys_UTraget", chFormValue_BP(getUserTarget(UserID, TargetType.UpperSysTarget)).ToString)
+            BPRpt.SetParameterValue("Dia_LTraget", chFormValue_BP(getUserTarget(UserID, TargetType.LowerDiaTarget)).ToString)
+            BPRpt.SetParameterValue("Dia_UTraget", chFormValue_BP(getUserTarget(UserID, TargetType.UpperDiaTarget)).ToString)
         Else
-            BPRpt.SetParameterValue("Sys_LTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.UpperSysTarget)).ToString)
-            BPRpt.SetParameterValue("Sys_UTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.LowerSysTarget)).ToString)
-            BPRpt.SetParameterValue("Dia_LTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.UpperDiaTarget)).ToString)
-            BPRpt.SetParameterValue("Dia_UTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.LowerDiaTarget)).ToString)
+            BPRpt.SetParameterValue("Sys_LTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.LowerSysTarget)).ToString)
+            BPRpt.SetParameterValue("Sys_UTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.UpperSysTarget)).ToString)
+            BPRpt.SetParameterValue("Dia_LTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.LowerDiaTarget)).ToString)
+            BPRpt.SetParameterValue("Dia_UTraget", chFormValue_BP(getUserTargetFloat(UserID, TargetType.UpperDiaTarget)).ToString)
         End If
         BPRpt.SetParameterValue("BP_Unit", getGroupContext("en", "BPUnit", My.Settings.SBPUnit))
         ' The numeric unit setting is passed as its own parameter, next to the unit name.
@@ -452,6 +452,8 @@ Public Class BPPrintReport
         Me.Cursor = Cursors.Default
         Dim form As New ReportViewForm(BPRpt)
         form.ShowDialog()
+        form.Dispose()
+        BPRpt.Dispose()
         PB_OK.Focus()
     End Sub
 

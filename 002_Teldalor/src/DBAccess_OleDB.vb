@@ -38,13 +38,13 @@ Public Class DBAccess_OleDB
 
     ''' <summary>
     ''' Opens the connection if needed and leaves it open, because the returned reader reads through
-    ''' it.
+    ''' it; closing the reader closes the connection.
     ''' </summary>
     Public Function ExecuteCmdPar(ByVal SQL As String, Optional ByVal parameters As OleDbParameterCollection = Nothing) As OleDbDataReader
         If objConn.State <> ConnectionState.Open Then
             objConn.Open()
         End If
-        Return getCommand(SQL, parameters).ExecuteReader()
+        Return getCommand(SQL, parameters).ExecuteReader(CommandBehavior.CloseConnection)
     End Function
 
     ''' <summary>

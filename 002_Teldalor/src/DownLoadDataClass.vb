@@ -178,6 +178,7 @@ Public Class DownLoadDataClass
         dTable.Columns.Add("MBGType")
         dTable.Columns.Add("MNote")
 
+        Dim form1 As DownLoadState = Nothing
         Try
             Dim intNum As Integer
             Dim i As Integer
@@ -192,7 +193,7 @@ Public Class DownLoadDataClass
                 Return Nothing
             End If
 
-            Dim form1 As New DownLoadState
+            form1 = New DownLoadState
             form1.Owner = Form.ActiveForm
             form1.Label1.Text = ""
             ' The maximum is capped at the number of records actually read, so the increments
@@ -268,6 +269,7 @@ Public Class DownLoadDataClass
             form1.Close()
             Return dTable
         Catch ex As Exception
+            If form1 IsNot Nothing Then form1.Close()
             MessageBox.Show("GetLastNRecord Error" + ex.Message)
             Return Nothing
         End Try
@@ -293,6 +295,7 @@ Public Class DownLoadDataClass
         dTable.Columns.Add("MBGType")
         dTable.Columns.Add("MNote")
 
+        Dim form1 As DownLoadState = Nothing
         Try
             Dim intNum As Integer
             Dim i As Integer
@@ -306,7 +309,7 @@ Public Class DownLoadDataClass
                 Return Nothing
             End If
 
-            Dim form1 As New DownLoadState
+            form1 = New DownLoadState
             form1.Owner = Form.ActiveForm
             form1.Label1.Text = ""
             form1.ProgressBar1.Maximum = Math.Min(intNum, N)
@@ -366,6 +369,7 @@ Public Class DownLoadDataClass
             form1.Close()
             Return dTable
         Catch ex As Exception
+            If form1 IsNot Nothing Then form1.Close()
             MessageBox.Show("GetLastNRecord Error" + ex.Message)
             Return Nothing
         End Try

@@ -211,11 +211,11 @@ Public Class GetData
             ' limit and T2 the inclusive lower limit. For example, T1 = 37.5 and T2 = 36 keeps 36
             ' through 37.5.
             If T1 <> 0 And T2 = 0 Then
-                cmd &= " and MR_Value1 > " & T1
+                cmd &= " and MR_Value1 > " & T1.ToString(Globalization.CultureInfo.InvariantCulture)
             ElseIf T1 = 0 And T2 <> 0 Then
-                cmd &= " and MR_Value1 < " & T2
+                cmd &= " and MR_Value1 < " & T2.ToString(Globalization.CultureInfo.InvariantCulture)
             ElseIf T1 <> 0 And T2 <> 0 Then
-                cmd &= " and MR_Value1 <= " & T1 & " and MR_Value1 >= " & T2
+                cmd &= " and MR_Value1 <= " & T1.ToString(Globalization.CultureInfo.InvariantCulture) & " and MR_Value1 >= " & T2.ToString(Globalization.CultureInfo.InvariantCulture)
             End If
 
             dt = da.GetDataTable(cmd)
@@ -483,6 +483,7 @@ Public Class GetData
                 mID = dr.GetString(0)
 
             End If
+            dr.Close()
             Return mID
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -504,6 +505,7 @@ Public Class GetData
                 mID = dr.GetString(0)
 
             End If
+            dr.Close()
             Return mID
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -524,6 +526,7 @@ Public Class GetData
                 ' GetBoolean needs a Yes/No column. No matching row gives False.
                 mID = dr.GetBoolean(0)
             End If
+            dr.Close()
             Return mID
 
         Catch ex As Exception
@@ -545,6 +548,7 @@ Public Class GetData
                 ' returns 0, the same value as "no row".
                 mID = Convert.ToInt32(dr.GetValue(0))
             End If
+            dr.Close()
             Return mID
 
         Catch ex As Exception
@@ -563,6 +567,7 @@ Public Class GetData
             If dr.Read() Then
                 mID = Convert.ToInt32(dr.GetValue(0))
             End If
+            dr.Close()
             Return mID
 
         Catch ex As Exception
@@ -580,6 +585,7 @@ Public Class GetData
             If dr.Read() Then
                 mID = dr.GetString(0)
             End If
+            dr.Close()
             Return mID
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -602,6 +608,7 @@ Public Class GetData
             If dr.Read() Then
                 mID = dr.GetString(0)
             End If
+            dr.Close()
             Return mID
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -624,6 +631,7 @@ Public Class GetData
             If dr.Read() Then
                 mID = dr.GetString(0)
             End If
+            dr.Close()
             Return mID
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -1466,6 +1474,7 @@ Public Class GetData
                 Num = System.Convert.ToInt16(dr.GetValue(0))
 
             End If
+            dr.Close()
 
             If Num > 0 Then
                 Return True
@@ -1496,6 +1505,7 @@ Public Class GetData
             If dr.Read() Then
                 Num = Convert.ToInt16(dr.GetValue(0))
             End If
+            dr.Close()
 
             If Num > 0 Then
                 Return True
@@ -1527,6 +1537,7 @@ Public Class GetData
             If dr.Read() Then
                 Num = Convert.ToInt32(dr.GetValue(0))
             End If
+            dr.Close()
 
             If Num > 0 Then
                 Return False
@@ -1558,6 +1569,7 @@ Public Class GetData
                 Num = Convert.ToInt16(dr.GetValue(0))
 
             End If
+            dr.Close()
 
             Return Num
 

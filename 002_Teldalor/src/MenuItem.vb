@@ -109,7 +109,9 @@ Public Class MenuItem
         m_Height = Me.Height \ 2 - m_Height / 2
 
         gg.DrawString(LabelStr, f, s, 0, m_Height)
+        gg.Dispose() : br.Dispose() : s.Dispose() : f.Dispose() : gp.Dispose()
 
+        If Me.Panel1.BackgroundImage IsNot Nothing Then Me.Panel1.BackgroundImage.Dispose()
         Me.Panel1.BackgroundImage = gb
 
         Me.Panel1.Refresh()
@@ -124,6 +126,7 @@ Public Class MenuItem
             Panel1 = New Panel
         End If
 
+        If Me.Panel1.BackgroundImage IsNot Nothing Then Me.Panel1.BackgroundImage.Dispose()
         Me.Panel1.BackgroundImage = Nothing
 
         Dim gg As Graphics
@@ -140,6 +143,7 @@ Public Class MenuItem
         m_Height = Me.Height \ 2 - m_Height / 2
 
         gg.DrawString(LabelStr, f, s, 0, m_Height)
+        gg.Dispose() : s.Dispose() : f.Dispose()
 
         Me.Panel1.BackgroundImage = gb
 

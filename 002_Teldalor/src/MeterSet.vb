@@ -8,7 +8,8 @@ Imports Teldalor.MainForm
 Public Class MeterSet
 
     ''' <summary>
-    ''' DLObj serves the serial path and DLHID the HID path. isHID picks which one later steps use.
+    ''' DLObj serves the serial path and DLHID the HID path. isHID picks which one the clear tab's
+    ''' later steps use, TisHID the same for the clock tab.
     ''' </summary>
     Private DLObj As DownLoadDataClass
     ''' <summary>
@@ -21,6 +22,7 @@ Public Class MeterSet
     Private UserID As String
     Private DLHID As DownLoadPCLinkLib
     Private isHID As Boolean
+    Private TisHID As Boolean
 
     ''' <summary>
     ''' UserID is kept for PB_Next2_Click, which looks up the user's meter number.
@@ -39,6 +41,7 @@ Public Class MeterSet
     Private Sub TabPage1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage1.Paint
         Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
         e.Graphics.FillRectangle(brush, e.ClipRectangle)
+        brush.Dispose()
 
     End Sub
 
@@ -231,7 +234,7 @@ Public Class MeterSet
                 If CheckBox1.Checked = False Then
                     ' Manual port numbers must be 1 to 99. The auto case skips this because its
                     ' text is "0".
-                    If Convert.ToInt32(TB_Com.Text) <= 0 OrElse Convert.ToInt32(TB_Com.Text) > 99 Then
+                    If Not Int16.TryParse(TB_Com.Text, ComNo) OrElse ComNo <= 0 OrElse ComNo > 99 Then
                         MsgBox(MainForm.rm.GetString("Msg_ComportNum"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                         Exit Sub
                     End If
@@ -305,6 +308,7 @@ Public Class MeterSet
     Private Sub TabPage2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage2.Paint
         Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
         e.Graphics.FillRectangle(brush, e.ClipRectangle)
+        brush.Dispose()
 
     End Sub
 
@@ -377,8 +381,8 @@ Public Class MeterSet
     Private Sub PB_Back2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_Back2.Click
         Dim obj As New GetData
         ' isHID is read again because a failed HID attempt set it False. getMeterType is keyed by
-        ' the 1-based list position of TCB_Meter.
-        isHID = obj.getMeterType(TCB_Meter.SelectedIndex + 1)
+        ' the 1-based list position of CB_Meter.
+        isHID = obj.getMeterType(CB_Meter.SelectedIndex + 1)
         Panel1.Visible = True
         Panel3.Visible = False
     End Sub
@@ -406,14 +410,14 @@ Public Class MeterSet
     End Sub
 
     ''' <summary>
-    ''' Refreshes multi-user state and availability for both tabs, since bMultiUser and the clear
-    ''' tab's controls are shared.
+    ''' Refreshes the clock tab from its meter. The clear tab's multi-user flag and Next button follow
+    ''' the clear tab's own meter.
     ''' </summary>
     Private Sub TCB_Meter_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCB_Meter.DropDownClosed
 
         Dim obj As New GetData
         Dim MeterID As String = obj.getMeterID(TCB_Meter.Text)
-        If obj.getMeterUserNo(MeterID) > 1 Then
+        If obj.getMeterUserNo(obj.getMeterID(CB_Meter.Text)) > 1 Then
             bMultiUser = True
         Else
             bMultiUser = False
@@ -433,7 +437,7 @@ Public Class MeterSet
         End If
 
 
-        If IfOfferClearData(MeterID) Then
+        If IfOfferClearData(obj.getMeterID(CB_Meter.Text)) Then
             label8.Text = ""
             label8.Visible = False
             PB_Next.Visible = True
@@ -464,8 +468,8 @@ Public Class MeterSet
 
     Private Sub TPB_Back_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TPB_Back.Click
         Dim obj As New GetData
-        ' isHID is read again after a failed HID attempt, keyed by the 1-based list position.
-        isHID = obj.getMeterType(TCB_Meter.SelectedIndex + 1)
+        ' TisHID is read again after a failed HID attempt, keyed by the 1-based list position.
+        TisHID = obj.getMeterType(TCB_Meter.SelectedIndex + 1)
         Panel2.Visible = True
         Panel6.Visible = False
     End Sub
@@ -506,7 +510,7 @@ Public Class MeterSet
 
         ' The HID link is opened again here. A connect failure shows Msg_ComError. If setTime
         ' returns False, the user stays on Panel6 with no message.
-        If isHID = True Then
+        If TisHID = True Then
             If DLHID.ComWithMeter = True Then
 
                 If DLHID.setTime(newDatatime) = True Then
@@ -643,7 +647,7 @@ Public Class MeterSet
     Private Sub TPB_Next_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TPB_Next.Click
 
         MeterName = TCB_Meter.Text
-        If isHID = True Then
+        If TisHID = True Then
             DLHID = New DownLoadPCLinkLib(MeterName)
             Try
                 If DLHID.ComWithMeter = True Then
@@ -654,20 +658,20 @@ Public Class MeterSet
 
                 Else
                     '查看是否非HID儀器
-                    isHID = False
+                    TisHID = False
 
                     DLHID.disConnect()
                 End If
             Catch ex As Exception
                 '查看是否非HID儀器
-                isHID = False
+                TisHID = False
 
                 DLHID.disConnect()
             End Try
 
-            If isHID = False Then
+            If TisHID = False Then
                 '查看是否非HID儀器
-                isHID = False
+                TisHID = False
 
                 '重新判斷是否非HID儀器
                 TPB_Next_Click_1(Me, Nothing)
@@ -681,7 +685,7 @@ Public Class MeterSet
                 Exit Sub
             Else
                 If CheckBox2.Checked = False Then
-                    If Convert.ToInt32(Me.TTB_Com.Text) <= 0 OrElse Convert.ToInt32(Me.TTB_Com.Text) > 99 Then
+                    If Not Int16.TryParse(Me.TTB_Com.Text, ComNo) OrElse ComNo <= 0 OrElse ComNo > 99 Then
                         MsgBox(MainForm.rm.GetString("Msg_ComportNum"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                         Exit Sub
                     End If
@@ -776,8 +780,8 @@ Public Class MeterSet
     End Sub
 
     ''' <summary>
-    ''' Both combo handlers write the same isHID field, so it follows whichever combo changed last.
-    ''' It also runs while the list is bound and SelectedValue is set in MeterSet_Load.
+    ''' Each combo sets the link kind of its own tab (isHID, TisHID). It also runs while the list is
+    ''' bound and SelectedValue is set in MeterSet_Load.
     ''' </summary>
     Private Sub CB_Meter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_Meter.SelectedIndexChanged
         Dim obj As New GetData
@@ -786,6 +790,6 @@ Public Class MeterSet
 
     Private Sub TCB_Meter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCB_Meter.SelectedIndexChanged
         Dim obj As New GetData
-        isHID = obj.getMeterType(TCB_Meter.SelectedIndex + 1)
+        TisHID = obj.getMeterType(TCB_Meter.SelectedIndex + 1)
     End Sub
 End Class

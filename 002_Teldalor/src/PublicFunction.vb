@@ -596,6 +596,15 @@ Friend NotInheritable Class PublicFunction
         Dim cv As Single = Convert.ToSingle(strContent)
         If cv >= MinV AndAlso cv <= MaxV Then Return True Else Return False
     End Function
+
+    ''' <summary>
+    ''' A text field of a comma-delimited export: quoted, with its quotes doubled, when it holds a
+    ''' comma, a quote or a line break, so it stays one column of one row.
+    ''' </summary>
+    Public Shared Function CsvField(ByVal value As String) As String
+        If value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return value
+        Return """" & value.Replace("""", """""") & """"
+    End Function
 #End Region
 
 End Class

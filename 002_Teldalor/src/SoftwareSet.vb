@@ -257,9 +257,10 @@ Public Class SoftwareSet
     Private Sub PB_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_Save.Click
         ' In auto mode TB_COM already holds "0", so this check only catches an emptied manual
         ' port.
+        Dim iCom As Integer
         If TB_COM.Text.Trim = "" Then
             MsgBox(MainForm.rm.GetString("Msg_NotEmpty"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
-        ElseIf CB_Auto.Checked = False AndAlso ((Convert.ToInt32(TB_COM.Text) <= 0) OrElse (Convert.ToInt32(TB_COM.Text) > 99)) Then
+        ElseIf CB_Auto.Checked = False AndAlso (Not Integer.TryParse(TB_COM.Text, iCom) OrElse (iCom <= 0) OrElse (iCom > 99)) Then
             MsgBox(MainForm.rm.GetString("Msg_ComportNum"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         Else
             Dim getData As New GetData
@@ -344,8 +345,6 @@ Public Class SoftwareSet
         CB_Auto.Visible = Not meterType
         Label4.Visible = Not meterType
         Try
-            PB_MeterPicture.Image = Image.FromFile("image\" & getData.getMeterName(Convert.ToInt32(CB_Meter.SelectedIndex + 1)) & ".jpg")
-
             cb_UserNo.Items.Clear()
             Dim meterusrno As Integer
             meterusrno = getData.getMeterUserNo(Convert.ToInt32(CB_Meter.SelectedIndex + 1))
@@ -361,6 +360,10 @@ Public Class SoftwareSet
                 cb_UserNo.Enabled = False
                 bMultiUser = False
             End If
+            ' The picture is loaded last, so a missing file leaves the user list set up. The
+            ' previous picture is let go, which unlocks its file.
+            If PB_MeterPicture.Image IsNot Nothing Then PB_MeterPicture.Image.Dispose()
+            PB_MeterPicture.Image = Image.FromFile("image\" & getData.getMeterName(Convert.ToInt32(CB_Meter.SelectedIndex + 1)) & ".jpg")
         Catch
             PB_MeterPicture.Image = Nothing
             PB_MeterPicture.BackColor = Color.LightSteelBlue

@@ -129,6 +129,7 @@ Public Class ThermoDataList
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Me.BPDataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim retSuccess As Integer = BPDataTable.delBGData(Convert.ToInt32(Me.BPDataGridView1.SelectedRows(0).Cells("MR_AutoID").Value))
         If retSuccess > 0 Then
             MsgBox("OK!", MsgBoxStyle.OkOnly, My.Forms.MainForm.rm.GetString("FormTitle"))
@@ -195,7 +196,7 @@ Public Class ThermoDataList
                     For iRow = 0 To (BPDataGridView1.RowCount - 1)
                         sData = String.Empty
                         ' User Name
-                        sData = sData & UserName & sDelimiter
+                        sData = sData & PublicFunction.CsvField(UserName) & sDelimiter
 
                         dExportTime = Convert.ToDateTime(BPDataGridView1.Rows.Item(iRow).Cells("MR_Date").Value)
                         ' D4 and D2 pad the parts, so year 987, month 3, day 5 give "0987/03/05".
@@ -204,7 +205,7 @@ Public Class ThermoDataList
                         sData = sData & dExportTime.Hour.ToString("D2") & ":" & dExportTime.Minute.ToString("D2") & sDelimiter
                         sData = sData & PublicFunction.myRound(Convert.ToSingle(BPDataGridView1.Rows.Item(iRow).Cells("MR_Value1").Value)).ToString() & sDelimiter
                         ' A DBNull note exports as empty text, since DBNull's ToString is empty.
-                        sData = sData & BPDataGridView1.Rows.Item(iRow).Cells("MR_Note").Value.ToString.Trim
+                        sData = sData & PublicFunction.CsvField(BPDataGridView1.Rows.Item(iRow).Cells("MR_Note").Value.ToString.Trim)
 
                         sData1 = sData1 + sData + System.Environment.NewLine
                     Next
@@ -214,7 +215,6 @@ Public Class ThermoDataList
                     sData1 = sData1 + sData + System.Environment.NewLine
 
                     ' Each field is written as ="..." so a spreadsheet keeps it as literal text.
-                    ' Rows here also end with a trailing tab.
                     For iRow2 = 0 To (BPDataGridView1.RowCount - 1)
                         sData = String.Empty
                         ' User Name
@@ -225,7 +225,7 @@ Public Class ThermoDataList
                         dExportTime = Convert.ToDateTime(BPDataGridView1.Rows.Item(iRow2).Cells("MR_Time").Value)
                         sData = sData & "=" & Chr(34) & dExportTime.Hour.ToString("D2") & ":" & dExportTime.Minute.ToString("D2") & Chr(34) & sDelimiter
                         sData = sData & "=" & Chr(34) & PublicFunction.myRound(Convert.ToSingle(BPDataGridView1.Rows.Item(iRow2).Cells("MR_Value1").Value)).ToString() & Chr(34) & sDelimiter
-                        sData = sData & "=" & Chr(34) & BPDataGridView1.Rows.Item(iRow2).Cells("MR_Note").Value.ToString.Trim & Chr(34) & sDelimiter
+                        sData = sData & "=" & Chr(34) & BPDataGridView1.Rows.Item(iRow2).Cells("MR_Note").Value.ToString.Trim & Chr(34)
 
                         sData1 = sData1 + sData + System.Environment.NewLine
                     Next

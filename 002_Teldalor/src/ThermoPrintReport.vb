@@ -422,6 +422,8 @@ Public Class ThermoPrintReport
         ' The viewer is modal. Focus returns to the button only after it closes.
         Dim fReportView As New ReportViewForm(ThermoReport1)
         fReportView.ShowDialog()
+        fReportView.Dispose()
+        ThermoReport1.Dispose()
 
         PB_OK.Focus()
     End Sub

@@ -507,8 +507,8 @@ Public Class UserProfile
         End If
         If r > 0 Then
             MsgBox(MainForm.rm.GetString("SoftwareSet_SaveOK"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
-            ' Reloads the slot pickers from the stored row for UserID, so the screen shows what
-            ' was actually written.
+            ' Reloads the slot pickers from the stored row, so the screen shows what was actually
+            ' written.
             Call RefTimeList()
             MainForm.REflashUserName()
         Else
@@ -522,7 +522,7 @@ Public Class UserProfile
     ''' </summary>
     Private Sub RefTimeList()
         Dim G As New GetData
-        Dim NDT As DataTable = G.getUserDataTable(UserID)
+        Dim NDT As DataTable = G.getUserDataTable(TB_UserID.Text.Trim)
         DTP_Time1_B.Value = Convert.ToDateTime("2006/10/20 00:00")
         DTP_Time1.Value = NDT.Rows(0).Item("UP_Time1")
         DTP_Time2_B.Value = DateAdd(DateInterval.Minute, 1, Convert.ToDateTime(NDT.Rows(0).Item("UP_Time1")))
@@ -548,12 +548,14 @@ Public Class UserProfile
     Private Sub TabPage1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage1.Paint
         Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
         e.Graphics.FillRectangle(brush, e.ClipRectangle)
+        brush.Dispose()
         PB_Default.Visible = False
     End Sub
 
     Private Sub TabPage2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TabPage2.Paint
         Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
         e.Graphics.FillRectangle(brush, e.ClipRectangle)
+        brush.Dispose()
         PB_Default.Visible = True
     End Sub
 

@@ -29,15 +29,15 @@ Namespace Global.System.Data.OleDb
         ''' <summary>
         ''' The rows are read at once and the SQLite statement is let go, so a reader the caller
         ''' never closes holds no lock on the file (Jet's page locks let such a reader stay open
-        ''' beside later writes).
+        ''' beside later writes). With CloseConnection, closing the reader closes the connection.
         ''' </summary>
-        Public Function ExecuteReader() As OleDbDataReader
+        Public Function ExecuteReader(Optional ByVal behavior As CommandBehavior = CommandBehavior.Default) As OleDbDataReader
             If Connection.State <> ConnectionState.Open Then Throw New InvalidOperationException("ExecuteReader requires an open connection.")
             Dim table As New DataTable
             Using cmd As SqliteCommand = ToSqlite(), da As New SqliteDataAdapter(cmd)
                 da.Fill(table)
             End Using
-            Return New OleDbDataReader(table)
+            Return New OleDbDataReader(table, If(behavior = CommandBehavior.CloseConnection, Connection, Nothing))
         End Function
 
         Friend Function ToSqlite() As SqliteCommand

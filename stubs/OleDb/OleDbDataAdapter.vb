@@ -30,10 +30,16 @@ Namespace Global.System.Data.OleDb
     Public NotInheritable Class OleDbDataReader
 
         Private ReadOnly Table As DataTable
+        Private ReadOnly Owner As OleDbConnection
         Private Index As Integer = -1
 
-        Friend Sub New(ByVal rows As DataTable)
+        Friend Sub New(ByVal rows As DataTable, ByVal closes As OleDbConnection)
             Table = rows
+            Owner = closes
+        End Sub
+
+        Public Sub Close()
+            If Owner IsNot Nothing Then Owner.Close()
         End Sub
 
         Public Function Read() As Boolean

@@ -70,6 +70,10 @@ Public Class ListTests
         Dim rows As DataGridView = list.BGDataGridView1
         ' The default range is the last month, newest first, in mmol/L.
         Assert.Equal({7.8F, 7.0F}, Values(rows, "MR_Value1"))
+        ' Delete does nothing while no row is selected.
+        rows.ClearSelection()
+        Press(list, "PB_Del_Click")
+        Assert.Equal({7.8F, 7.0F}, Values(rows, "MR_Value1"))
 
         ' An edit changes the slot and the note of the chosen reading.
         EditRow(list, "BGDataGridView1_CellDoubleClick", 1, Sub(f)
@@ -94,7 +98,7 @@ Public Class ListTests
 
         ' The export writes the listed readings.
         Press(list, "PB_Export_Click")
-        Assert.Equal({"=""List Test""", "=""" & Today.AddMonths(-3).ToString("yyyy/MM/dd") & """", "=""00:00""", "5.5", "=""" & rows.Rows(0).Cells("LI_Context").Value.ToString() & """", "=""old""", ""}, Exported().Single().Split(ControlChars.Tab))
+        Assert.Equal({"=""List Test""", "=""" & Today.AddMonths(-3).ToString("yyyy/MM/dd") & """", "=""00:00""", "5.5", "=""" & rows.Rows(0).Cells("LI_Context").Value.ToString() & """", "=""old"""}, Exported().Single().Split(ControlChars.Tab))
     End Sub
 
     <Fact>
@@ -141,11 +145,11 @@ Public Class ListTests
         Press(list, "PB_OK_Click")
         Assert.Equal({96.8F, 98.6F}, Values(rows, "MR_Value1"))
 
-        EditRow(list, "BPDataGridView1_CellDoubleClick", 1, Sub(f) CType(f, ThermoResultEditForm1).TB_Note.Text = "fever?")
-        Assert.Equal("fever?", rows.Rows(1).Cells("MR_Note").Value.ToString())
+        EditRow(list, "BPDataGridView1_CellDoubleClick", 1, Sub(f) CType(f, ThermoResultEditForm1).TB_Note.Text = "fever, chills")
+        Assert.Equal("fever, chills", rows.Rows(1).Cells("MR_Note").Value.ToString())
 
         ExportFile = Path.ChangeExtension(ExportFile, ".txt")
         Press(list, "PB_Export_Click")
-        Assert.Equal({"List Test," & Today.AddDays(-1).ToString("yyyy/MM/dd") & ",07:00,96.8,", "List Test," & Today.AddYears(-2).ToString("yyyy/MM/dd") & ",08:00,98.6,fever?"}, Exported())
+        Assert.Equal({"List Test," & Today.AddDays(-1).ToString("yyyy/MM/dd") & ",07:00,96.8,", "List Test," & Today.AddYears(-2).ToString("yyyy/MM/dd") & ",08:00,98.6,""fever, chills"""}, Exported())
     End Sub
 End Class

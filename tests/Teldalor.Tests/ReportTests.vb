@@ -92,6 +92,7 @@ Public Class ReportTests
         AssertStats(report, "S_", 1, {{3, 118.33, 150, 85, 32.53}, {1, 150, 150, 150, 0}, {1, 120, 120, 120, 0}, {1, 85, 85, 85, 0}})
         AssertStats(report, "D_", 1, {{3, 76.67, 95, 55, 20.21}, {1, 95, 95, 95, 0}, {1, 80, 80, 80, 0}, {1, 55, 55, 55, 0}})
         AssertStats(report, "H_", 0, {{3, 70.33, 80, 61, 9.5}})
+        Assert.Equal({"90", "140", "60", "90"}, {"Sys_LTraget", "Sys_UTraget", "Dia_LTraget", "Dia_UTraget"}.Select(Function(n) CStr(report.GetParameterValue(n))))
     End Sub
 
     <Fact>
@@ -100,6 +101,16 @@ Public Class ReportTests
         Assert.Equal({"38", "36.6", "35.5"}, Column(report, "MR_Value1"))
         Assert.Equal("37.5", report.GetParameterValue("UTraget"))
         AssertStats(report, "", 1, {{3, 36.7, 38, 35.5, 1.253}, {1, 38, 38, 38, 0}, {1, 36.6, 36.6, 36.6, 0}, {1, 35.5, 35.5, 35.5, 0}})
+        ' A threshold in tenths with a fraction (37.55 degrees) where the decimal separator is a comma.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim above As DataTable = Nothing
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            CloseDialogs(Sub() above = New GetData(UserID).getThermoReportSTData(#12/1/2026#, #12/3/2026#, Nothing, Nothing, False, True, 375.5F, 0))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal(1, Convert.ToInt32(above.Rows(0)("VCOU")))
     End Sub
 
     <Fact>

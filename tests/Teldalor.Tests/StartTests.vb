@@ -146,15 +146,24 @@ Public Class StartTests
         Dim ss As New SoftwareSet(IdOf("Ann"), SoftwareSet.SoftwareSetType.Edit)
         host.Controls.Add(ss)
         host.Show()
-        ' A meter with two users (TD-3261) offers both; the one chosen is saved.
-        ss.CB_Meter.SelectedValue = 12
+        ' A meter with two users (TD-3261) offers both, with its picture or without; the one chosen
+        ' is saved.
+        Dim picture As String = Path.Combine(Application.StartupPath, "image", "TD-3261.jpg")
+        File.Move(picture, picture & ".away")
+        Try
+            ss.CB_Meter.SelectedValue = 12
+        Finally
+            File.Move(picture & ".away", picture)
+        End Try
         Assert.Equal({"User 1", "User 2"}, ss.cb_UserNo.Items.Cast(Of String).ToArray())
         ss.cb_UserNo.SelectedIndex = 1
         ss.CB_BGUnit.SelectedValue = 2
         ss.CB_Language.SelectedValue = 2
         ss.CB_Auto.Checked = False
-        ss.TB_COM.Text = "100"
-        Assert.Equal({"Teldalor: The port must be from 1 to 99."}, CloseDialogs(Sub() Raise(ss, "PB_Save_Click")))
+        For Each port As String In {"100", "3x"}
+            ss.TB_COM.Text = port
+            Assert.Equal({"Teldalor: The port must be from 1 to 99."}, CloseDialogs(Sub() Raise(ss, "PB_Save_Click")))
+        Next
         ss.TB_COM.Text = "3"
         CloseDialogs(Sub() Raise(ss, "PB_Save_Click"))
         Assert.Equal(2, Settings.SBGUnit)

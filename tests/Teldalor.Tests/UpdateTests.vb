@@ -3,8 +3,9 @@ Imports My_AutoUpdate_TEST
 
 ''' <summary>
 ''' The update check of the about box, through Teldalor_AutoUpdate against the update server
-''' stand-in (python3 http.server on a loopback port). The check downloads into the working folder
-''' and reads and starts from Application.StartupPath, as when the program runs from its folder.
+''' stand-in (python3 http.server on a loopback port). The check runs from another working folder
+''' and downloads, reads and starts in Application.StartupPath, as when the program is started from
+''' a shortcut.
 ''' </summary>
 Public Class UpdateTests
     Implements IDisposable
@@ -29,11 +30,11 @@ Public Class UpdateTests
         End If
     End Sub
 
-    ' Runs the check from the program's folder, keeping what its message boxes said.
+    ' Runs the check from the server's folder, keeping what its message boxes said.
     Private Function Check(ByVal remotePath As String) As Integer
         Dim folder As String = Environment.CurrentDirectory
         Dim result As Integer
-        Environment.CurrentDirectory = Application.StartupPath
+        Environment.CurrentDirectory = site
         Try
             dialogs.AddRange(CloseDialogs(Sub() result = New Teldalor_AutoUpdate().AutoUpdate(remotePath, "Teldalor_Update")))
         Finally

@@ -345,6 +345,9 @@ namespace TeldaLor.PcLink.Connection
                     // step runs only if the earlier steps succeeded.
                     for (uint i = 0u; i < numDevices; i++)
                     {
+                        // A device left open by an earlier try or connection is closed before the
+                        // handle is opened again.
+                        this.DisconnectMeter();
                         if (
                        //open HID device
                        SiliconLabHIDConnection.HidUart_Open(ref this.hidDevice, i, this.meterVID, this.meterPID) == HID_UART_SUCCESS &&

@@ -21,14 +21,14 @@ Class Teldalor_AutoUpdate
     Function AutoUpdate(ByVal sRemotePath As String, _
                            ByVal sProductName As String) As Integer
         myWebClient = New WebClient()
-        sRemotePath.ToLower()
+        sRemotePath = sRemotePath.ToLower()
         sRemotePath = sRemotePath.Replace("http://", "")
         sRemoteUri = "http://" + sRemotePath + "/" + sProductName + "/"
 
         Try
 
             HT.Clear()
-            myWebClient.DownloadFile(sRemoteUri + sfile, sfile)
+            myWebClient.DownloadFile(sRemoteUri + sfile, Application.StartupPath + "/" + sfile)
             doc_Update.Load(Application.StartupPath + "/" + sfile)
             Dim childnodeColl As XmlNodeList = doc_Update.DocumentElement.ChildNodes
             For Each xmlnode As XmlNode In childnodeColl
@@ -73,17 +73,17 @@ Class Teldalor_AutoUpdate
             sNewFile += System.DateTime.Now.Hour.ToString() + System.DateTime.Now.Minute.ToString() + System.DateTime.Now.Second.ToString()
 
             Try
-                System.IO.File.Move(Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe", sNewFile)
-                myWebClient.DownloadFile(sRemoteUri + "\Teldalor_AutoUpdate_EXE.exe", "Teldalor_AutoUpdate_EXE.exe")
+                System.IO.File.Move(Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe", Application.StartupPath + "\" + sNewFile)
+                myWebClient.DownloadFile(sRemoteUri + "\Teldalor_AutoUpdate_EXE.exe", Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
             Catch
-                System.IO.File.Move(sNewFile, Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
+                If System.IO.File.Exists(Application.StartupPath + "\" + sNewFile) Then System.IO.File.Move(Application.StartupPath + "\" + sNewFile, Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
                 MessageBox.Show("AutoUpdate 程式下載失敗")
                 Return False
             End Try
-            System.IO.File.Delete(sNewFile)
+            System.IO.File.Delete(Application.StartupPath + "\" + sNewFile)
         Else
             Try
-                myWebClient.DownloadFile(sRemoteUri + "\Teldalor_AutoUpdate_EXE.exe", "Teldalor_AutoUpdate_EXE.exe")
+                myWebClient.DownloadFile(sRemoteUri + "\Teldalor_AutoUpdate_EXE.exe", Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
             Catch
                 MessageBox.Show("AutoUpdate 程式下載失敗")
                 Return False
