@@ -113,24 +113,24 @@ Public Class MeterTests
     End Sub
 
     ''' <summary>
-    ''' The meter panel's clear tab clears the serial meter it linked to, though the clock tab has
-    ''' picked a HID meter since.
+    ''' The meter panel's clear tab clears the serial meter it linked to (TD-4225), though the clock
+    ''' tab has picked a HID meter since.
     ''' </summary>
     <Fact>
     Public Sub J7_MeterSetClearsTheMeterItLinked()
-        WriteMeter(SerialID, "2026/12/01,07:30,1,126,AC")
+        WriteMeter("TD4225A", "2026/12/01,07:30,1,126,AC")
         Using host As New Form
             Dim ms As New MeterSet(UserID)
             host.Controls.Add(ms)
             host.Show()
-            ms.CB_Meter.SelectedIndex = ms.CB_Meter.FindStringExact(SerialName)
+            ms.CB_Meter.SelectedIndex = ms.CB_Meter.FindStringExact("TD-4225")
             ms.CheckBox1.Checked = False
             ms.TB_Com.Text = "3"
             Assert.Equal({Said("Msg_ComOK")}, CloseDialogs(Sub() Raise(ms, "PB_Next_Click")))
             ms.TCB_Meter.SelectedIndex = ms.TCB_Meter.FindStringExact("TD-4255")
             CloseDialogs(Sub() Raise(ms, "PB_Next2_Click"), Sub(f) f.DialogResult = DialogResult.Yes)
         End Using
-        Assert.Equal({SerialID}, File.ReadAllLines(MeterFile))
+        Assert.Equal({"TD4225A"}, File.ReadAllLines(MeterFile))
     End Sub
 
     <Fact>
