@@ -417,7 +417,8 @@ Public Class MeterSet
 
         Dim obj As New GetData
         Dim MeterID As String = obj.getMeterID(TCB_Meter.Text)
-        If obj.getMeterUserNo(obj.getMeterID(CB_Meter.Text)) > 1 Then
+        Dim ClearMeterID As String = obj.getMeterID(CB_Meter.Text)
+        If obj.getMeterUserNo(ClearMeterID) > 1 Then
             bMultiUser = True
         Else
             bMultiUser = False
@@ -437,7 +438,7 @@ Public Class MeterSet
         End If
 
 
-        If IfOfferClearData(obj.getMeterID(CB_Meter.Text)) Then
+        If IfOfferClearData(ClearMeterID) Then
             label8.Text = ""
             label8.Visible = False
             PB_Next.Visible = True
