@@ -69,18 +69,18 @@ Class Teldalor_AutoUpdate
         If System.IO.File.Exists(Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe") Then
 
             Dim sNewFile As String = ""
-            sNewFile = "Teldalor_AutoUpdate_EXE.exe" + "_" + System.DateTime.Now.Year.ToString() + System.DateTime.Now.Month.ToString() + System.DateTime.Now.Day.ToString()
+            sNewFile = Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe" + "_" + System.DateTime.Now.Year.ToString() + System.DateTime.Now.Month.ToString() + System.DateTime.Now.Day.ToString()
             sNewFile += System.DateTime.Now.Hour.ToString() + System.DateTime.Now.Minute.ToString() + System.DateTime.Now.Second.ToString()
 
             Try
-                System.IO.File.Move(Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe", Application.StartupPath + "\" + sNewFile)
+                System.IO.File.Move(Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe", sNewFile)
                 myWebClient.DownloadFile(sRemoteUri + "\Teldalor_AutoUpdate_EXE.exe", Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
             Catch
-                If System.IO.File.Exists(Application.StartupPath + "\" + sNewFile) Then System.IO.File.Move(Application.StartupPath + "\" + sNewFile, Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
+                If System.IO.File.Exists(sNewFile) Then System.IO.File.Move(sNewFile, Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
                 MessageBox.Show("AutoUpdate 程式下載失敗")
                 Return False
             End Try
-            System.IO.File.Delete(Application.StartupPath + "\" + sNewFile)
+            System.IO.File.Delete(sNewFile)
         Else
             Try
                 myWebClient.DownloadFile(sRemoteUri + "\Teldalor_AutoUpdate_EXE.exe", Application.StartupPath + "\Teldalor_AutoUpdate_EXE.exe")
