@@ -270,7 +270,7 @@ namespace TeldaLor.PcLink.Connection
             this.meterVID = meterVID;
             this.meterPID = meterPID;
             // The default is 19200 baud when no rate is given.
-            this.baudRate = 19200;
+            this.baudRate = (uint)BaudRateType.Baud19200;
         }
 
         /// <summary>
@@ -408,10 +408,9 @@ namespace TeldaLor.PcLink.Connection
 
         protected override void ClearIOBuffer()
         {
-             // HID_UART_MIN_WRITE_SIZE equals 1 and is used here as "true" for both flags, so both
-             // transmit and receive are flushed.
-             HidUart_FlushBuffers(this.hidDevice, (int)HID_UART_MIN_WRITE_SIZE, (int)HID_UART_MIN_WRITE_SIZE);
-             uint cmdLength = (uint)1024;//1024 not greater than receive buffer(4096)
+             // 1 ("true") for both flags flushes both transmit and receive.
+             HidUart_FlushBuffers(this.hidDevice, 1, 1);
+             uint cmdLength = 1024u;//1024 not greater than receive buffer(4096)
              byte[] rxCmd = new byte[cmdLength];
              uint numReadBytes = cmdLength;
              // A single drain read of up to 1024 bytes picks up data that arrived after the flush.
@@ -423,10 +422,10 @@ namespace TeldaLor.PcLink.Connection
         {
             log.Debug("txCmd : " + MeterCmdUtil.ConvertToHexString(txCmd));
             uint cmdLength = (uint)txCmd.Length;
-            uint numToBeWriteBytes = (uint)0;
+            uint numWrittenBytes = 0u;
             //if not equal, estimate not send successful
-            if (SiliconLabHIDConnection.HidUart_Write(this.hidDevice, txCmd, cmdLength, ref numToBeWriteBytes) != HID_UART_SUCCESS
-            || cmdLength != numToBeWriteBytes)
+            if (SiliconLabHIDConnection.HidUart_Write(this.hidDevice, txCmd, cmdLength, ref numWrittenBytes) != HID_UART_SUCCESS
+            || cmdLength != numWrittenBytes)
             {
                 throw new System.Exception("call Send(...) method fail");
             }
@@ -441,7 +440,7 @@ namespace TeldaLor.PcLink.Connection
         {
             byte[] rxCmd = new byte[rxCmdLength];
             uint cmdLength = (uint)rxCmd.Length;
-            uint numReadBytes = (uint)0;
+            uint numReadBytes = 0u;
             DateTime beginTime = System.DateTime.Now;
             while (true)
             {

@@ -72,8 +72,7 @@ namespace TeldaLor.PcLink.Meter
                 byte[] rxCmd=this.connection.SendAndReceive(new byte[] { 0x51, 0x22, 0x02, 0x00, 0x00, 0x00, 0xA3 }, 8);
                 // The project number is bytes 5 then 4 as hex. For example, 0x12 and 0x34 give
                 // "1234".
-                TeldaLor.PcLink.Meter.Record.MeterInfo newMeterInfo=new TeldaLor.PcLink.Meter.Record.MeterInfo( string.Format("{0:X2}", rxCmd[5])+ string.Format("{0:X2}", rxCmd[4]), "",1);
-                return newMeterInfo;
+                return new MeterInfo( string.Format("{0:X2}", rxCmd[5])+ string.Format("{0:X2}", rxCmd[4]), "",1);
             }
             else{
                 return meterInfo;

@@ -59,7 +59,7 @@ namespace TeldaLor.PcLink.Meter.Record
 	        		
                 case 3:                   
                     // The raw value is in tenths. For example, 0x0172 (370) becomes 37.0.
-                    earTemperature=((rx25Cmd[11]<<8)+rx25Cmd[10])* (decimal)0.1;
+                    earTemperature=((rx25Cmd[11]<<8)+rx25Cmd[10])* 0.1m;
                     temp=new Temperature(measureTime,earTemperature,0,TemperatureType.Ear);              
                     break;    	           	        		
             }
