@@ -52,7 +52,7 @@ Public Class AddNewUser
             My.Settings.Save()
             MainForm.setMySetting()
             MainForm.setLocalResource(getGroupContext("en", "Language", My.Settings.SLang))
-            MainForm.REflashCombo()
+            MainForm.RefreshCombo()
             MainForm.OpenPanel(MainForm.FormPanel.Login)
             Me.DialogResult = DialogResult.OK
             Me.Close()

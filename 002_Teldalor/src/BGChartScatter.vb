@@ -10,7 +10,7 @@ Public Class BGChartScatter
 
     Public Sub New(ByVal user As String)
         ' Lang is read before InitializeComponent and is used for every label and group lookup.
-        Lang = PublicFunction.getGroupContext("en", "Language", My.Settings.Default.SLang)
+        Lang = PublicFunction.getGroupContext("en", "Language", My.Settings.SLang)
         ' 設計工具需要此呼叫。
         InitializeComponent()
 
@@ -51,12 +51,12 @@ Public Class BGChartScatter
         ' normally just hold what AdjustObj set from the setting. The setting must be written
         ' before the Y label and the axis scale below read it.
         If RadioButton_BG_Unit_1.Checked = True Then
-            My.Settings.Default.SBGUnit = 1
+            My.Settings.SBGUnit = 1
         Else
-            My.Settings.Default.SBGUnit = 2
+            My.Settings.SBGUnit = 2
         End If
 
-        BG_ScatterAVGChart1.YLabel = MainForm.Default.rm.GetString("BG") & " ( " & PublicFunction.getGroupContext(Lang, "BGUnit", My.Settings.Default.SBGUnit) & " )"
+        BG_ScatterAVGChart1.YLabel = MainForm.rm.GetString("BG") & " ( " & PublicFunction.getGroupContext(Lang, "BGUnit", My.Settings.SBGUnit) & " )"
         BG_ScatterAVGChart1.PicColor = Color.LightBlue
         BG_ScatterAVGChart1.TargetColor = Color.LightGray
         ' The sheet is reset after the label and colours for this query are set.
@@ -266,10 +266,10 @@ Public Class BGChartScatter
 
         ' After the radio check above, the setting is only 1 or 2, so exactly one of these scales
         ' is applied.
-        If My.Settings.Default.SBGUnit = 1 Then
+        If My.Settings.SBGUnit = 1 Then
             BG_ScatterAVGChart1.MaxyDivInteger = 1
             BG_ScatterAVGChart1.YUnitLabel = 20
-        ElseIf My.Settings.Default.SBGUnit = 2 Then
+        ElseIf My.Settings.SBGUnit = 2 Then
             BG_ScatterAVGChart1.YUnitLabel = 1
             BG_ScatterAVGChart1.MaxyDivInteger = 18
         End If
@@ -300,11 +300,11 @@ Public Class BGChartScatter
     End Sub
 
     Private Sub setToolTip()
-        TT_BGChartScatter.SetToolTip(PB_OK, MainForm.Default.rm.GetString("Button_Query"))
+        TT_BGChartScatter.SetToolTip(PB_OK, MainForm.rm.GetString("Button_Query"))
     End Sub
 
     Private Sub AdjustObj()
-        Select Case My.Settings.Default.SBGUnit
+        Select Case My.Settings.SBGUnit
             Case 1
                 RadioButton_BG_Unit_1.Checked = True
             Case 2

@@ -103,7 +103,7 @@ Public Class BGDataList
         BGDataGridView1.Columns("LI_Context").HeaderText = hTimeInterval
         BGDataGridView1.Columns("MR_Note").HeaderText = hNote
 
-        bgDataSet.getUSSMeterName(UserID)
+        bgDataSet.getUSSMeterID(UserID)
 
         Dim bIsBGDiag As Boolean = True
         Dim i As Int16

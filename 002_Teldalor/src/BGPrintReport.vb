@@ -334,7 +334,7 @@ Public Class BGPrintReport
 
         Dim RData As DataTable = ccc.getBGReportData(DateFrom, DateTo, CType(Slot, Int16), Lang, ReportD)
         Dim bgu As New GetData
-        bgu.getUSSMeterName(UserID)
+        bgu.getUSSMeterID(UserID)
         Dim BGuint As Boolean = True
 
         For x As Integer = 0 To RData.Rows.Count - 1

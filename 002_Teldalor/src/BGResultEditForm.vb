@@ -79,7 +79,7 @@ Public Class BGResultEditForm
 
     ''' <summary>
     ''' Date, time, slot, (value, for a new reading), note: the order of the placeholders of
-    ''' AddGBData and EditGBData.
+    ''' AddBGData and EditBGData.
     ''' </summary>
     Private Function getParameters() As OleDbParameterCollection
         Dim Parameters As New OleDbCommand
@@ -179,9 +179,9 @@ Public Class BGResultEditForm
         Dim result As Integer = 0
         Select Case WorkType
             Case FormType.AddNew
-                result = BGDataTable.AddGBData(MR_UserID, getParameters)
+                result = BGDataTable.AddBGData(MR_UserID, getParameters)
             Case FormType.Edit
-                result = BGDataTable.EditGBData(MR_AutoID, getParameters)
+                result = BGDataTable.EditBGData(MR_AutoID, getParameters)
         End Select
         ' Only a positive count shows success. The form closes whether saving succeeded or not.
         If result > 0 Then

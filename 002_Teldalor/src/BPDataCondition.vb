@@ -70,13 +70,13 @@ Public Class BPDataCondition
     ''' are assigned.
     ''' </summary>
     Public Sub addComboBoxData()
-        Lang = PublicFunction.getGroupContext("en", "Language", My.Settings.Default.SLang)
+        Lang = PublicFunction.getGroupContext("en", "Language", My.Settings.SLang)
 
-        RadioButton1.Text = MainForm.Default.rm.GetString("Condition_Range")
-        RadioButton2.Text = MainForm.Default.rm.GetString("Condition_Value")
-        RadioButton3.Text = MainForm.Default.rm.GetString("Condition_Range_Time")
-        RadioButton4.Text = MainForm.Default.rm.GetString("Condition_Value_Time")
-        Label2.Text = MainForm.Default.rm.GetString("Condition_CharGroup")
+        RadioButton1.Text = MainForm.rm.GetString("Condition_Range")
+        RadioButton2.Text = MainForm.rm.GetString("Condition_Value")
+        RadioButton3.Text = MainForm.rm.GetString("Condition_Range_Time")
+        RadioButton4.Text = MainForm.rm.GetString("Condition_Value_Time")
+        Label2.Text = MainForm.rm.GetString("Condition_CharGroup")
 
         Dim GetData As New GetData
         ' Assigning DataSource can raise SelectedIndexChanged, which already moves the pickers to

@@ -460,22 +460,22 @@ Public Class BPPrintReport
 
     Private Sub PB_OK_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_OK.MouseEnter
         ' Hovering shows the Move image.
-        PB_OK.Image = My.Resources.Resources.Button_OK_Move
+        PB_OK.Image = My.Resources.Button_OK_Move
     End Sub
 
     Private Sub PB_OK_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_OK.MouseDown
         ' Pressing shows the Enter image.
-        PB_OK.Image = My.Resources.Resources.Button_OK_Enter
+        PB_OK.Image = My.Resources.Button_OK_Enter
     End Sub
 
     Private Sub PB_OK_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_OK.MouseUp
         ' Releasing goes back to the Move image because the pointer is still over the button.
-        PB_OK.Image = My.Resources.Resources.Button_OK_Move
+        PB_OK.Image = My.Resources.Button_OK_Move
     End Sub
 
     Private Sub PB_OK_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_OK.MouseLeave
         ' Leaving restores the normal image.
-        PB_OK.Image = My.Resources.Resources.Button_OK
+        PB_OK.Image = My.Resources.Button_OK
     End Sub
 
     Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)

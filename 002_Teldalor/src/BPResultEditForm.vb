@@ -50,14 +50,14 @@ Public Class BPResultEditForm
     End Enum
 
     Private Sub BPResultEditForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Me.Label1.Text = MainForm.Default.rm.GetString("BGDataList_DataGridView_Date")
-        Me.Label2.Text = MainForm.Default.rm.GetString("BGDataList_DataGridView_Time")
-        Me.Label3.Text = MainForm.Default.rm.GetString("DataGridView_Sys")
-        Me.Label4.Text = MainForm.Default.rm.GetString("DataGridView_Dia")
-        Me.Label5.Text = MainForm.Default.rm.GetString("DataGridView_Pulse")
+        Me.Label1.Text = MainForm.rm.GetString("BGDataList_DataGridView_Date")
+        Me.Label2.Text = MainForm.rm.GetString("BGDataList_DataGridView_Time")
+        Me.Label3.Text = MainForm.rm.GetString("DataGridView_Sys")
+        Me.Label4.Text = MainForm.rm.GetString("DataGridView_Dia")
+        Me.Label5.Text = MainForm.rm.GetString("DataGridView_Pulse")
         ' The systolic and diastolic rows both show the unit from the SBPUnit setting.
-        Me.Label6.Text = PublicFunction.getGroupContext("en", "BPUnit", My.Settings.Default.SBPUnit)
-        Me.Label7.Text = PublicFunction.getGroupContext("en", "BPUnit", My.Settings.Default.SBPUnit)
+        Me.Label6.Text = PublicFunction.getGroupContext("en", "BPUnit", My.Settings.SBPUnit)
+        Me.Label7.Text = PublicFunction.getGroupContext("en", "BPUnit", My.Settings.SBPUnit)
 
         If Me.WorkType = FormType.Edit Then
             Me.DTP_BPEditDate.Value = Me.MR_Date
@@ -76,8 +76,8 @@ Public Class BPResultEditForm
     End Sub
 
     Private Sub setToolTip()
-        Me.TT_BPResultEditForm.SetToolTip(Me.PB_Cancel, MainForm.Default.rm.GetString("Button_Cancel"))
-        Me.TT_BPResultEditForm.SetToolTip(Me.PB_Save, MainForm.Default.rm.GetString("Button_Save"))
+        Me.TT_BPResultEditForm.SetToolTip(Me.PB_Cancel, MainForm.rm.GetString("Button_Cancel"))
+        Me.TT_BPResultEditForm.SetToolTip(Me.PB_Save, MainForm.rm.GetString("Button_Save"))
     End Sub
 
     Private Function getParameters() As OleDbParameterCollection
@@ -158,9 +158,9 @@ Public Class BPResultEditForm
         ' Only a positive result counts as success. The form closes either way, so a failed save
         ' discards the note.
         If Result > 0 Then
-            MsgBox("OK!", MsgBoxStyle.OkOnly, MainForm.Default.rm.GetString("FormTitle"))
+            MsgBox("OK!", MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         Else
-            MsgBox("Something Error!", MsgBoxStyle.OkOnly, MainForm.Default.rm.GetString("FormTitle"))
+            MsgBox("Something Error!", MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         End If
 
         Me.Close()

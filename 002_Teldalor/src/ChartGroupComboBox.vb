@@ -34,7 +34,7 @@ Public Class ChartGroupComboBox
     ''' </summary>
     Public Sub addChartGroupData()
 
-        Lang = PublicFunction.getGroupContext("en", "Language", My.Settings.Default.SLang)
+        Lang = PublicFunction.getGroupContext("en", "Language", My.Settings.SLang)
         ChartGroupData = New GetData()
 
         ComboBox1.DataSource = ChartGroupData.getLanguageItem("chartgroup", Lang)

@@ -24,7 +24,7 @@ Public Class DeleteUser
     Private Sub DeleteUser_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
-        Me.label1.Text = My.Forms.MainForm.rm.GetString("Delete_MSG")
+        Me.label1.Text = MainForm.rm.GetString("Delete_MSG")
         connStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=TeldalorData\Result.teldalor;Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
         ShowUserID()
         FirstTime = False
@@ -43,7 +43,7 @@ Public Class DeleteUser
         If FirstTime Then
 
             Dim newCol As New DataGridViewCheckBoxColumn
-            newCol.HeaderText = My.Forms.MainForm.rm.GetString("Delete_Choice")
+            newCol.HeaderText = MainForm.rm.GetString("Delete_Choice")
             newCol.Name = "Choose"
             newCol.MinimumWidth = 50
             newCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
@@ -57,7 +57,7 @@ Public Class DeleteUser
 
         gvUserID.Columns.Item("UP_Name").Visible = True
         gvUserID.Columns.Item("UP_UserID").Visible = False
-        gvUserID.Columns.Item("UP_Name").HeaderText = My.Forms.MainForm.rm.GetString("Delete_UserName")
+        gvUserID.Columns.Item("UP_Name").HeaderText = MainForm.rm.GetString("Delete_UserName")
         gvUserID.Columns.Item("UP_Name").Width = 100
         gvUserID.Columns.Item("Choose").Width = 50
 
@@ -101,7 +101,7 @@ Public Class DeleteUser
             End If
             Return True
         Catch ex As System.Exception
-            MsgBox("Error Message:" + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Forms.MainForm.rm.GetString("FormTitle"))
+            MsgBox("Error Message:" + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
             Return False
         End Try
     End Function
@@ -152,14 +152,14 @@ Public Class DeleteUser
             myConn.Dispose()
             Return True
         Catch ex As System.Exception
-            MsgBox("Error Message:" + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, My.Forms.MainForm.rm.GetString("FormTitle"))
+            MsgBox("Error Message:" + ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
             Return False
         End Try
 
     End Function
 
     Private Sub PB_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_Cancel.Click
-        My.Forms.MainForm.REflashCombo()
+        My.Forms.MainForm.RefreshCombo()
         Me.Close()
 
     End Sub
@@ -198,7 +198,7 @@ Public Class DeleteUser
             My.Settings.Save()
             My.Forms.MainForm.setMySetting()
             My.Forms.MainForm.setLocalResource(PublicFunction.getGroupContext("en", "Language", My.Settings.SLang))
-            My.Forms.MainForm.REflashCombo()
+            My.Forms.MainForm.RefreshCombo()
             My.Forms.MainForm.P_Panel = MainForm.FormPanel.Login
             My.Forms.MainForm.OpenPanel(My.Forms.MainForm.P_Panel)
         Else
@@ -233,8 +233,8 @@ Public Class DeleteUser
     End Sub
 
     Private Sub setToolTip()
-        TT_DeleteUser.SetToolTip(PB_Cancel, My.Forms.MainForm.rm.GetString("Button_Cancel"))
-        TT_DeleteUser.SetToolTip(PB_Delete, My.Forms.MainForm.rm.GetString("Button_Delete"))
+        TT_DeleteUser.SetToolTip(PB_Cancel, MainForm.rm.GetString("Button_Cancel"))
+        TT_DeleteUser.SetToolTip(PB_Delete, MainForm.rm.GetString("Button_Delete"))
 
     End Sub
 

@@ -241,7 +241,7 @@ Public Class GetData
         End Try
     End Function
 
-    Public Function AddGBData(ByVal MR_UserID As String, ByVal Para As System.Data.OleDb.OleDbParameterCollection) As Integer
+    Public Function AddBGData(ByVal MR_UserID As String, ByVal Para As System.Data.OleDb.OleDbParameterCollection) As Integer
         Try
             Dim da As New DBAccess_OleDB(DataDb)
             ' The reading type is fixed at 1 and MR_BGType is not set. Parameters bind in order:
@@ -294,7 +294,7 @@ Public Class GetData
         End Try
     End Function
 
-    Public Function EditGBData(ByVal autoid As Integer, ByVal Para As System.Data.OleDb.OleDbParameterCollection) As Integer
+    Public Function EditBGData(ByVal autoid As Integer, ByVal Para As System.Data.OleDb.OleDbParameterCollection) As Integer
         Try
             Dim da As New DBAccess_OleDB(DataDb)
             ' Values and type stay as stored. The four placeholders bind in order, and the row id
@@ -593,7 +593,7 @@ Public Class GetData
         End Try
     End Function
 
-    Public Function getUSSMeterName(ByVal UserID As String) As String
+    Public Function getUSSMeterID(ByVal UserID As String) As String
         Try
 
             Dim da As New DBAccess_OleDB(DataDb)
@@ -1584,7 +1584,7 @@ Public Class GetData
             Dim da As New DBAccess_OleDB(DataDb)
 
             ' The collection must supply all eleven values in this order. MR_UploadDate comes from
-            ' the caller's @MR_Now here, while AddGBData and AddBPData stamp Date.Now themselves.
+            ' the caller's @MR_Now here, while AddBGData and AddBPData stamp Date.Now themselves.
             Dim cmd As String = "Insert into MResult " & _
                                 "        (MR_UserID,MR_Date,MR_Time,MR_Slot,MR_Type,MR_Value1,MR_Value2,MR_Value3,MR_BGType,MR_Note,MR_UploadDate) " & _
                                 "values (@MR_UserID,@MR_Date,@MR_Time,@MR_Slot,@MR_Type,@MR_Value1,@MR_Value2,@MR_Value3,@MR_BGType,@MR_Note,@MR_Now ) "

@@ -61,7 +61,7 @@ Public Class MainForm
             Dim NewUser As New AddNewUser(AddNewUser.FType.InitialApp)
             NewUser.ShowDialog()
         End If
-        REflashCombo()
+        RefreshCombo()
         OpenPanel(P_Panel)
     End Sub
 
@@ -87,7 +87,7 @@ Public Class MainForm
     ''' Lists the users by name and selects the current one. New users are offered while
     ''' PublicFunction.canAddNew allows.
     ''' </summary>
-    Public Sub REflashCombo()
+    Public Sub RefreshCombo()
         Dim dt As DataTable = New GetData().getUserName()
         CB_User.DataSource = dt
         CB_User.DisplayMember = "UP_Name"
@@ -121,7 +121,7 @@ Public Class MainForm
     ''' <summary>
     ''' Shows the current user's name again, after the profile may have renamed it.
     ''' </summary>
-    Public Sub REflashUserName()
+    Public Sub RefreshUserName()
         Dim dt As DataTable = New GetData().getUserDataTable(My.Settings.SUserID)
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
             My.Settings.SUserName = Convert.ToString(dt.Rows(0).Item("UP_Name"))
@@ -199,14 +199,14 @@ Public Class MainForm
         My.Settings.Save()
         setMySetting()
         setLocalResource(getGroupContext("en", "Language", My.Settings.SLang))
-        REflashUserName()
+        RefreshUserName()
         OpenPanel(FormPanel.DownLoadData)
         ' Laid out once the menu shows; a hidden menu loses the item positions.
         AdjustObj()
     End Sub
 
     Private Sub B_Logout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles B_Logout.Click
-        REflashCombo()
+        RefreshCombo()
         OpenPanel(FormPanel.Login)
     End Sub
 

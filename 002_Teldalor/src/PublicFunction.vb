@@ -13,7 +13,7 @@ Friend NotInheritable Class PublicFunction
     ''' <summary>
     ''' canAddNew allows a new user only while fewer than this many exist.
     ''' </summary>
-    Public Shared UserControl As Short = 5  '增加視圖人數
+    Public Shared MaxUsers As Short = 5  '增加視圖人數
 
 #Region " Const function "
 
@@ -326,9 +326,9 @@ Friend NotInheritable Class PublicFunction
     Public Shared Function chFormValue_Thermo(ByVal IValue As Single) As Single
         ' Stored temperatures are in tenths of a degree Celsius: 365 gives 36.5, or 97.7 when the
         ' Fahrenheit setting is 2.
-        If My.Settings.SThermoUnit = 1 Then
+        If My.Settings.SThermoUnit = ThermoUnit.Celsius Then
             Return (IValue / 10)
-        ElseIf My.Settings.SThermoUnit = 2 Then
+        ElseIf My.Settings.SThermoUnit = ThermoUnit.Fahrenheit Then
             Return Round4To5(IValue / 10 * 9 / 5 + 32)
         Else
             Return (1)
@@ -349,9 +349,9 @@ Friend NotInheritable Class PublicFunction
     ''' division by 10: 36.5 gives 97.7.
     ''' </summary>
     Public Shared Function ThermoValueTransfer(ByVal IValue As Single) As Single
-        If My.Settings.SThermoUnit = 1 Then
+        If My.Settings.SThermoUnit = ThermoUnit.Celsius Then
             Return (IValue)
-        ElseIf My.Settings.SThermoUnit = 2 Then
+        ElseIf My.Settings.SThermoUnit = ThermoUnit.Fahrenheit Then
             Return Round4To5(IValue * 9 / 5 + 32)
         Else
             Return (1)
@@ -579,7 +579,7 @@ Friend NotInheritable Class PublicFunction
         Dim getData As New GetData
         Dim intNum As Short = 0
         intNum = getData.getUserNum
-        If intNum < UserControl Then Return True Else Return False
+        If intNum < MaxUsers Then Return True Else Return False
     End Function
     Public Shared Function objMetter(ByVal MNo As Short) As Short
         Return MNo

@@ -11,7 +11,7 @@ Public Class ReportViewForm
     End Sub
 
     Private Sub ReportViewForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Title comes from the main form's resource manager, so MainForm must already exist.
-        Me.Text = My.Forms.MainForm.rm.GetString("FormTitle")
+        ' Title comes from the main form's resource manager.
+        Me.Text = MainForm.rm.GetString("FormTitle")
     End Sub
 End Class

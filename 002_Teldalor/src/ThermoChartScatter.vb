@@ -7,7 +7,7 @@ Public Class ThermoChartScatter
     ''' Read once when the control is created. A later language change does not reach this control
     ''' until it is rebuilt.
     ''' </summary>
-    Private Lang As String = PublicFunction.getGroupContext("en", "Language", My.Settings.Default.SLang)
+    Private Lang As String = PublicFunction.getGroupContext("en", "Language", My.Settings.SLang)
 
     Public Sub New(ByVal user As String)
 
@@ -63,7 +63,7 @@ Public Class ThermoChartScatter
 
         ' The Y axis scale depends on the unit: Celsius runs to 50 in steps of 10, Fahrenheit to
         ' 130 in steps of 20.
-        If My.Settings.Default.SThermoUnit = PublicFunction.ThermoUnit.Celsius Then
+        If My.Settings.SThermoUnit = PublicFunction.ThermoUnit.Celsius Then
             Me.thermo_ScatterAVGChart1.YUnitLabel = 10
             Me.thermo_ScatterAVGChart1.YAixsMax = 50
         Else
@@ -72,7 +72,7 @@ Public Class ThermoChartScatter
         End If
 
         '圖表屬性設定
-        Me.thermo_ScatterAVGChart1.YLabel = MainForm.rm.GetString("Thermo") & " (" & PublicFunction.getGroupContext("en", "ThermoUnit", My.Settings.Default.SThermoUnit) & ")"
+        Me.thermo_ScatterAVGChart1.YLabel = MainForm.rm.GetString("Thermo") & " (" & PublicFunction.getGroupContext("en", "ThermoUnit", My.Settings.SThermoUnit) & ")"
         Me.thermo_ScatterAVGChart1.PicColor = Color.LightBlue
         Me.thermo_ScatterAVGChart1.TargetColor = Color.LightGray
         ' The sheet is initialised after the axis, label and colour properties are set, so it is
@@ -207,16 +207,16 @@ Public Class ThermoChartScatter
 
 
         '圖表設定
-        If My.Settings.Default.SThermoUnit = PublicFunction.ThermoUnit.Celsius Then
+        If My.Settings.SThermoUnit = PublicFunction.ThermoUnit.Celsius Then
             Me.thermo_ScatterAVGChart1.MaxyDivInteger = 1
             Me.thermo_ScatterAVGChart1.YUnitLabel = 10
-        ElseIf My.Settings.Default.SThermoUnit = PublicFunction.ThermoUnit.Fahrenheit Then
+        ElseIf My.Settings.SThermoUnit = PublicFunction.ThermoUnit.Fahrenheit Then
             Me.thermo_ScatterAVGChart1.MaxyDivInteger = 1
             Me.thermo_ScatterAVGChart1.YUnitLabel = 20
         End If
 
         '標靶設定
-        If My.Settings.Default.SThermoUnit = PublicFunction.ThermoUnit.Celsius Then
+        If My.Settings.SThermoUnit = PublicFunction.ThermoUnit.Celsius Then
             ' Fix truncates before CUShort, so a target of 37.9 is drawn at 37. CUShort throws
             ' OverflowException for a value below 0 or above 65535.
             Me.thermo_ScatterAVGChart1.UTarget = CUShort(Fix(PublicFunction.getUserTargetFloat(Me.UserID, PublicFunction.TargetType.UpperThermoTarget)))
@@ -263,19 +263,19 @@ Public Class ThermoChartScatter
     ''' pressed, and the plain image on leave.
     ''' </summary>
     Private Sub PB_OK_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_OK.MouseEnter
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Resources.Button_OK_Move
+        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK_Move
     End Sub
 
     Private Sub PB_OK_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_OK.MouseDown
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Resources.Button_OK_Enter
+        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK_Enter
     End Sub
 
     Private Sub PB_OK_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_OK.MouseUp
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Resources.Button_OK_Move
+        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK_Move
     End Sub
 
     Private Sub PB_OK_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_OK.MouseLeave
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Resources.Button_OK
+        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK
     End Sub
 
     Private Sub GroupBox2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -35,8 +35,8 @@ Public Class ThermoDataList
     End Sub
 
     Private Sub setToolTip()
-        TT_BPDataList.SetToolTip(PB_OK, My.Forms.MainForm.rm.GetString("Button_Query"))
-        TT_BPDataList.SetToolTip(PB_Export, My.Forms.MainForm.rm.GetString("Button_Export"))
+        TT_BPDataList.SetToolTip(PB_OK, MainForm.rm.GetString("Button_Query"))
+        TT_BPDataList.SetToolTip(PB_Export, MainForm.rm.GetString("Button_Export"))
     End Sub
 
     ''' <summary>
@@ -80,12 +80,12 @@ Public Class ThermoDataList
 
         ' The export header line is built from these fields, so Apply_Data must run before an
         ' export.
-        hUserName = My.Forms.MainForm.rm.GetString("BGDataList_UserName")
-        hDate = My.Forms.MainForm.rm.GetString("BGDataList_DataGridView_Date")
-        hTime = My.Forms.MainForm.rm.GetString("BGDataList_DataGridView_Time")
+        hUserName = MainForm.rm.GetString("BGDataList_UserName")
+        hDate = MainForm.rm.GetString("BGDataList_DataGridView_Date")
+        hTime = MainForm.rm.GetString("BGDataList_DataGridView_Time")
         ' The unit label is always looked up with "en", not the Lang field.
-        hThermo = My.Forms.MainForm.rm.GetString("Thermo") & " (" & PublicFunction.getGroupContext("en", "ThermoUnit", My.Settings.SThermoUnit) & ")"
-        hNote = My.Forms.MainForm.rm.GetString("Note")
+        hThermo = MainForm.rm.GetString("Thermo") & " (" & PublicFunction.getGroupContext("en", "ThermoUnit", My.Settings.SThermoUnit) & ")"
+        hNote = MainForm.rm.GetString("Note")
 
         BPDataGridView1.Columns("MR_Date").HeaderText = hDate
         BPDataGridView1.Columns("MR_Time").HeaderText = hTime
@@ -132,9 +132,9 @@ Public Class ThermoDataList
         If Me.BPDataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim retSuccess As Integer = BPDataTable.delBGData(Convert.ToInt32(Me.BPDataGridView1.SelectedRows(0).Cells("MR_AutoID").Value))
         If retSuccess > 0 Then
-            MsgBox("OK!", MsgBoxStyle.OkOnly, My.Forms.MainForm.rm.GetString("FormTitle"))
+            MsgBox("OK!", MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         Else
-            MsgBox("Something Error!", MsgBoxStyle.OkOnly, My.Forms.MainForm.rm.GetString("FormTitle"))
+            MsgBox("Something Error!", MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         End If
         Me.Apply_Data(True)
     End Sub
@@ -238,20 +238,20 @@ Public Class ThermoDataList
                         sWriter.Write(sData1)
                     End Using
                     l_ExportStatus.Visible = True
-                    l_ExportStatus.Text = My.Forms.MainForm.rm.GetString("Export_OK")
+                    l_ExportStatus.Text = MainForm.rm.GetString("Export_OK")
                 Catch ex As Exception
                     l_ExportStatus.Visible = True
-                    l_ExportStatus.Text = My.Forms.MainForm.rm.GetString("Export_Fail") & "( " & My.Forms.MainForm.rm.GetString("Export_ErrMsg") & " )"
+                    l_ExportStatus.Text = MainForm.rm.GetString("Export_Fail") & "( " & MainForm.rm.GetString("Export_ErrMsg") & " )"
                 End Try
             Else
                 l_ExportStatus.Visible = True
-                l_ExportStatus.Text = My.Forms.MainForm.rm.GetString("Export_Fail")
+                l_ExportStatus.Text = MainForm.rm.GetString("Export_Fail")
             End If
         Catch
             ' Failures before writing, such as the query or a value conversion, show the failure
             ' text without the detail message.
             l_ExportStatus.Visible = True
-            l_ExportStatus.Text = My.Forms.MainForm.rm.GetString("Export_Fail")
+            l_ExportStatus.Text = MainForm.rm.GetString("Export_Fail")
         End Try
 
         PB_Export.Focus()

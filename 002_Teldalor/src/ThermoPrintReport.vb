@@ -81,7 +81,7 @@ Public Class ThermoPrintReport
             Chart1.ShowLegend = True
             ' Unit 1 uses a Y axis up to 50 with labels every 10. Any other unit gets 130 with
             ' labels every 20, which leaves room for Fahrenheit values.
-            If My.Settings.SThermoUnit = 1 Then
+            If My.Settings.SThermoUnit = ThermoUnit.Celsius Then
                 Chart1.YUnitLabel = 10
                 Chart1.YAixsMax = 50
             Else
@@ -235,7 +235,7 @@ Public Class ThermoPrintReport
 
             ' Targets are truncated toward zero before being narrowed to UShort, so 37.9 draws at
             ' 37. A negative result fails the conversion, and the catch below then handles it.
-            If My.Settings.SThermoUnit = 1 Then
+            If My.Settings.SThermoUnit = ThermoUnit.Celsius Then
                 Chart1.UTarget = CUShort(Fix(getUserTargetFloat(UserID, TargetType.UpperThermoTarget)))
                 Chart1.FTarget = CUShort(Fix(getUserTargetFloat(UserID, TargetType.LowerThermoTarget)))
             Else
@@ -309,7 +309,7 @@ Public Class ThermoPrintReport
 
         Dim getUSSMeterName1 As New GetData
 
-        getUSSMeterName1.getUSSMeterName(UserID)
+        getUSSMeterName1.getUSSMeterID(UserID)
         For i = 0 To thermoTable.Rows.Count - 1
             Dim newRow As DataRow = Ds.Tables(1).NewRow()
             ' Columns are copied by position, so the report data must hold at most four columns in
@@ -343,10 +343,10 @@ Public Class ThermoPrintReport
 
         ' Unit 1 prints the stored targets as they are, and unit 2 converts them first. Any other
         ' setting leaves both target parameters unset.
-        If My.Settings.SThermoUnit = 1 Then
+        If My.Settings.SThermoUnit = ThermoUnit.Celsius Then
             ThermoReport1.SetParameterValue("UTraget", getUserTargetFloat(UserID, TargetType.UpperThermoTarget).ToString)
             ThermoReport1.SetParameterValue("LTraget", getUserTargetFloat(UserID, TargetType.LowerThermoTarget).ToString)
-        ElseIf My.Settings.SThermoUnit = 2 Then
+        ElseIf My.Settings.SThermoUnit = ThermoUnit.Fahrenheit Then
             ThermoReport1.SetParameterValue("UTraget", changeThermoCtoF(getUserTargetFloat(UserID, TargetType.UpperThermoTarget)).ToString)
             ThermoReport1.SetParameterValue("LTraget", changeThermoCtoF(getUserTargetFloat(UserID, TargetType.LowerThermoTarget)).ToString)
         End If
@@ -461,7 +461,7 @@ Public Class ThermoPrintReport
     ''' offset of chFormValue_Thermo.
     ''' </summary>
     Private Shared Function chFormSpread_Thermo(ByVal IValue As Single) As Single
-        If My.Settings.SThermoUnit = 2 Then Return Round4To5(IValue / 10 * 9 / 5)
+        If My.Settings.SThermoUnit = ThermoUnit.Fahrenheit Then Return Round4To5(IValue / 10 * 9 / 5)
         Return chFormValue_Thermo(IValue)
     End Function
 End Class

@@ -208,7 +208,7 @@ Public Partial Class ThermoResultEditForm1
         Dim result As Integer = 0
         Select Case WorkType
             Case FormType.AddNew
-                result = BGDataTable.AddGBData(MR_UserID, getParameters)
+                result = BGDataTable.AddBGData(MR_UserID, getParameters)
             Case FormType.Edit
                 result = BGDataTable.EditThermoData(MR_AutoID, getParameters)
         End Select

@@ -135,7 +135,7 @@ Public Class UserProfile
                 End If
                 Dim up_t_up As Single
                 Dim up_t_low As Single
-                If My.Settings.SThermoUnit = 1 Then
+                If My.Settings.SThermoUnit = ThermoUnit.Celsius Then
                     up_t_up = Convert.ToSingle(NDT.Rows(0).Item("UP_ThermoTargetU"))
                     up_t_low = Convert.ToSingle(NDT.Rows(0).Item("UP_ThermoTargetL"))
                 Else
@@ -348,7 +348,7 @@ Public Class UserProfile
         ' In unit 1 the value is only rounded. Otherwise it goes through changeThermoFtoC, which
         ' must stay paired with the load path that multiplies by 10 and calls chFormValue_Thermo.
         Dim ThermoU, ThermoL As Single
-        If My.Settings.SThermoUnit = 1 Then
+        If My.Settings.SThermoUnit = ThermoUnit.Celsius Then
             ThermoU = myRound(Convert.ToSingle(TB_Thermo_TargetU.Text))
             ThermoL = myRound(Convert.ToSingle(TB_Thermo_TargetL.Text))
         Else
@@ -510,7 +510,7 @@ Public Class UserProfile
             ' Reloads the slot pickers from the stored row, so the screen shows what was actually
             ' written.
             Call RefTimeList()
-            MainForm.REflashUserName()
+            MainForm.RefreshUserName()
         Else
             MsgBox(MainForm.rm.GetString("SoftwareSet_SaveFail"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         End If

@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports System.Reflection
 
 ''' <summary>
-''' The three chart panels (J12-J14) on a fresh database: readings stored for a user, the panel shown
+''' The three chart panels on a fresh database: readings stored for a user, the panel shown
 ''' and its OK pressed for a grouping, then the chart control's points and averages as the panel's
 ''' gap filling, the chart queries' grouping and averages and the unit conversion made them.
 ''' 1 Mar 2026 is a Sunday.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The glucose, blood pressure and temperature lists (J9-J11): readings stored as the download
+''' The glucose, blood pressure and temperature lists: readings stored as the download
 ''' stores them, then each list's query and filters, the edit by a double-clicked row and the
 ''' export, with the dialogs answered as a user would.
 ''' </summary>

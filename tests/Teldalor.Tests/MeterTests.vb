@@ -1,5 +1,5 @@
 ''' <summary>
-''' Download (J6), clear (J7) and clock (J8) through the program's meter classes against the meter
+''' Download, clear and clock through the program's meter classes against the meter
 ''' stand-ins, each reading the meter file named by TELDALOR_METER.
 ''' </summary>
 Public Class MeterTests
@@ -46,7 +46,7 @@ Public Class MeterTests
     End Function
 
     <Fact>
-    Public Sub J6_DownloadStoresNewReadingsOnce()
+    Public Sub DownloadStoresNewReadingsOnce()
         WriteMeter(SerialID, "2026/12/01,07:30,1,126,AC", "2026/12/01,08:00,2,128,84,70", "2026/12/02,21:10,60,36.6,25.0")
         Dim dl As DownLoadDataClass = Linked()
         Dim panel As New DownLoadData(UserID)
@@ -76,7 +76,7 @@ Public Class MeterTests
     ''' tenths too.
     ''' </summary>
     <Fact>
-    Public Sub J6_HidDownload()
+    Public Sub HidDownload()
         WriteMeter("TD4243", "2026/12/01,07:30,1,126,AC", "2026/12/01,08:00,2,128,84,70", "2026/12/02,21:10,60,36.6,25.0")
         Dim hid As New DownLoadPCLinkLib("TD-4243")
         Assert.True(hid.ComWithMeter)
@@ -103,7 +103,7 @@ Public Class MeterTests
     End Sub
 
     <Fact>
-    Public Sub J7_ClearEmptiesTheMeter()
+    Public Sub ClearEmptiesTheMeter()
         WriteMeter(SerialID, "2026/12/01,07:30,1,126,AC")
         Dim dl As DownLoadDataClass = Linked()
         Assert.True(dl.ClearMemory())
@@ -117,7 +117,7 @@ Public Class MeterTests
     ''' tab has picked a HID meter since.
     ''' </summary>
     <Fact>
-    Public Sub J7_MeterSetClearsTheMeterItLinked()
+    Public Sub MeterSetClearsTheMeterItLinked()
         WriteMeter("TD4225A", "2026/12/01,07:30,1,126,AC")
         Using host As New Form
             Dim ms As New MeterSet(UserID)
@@ -134,7 +134,7 @@ Public Class MeterTests
     End Sub
 
     <Fact>
-    Public Sub J8_ClockIsKeptAndEchoed()
+    Public Sub ClockIsKeptAndEchoed()
         WriteMeter(SerialID)
         Dim dl As DownLoadDataClass = Linked()
         Assert.True(dl.setMeterDateTime(2027, 3, 4, 5, 6))

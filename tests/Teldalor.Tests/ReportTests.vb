@@ -2,7 +2,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Windows.Forms
 
 ''' <summary>
-''' The glucose, pressure and temperature reports (J15-J17): each panel builds its report for a user
+''' The glucose, pressure and temperature reports: each panel builds its report for a user
 ''' with readings on both sides of the targets, from 2026/12/01 to 2026/12/03, and hands it to the
 ''' viewer.
 ''' </summary>

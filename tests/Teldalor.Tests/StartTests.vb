@@ -1,5 +1,5 @@
 ''' <summary>
-''' The start, users and settings (J1-J5) through MainForm, the wizard and the panels it opens.
+''' The start, users and settings through MainForm, the wizard and the panels it opens.
 ''' </summary>
 Public Class StartTests
     Implements IDisposable
@@ -89,8 +89,8 @@ Public Class StartTests
         Assert.Equal({1, 2, 2}, {CInt(us("US_HeightUnit")), CInt(us("US_WeightUnit")), CInt(us("US_ThermoUnit"))})
         Assert.Equal(IdOf("Ann"), Settings.SUserID)
         Assert.Equal(2, Settings.SThermoUnit)
-        ' The limit: no more users are offered once UserControl exist.
-        For i As Integer = 2 To PublicFunction.UserControl
+        ' The limit: no more users are offered once MaxUsers exist.
+        For i As Integer = 2 To PublicFunction.MaxUsers
             AddThroughWizard("User" & i, 1)
         Next
         Assert.False(MainForm.Default.B_AddNew.Enabled)
