@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports TDSPortX
 Imports My_AutoUpdate_TEST
 Imports System.IO.Ports
 

@@ -24,20 +24,20 @@ Public Class BGChartScatter
         Dim StartDate As DateTime
         Dim EndDate As DateTime
         Dim SlotCondition As Integer
-        Dim Ealarm As Boolean  '加入意外
+        Dim ifAll As Boolean
 
         Me.Cursor = Cursors.WaitCursor
 
-        ' Ealarm is true only when ComboBox1 holds 5 and RadioButton1 is checked; any other
+        ' ifAll is true only when ComboBox1 holds 5 and RadioButton1 is checked; any other
         ' selection clears it.
         If Convert.ToInt32(BgDataCondition1.ComboBox1.SelectedValue) = 5 Then
             If BgDataCondition1.RadioButton1.Checked = True Then
-                Ealarm = True
+                ifAll = True
             Else
-                Ealarm = False
+                ifAll = False
             End If
         Else
-            Ealarm = False
+            ifAll = False
         End If
 
         ' .Date drops the time of day, so both ends of the range are whole days.
@@ -62,14 +62,12 @@ Public Class BGChartScatter
         ' The sheet is reset after the label and colours for this query are set.
         BG_ScatterAVGChart1.initializeGraphSheet()
 
-        Dim chartGroup As String = Convert.ToString(BgDataCondition1.ChartGroupComboBox1.ComboBox1.SelectedValue)
-
         'Chart Group的type
         Select Case Convert.ToInt32(Convert.ToString(BgDataCondition1.ChartGroupComboBox1.ComboBox1.SelectedValue))
             Case GetData.ChartGroup.MSlot
                 Dim slotTable As DataTable
                 BG_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MSlot)
-                slotTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MSlot, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                slotTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MSlot, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 Dim i As Integer
                 For i = 0 To slotTable.Rows.Count - 1
                     Dim XLabel, XValue As String
@@ -79,10 +77,10 @@ Public Class BGChartScatter
                         ' value 0 and an empty label, so every slot keeps its own x position. For
                         ' example, codes 2 then 5 add fillers for 3 and 4.
                         If PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) - 1
+                            Dim j As Integer
+                            For j = 1 To PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) - 1
                                 XLabel = ""
-                                XValue = PublicFunction.getGroupContext(Lang, "slot", PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) + another_i)
+                                XValue = PublicFunction.getGroupContext(Lang, "slot", PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) + j)
                                 BG_ScatterAVGChart1.AddPoint(XValue, XLabel, 0)
                             Next
                         End If
@@ -96,12 +94,12 @@ Public Class BGChartScatter
 
                 ' The average rows get the same gaps filled with 0, so the average series lines up
                 ' point for point with the x positions built above.
-                slotTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MSlot, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                slotTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MSlot, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 For i = 0 To slotTable.Rows.Count - 1
                     If i > 0 Then
                         If PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) - 1
+                            Dim j As Integer
+                            For j = 1 To PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "slot", slotTable.Rows(i - 1).Item("XAis").ToString) - 1
                                 BG_ScatterAVGChart1.AddAVGPoint(0)
                             Next
                         End If
@@ -112,7 +110,7 @@ Public Class BGChartScatter
             Case GetData.ChartGroup.MWeek
                 Dim weekTable As DataTable
                 BG_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MWeek)
-                weekTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MWeek, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                weekTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MWeek, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 Dim i As Integer
                 For i = 0 To weekTable.Rows.Count - 1
                     Dim XLabel, XValue As String
@@ -120,10 +118,10 @@ Public Class BGChartScatter
                         ' Weekday names are mapped back to their codes so the gap between
                         ' neighbouring rows can be measured.
                         If PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) - 1
+                            Dim j As Integer
+                            For j = 1 To PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) - 1
                                 XLabel = ""
-                                XValue = PublicFunction.getGroupContext(Lang, "WeekDayName", PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) + another_i)
+                                XValue = PublicFunction.getGroupContext(Lang, "WeekDayName", PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) + j)
                                 BG_ScatterAVGChart1.AddPoint(XValue, XLabel, 0)
                             Next
                         End If
@@ -133,12 +131,12 @@ Public Class BGChartScatter
                     BG_ScatterAVGChart1.AddPoint(XValue, XLabel, PublicFunction.Round4To5(PublicFunction.chFormValue_BG(Convert.ToSingle(weekTable.Rows(i).Item("MR_Value1")))))
                 Next
 
-                weekTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MWeek, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                weekTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MWeek, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 For i = 0 To weekTable.Rows.Count - 1
                     If i > 0 Then
                         If PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) - 1
+                            Dim j As Integer
+                            For j = 1 To PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", weekTable.Rows(i - 1).Item("XAis").ToString) - 1
                                 BG_ScatterAVGChart1.AddAVGPoint(0)
                             Next
                         End If
@@ -149,7 +147,7 @@ Public Class BGChartScatter
             Case GetData.ChartGroup.MTime
                 Dim timeTable As DataTable
                 BG_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MTime)
-                timeTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MTime, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                timeTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MTime, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 Dim i As Integer
                 For i = 0 To timeTable.Rows.Count - 1
                     Dim XLabel, XValue As String
@@ -157,10 +155,10 @@ Public Class BGChartScatter
                         ' Time groups use XAis directly as an integer, so fillers are numbered
                         ' from the previous value. For example, 8 then 11 adds 9 and 10.
                         If Convert.ToInt32(timeTable.Rows(i).Item("XAis")) - Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To Convert.ToInt32(timeTable.Rows(i).Item("XAis")) - Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) - 1
+                            Dim j As Integer
+                            For j = 1 To Convert.ToInt32(timeTable.Rows(i).Item("XAis")) - Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) - 1
                                 XLabel = ""
-                                XValue = Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) + another_i
+                                XValue = Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) + j
                                 BG_ScatterAVGChart1.AddPoint(XValue, XLabel, 0)
                             Next
                         End If
@@ -170,12 +168,12 @@ Public Class BGChartScatter
                     BG_ScatterAVGChart1.AddPoint(XValue, XLabel, PublicFunction.Round4To5(PublicFunction.chFormValue_BG(Convert.ToSingle(timeTable.Rows(i).Item("MR_Value1")))))
                 Next
 
-                timeTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MTime, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                timeTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MTime, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 For i = 0 To timeTable.Rows.Count - 1
                     If i > 0 Then
                         If Convert.ToInt32(timeTable.Rows(i).Item("XAis")) - Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To Convert.ToInt32(timeTable.Rows(i).Item("XAis")) - Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) - 1
+                            Dim j As Integer
+                            For j = 1 To Convert.ToInt32(timeTable.Rows(i).Item("XAis")) - Convert.ToInt32(timeTable.Rows(i - 1).Item("XAis")) - 1
                                 BG_ScatterAVGChart1.AddAVGPoint(0)
                             Next
                         End If
@@ -187,7 +185,7 @@ Public Class BGChartScatter
                 Dim DateTable As DataTable
 
                 BG_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MDate)
-                DateTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                DateTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 Dim i As Integer
 
                 For i = 0 To DateTable.Rows.Count - 1
@@ -196,10 +194,10 @@ Public Class BGChartScatter
                         ' Date gaps are counted in whole days, so rows on the 1st and the 4th add
                         ' fillers for the 2nd and 3rd.
                         If DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
+                            Dim j As Integer
+                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
                                 XLabel = ""
-                                XValue = DateAdd(DateInterval.Day, another_i, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis"))).ToString("d")
+                                XValue = DateAdd(DateInterval.Day, j, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis"))).ToString("d")
                                 BG_ScatterAVGChart1.AddPoint(XValue, XLabel, 0)
                             Next
                         End If
@@ -209,13 +207,13 @@ Public Class BGChartScatter
                     BG_ScatterAVGChart1.AddPoint(XValue, XLabel, PublicFunction.Round4To5(PublicFunction.chFormValue_BG(Convert.ToSingle(DateTable.Rows(i).Item("MR_Value1")))))
                 Next
 
-                DateTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                DateTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
 
                 For i = 0 To DateTable.Rows.Count - 1
                     If i > 0 Then
                         If DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
+                            Dim j As Integer
+                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
                                 BG_ScatterAVGChart1.AddAVGPoint(0)
                             Next
                         End If
@@ -230,16 +228,16 @@ Public Class BGChartScatter
                 Dim DateTable As DataTable
 
                 BG_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MDate)
-                DateTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                DateTable = BGChartTable.getBGChartScatterData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
                 Dim i As Integer
                 For i = 0 To DateTable.Rows.Count - 1
                     Dim XLabel, XValue As String
                     If i > 0 Then
                         If DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
+                            Dim j As Integer
+                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
                                 XLabel = ""
-                                XValue = DateAdd(DateInterval.Day, another_i, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis"))).ToString("d")
+                                XValue = DateAdd(DateInterval.Day, j, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis"))).ToString("d")
                                 BG_ScatterAVGChart1.AddPoint(XValue, XLabel, 0)
                             Next
                         End If
@@ -249,13 +247,13 @@ Public Class BGChartScatter
                     BG_ScatterAVGChart1.AddPoint(XValue, XLabel, PublicFunction.Round4To5(PublicFunction.chFormValue_BG(Convert.ToSingle(DateTable.Rows(i).Item("MR_Value1")))))
                 Next
 
-                DateTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), Ealarm)
+                DateTable = BGChartTable.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, StartDate, EndDate, Lang, Convert.ToInt16(SlotCondition), ifAll)
 
                 For i = 0 To DateTable.Rows.Count - 1
                     If i > 0 Then
                         If DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) > 1 Then
-                            Dim another_i As Integer
-                            For another_i = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
+                            Dim j As Integer
+                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(DateTable.Rows(i - 1).Item("XAis")), Convert.ToDateTime(DateTable.Rows(i).Item("XAis"))) - 1
                                 BG_ScatterAVGChart1.AddAVGPoint(0)
                             Next
                         End If

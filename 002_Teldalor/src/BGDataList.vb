@@ -51,27 +51,27 @@ Public Class BGDataList
     Private Sub Apply_Data(ByVal bShow As Boolean)
         Me.Cursor = Cursors.WaitCursor
 
-        Dim bgDataSet As New GetData
+        Dim meterLookup As New GetData
         Dim dDataStartdate, dDataEnddate As Date
         Dim iDataSlot As Integer
-        Dim bValEn As Boolean
+        Dim ifAll As Boolean
 
         BGDataGridView1.Visible = bShow
 
-        ' A Nothing SelectedValue converts to 0, so bValEn is True only when the combo value is
+        ' A Nothing SelectedValue converts to 0, so ifAll is True only when the combo value is
         ' exactly 5.
         If BgDataCondition1.RadioButton1.Checked = True AndAlso CType(BgDataCondition1.ComboBox1.SelectedValue, Integer) = 5 Then
-            bValEn = True
+            ifAll = True
         Else
-            bValEn = False
+            ifAll = False
         End If
 
         ' .Date drops the time of day, so the range passed to getBGData is in whole days.
-        dDataStartdate = CDate(BgDataCondition1.DTP_BGFrom.Value).Date
-        dDataEnddate = CDate(BgDataCondition1.DTP_BGTo.Value).Date
+        dDataStartdate = BgDataCondition1.DTP_BGFrom.Value.Date
+        dDataEnddate = BgDataCondition1.DTP_BGTo.Value.Date
         iDataSlot = CType(BgDataCondition1.SlotComboBox1.ComboBox1.SelectedValue, Integer)
 
-        BGDataGridView1.DataSource = BGDataTable.getBGData(dDataStartdate, dDataEnddate, CType(iDataSlot, Int16), Lang, bValEn)
+        BGDataGridView1.DataSource = BGDataTable.getBGData(dDataStartdate, dDataEnddate, CType(iDataSlot, Int16), Lang, ifAll)
         BGDataGridView1.Columns("MR_AutoID").Visible = False
         BGDataGridView1.Columns("MR_Slot").Visible = False
 
@@ -103,7 +103,7 @@ Public Class BGDataList
         BGDataGridView1.Columns("LI_Context").HeaderText = hTimeInterval
         BGDataGridView1.Columns("MR_Note").HeaderText = hNote
 
-        bgDataSet.getUSSMeterID(UserID)
+        meterLookup.getUSSMeterID(UserID)
 
         Dim bIsBGDiag As Boolean = True
         Dim i As Int16
@@ -305,7 +305,7 @@ Public Class BGDataList
                             sExCSV = String.Empty
                             ' Wrapping a field as ="text" makes a spreadsheet keep it as literal
                             ' text, so dates, times and notes are not re-parsed or reformatted on
-                            ' open. The glucose value in 486 is left unwrapped and stays numeric.
+                            ' open. The glucose value is left unwrapped and stays numeric.
                             sExCSV += ("=""" & UserName & """" & sDelimiter)
 
                             dt = CDate(Me.BGDataGridView1.Rows(i).Cells("MR_Date").Value)

@@ -1,4 +1,3 @@
-Imports System.Resources
 Imports Teldalor.Report
 Public Class BGPrintReport
     Public ttByte() As Byte
@@ -57,12 +56,12 @@ Public Class BGPrintReport
     ''' </summary>
     Public Function getChart() As Byte()
         Try
-            Dim ReportD As Boolean
+            Dim ifAll As Boolean
             ' This flag must be worked out exactly as in PB_OK_Click, so that the chart and the
             ' reading list use the same filter.
             If CInt(BgDataCondition1.ComboBox1.SelectedValue) = 5 AndAlso BgDataCondition1.RadioButton1.Checked = True Then
-                ReportD = True
-            Else : ReportD = False
+                ifAll = True
+            Else : ifAll = False
             End If
 
             ' Time of day is dropped, so both bounds are plain dates.
@@ -97,170 +96,170 @@ Public Class BGPrintReport
             Dim gsql As New GetData(UserID)
 
             ' A missing selection converts to 0 and falls to Case Else, which draws the same date
-            ' grouping as Case 1.
+            ' grouping as the MDate case.
             Select Case CType(ChartGroupComboBox1.ComboBox1.SelectedValue, Int16)
-                Case 4
-                    graph.XLabel = getGroupContext(Lang, "chartgroup", 4)
+                Case GetData.ChartGroup.MSlot
+                    graph.XLabel = getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MSlot)
 
-                    Dim dt3 As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MSlot, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x1 As Integer = 0
+                    Dim scatterTable As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MSlot, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim i As Integer = 0
                     ' Rows are expected in ascending XAis order. Where a category is skipped,
                     ' zero-valued points with an empty source name are inserted, so every category
                     ' between the first and last still appears on the X axis. A repeated XAis
                     ' gives a difference of 0, and nothing is inserted.
-                    While x1 <= dt3.Rows.Count - 1
+                    While i <= scatterTable.Rows.Count - 1
                         'xais is normal,gap =1
-                        If x1 > 0 AndAlso getGroupCde(Lang, "slot", dt3.Rows(x1).Item("XAis").ToString) - getGroupCde(Lang, "slot", dt3.Rows(x1 - 1).Item("XAis").ToString) > 1 Then
-                            ' Example: previous slot code 2, current code 5, so u1 runs 1 to 2 and
+                        If i > 0 AndAlso getGroupCde(Lang, "slot", scatterTable.Rows(i).Item("XAis").ToString) - getGroupCde(Lang, "slot", scatterTable.Rows(i - 1).Item("XAis").ToString) > 1 Then
+                            ' Example: previous slot code 2, current code 5, so j runs 1 to 2 and
                             ' the loop inserts slots 3 and 4.
-                            For u1 As Integer = 1 To getGroupCde(Lang, "slot", dt3.Rows(x1).Item("XAis").ToString) - getGroupCde(Lang, "slot", dt3.Rows(x1 - 1).Item("XAis").ToString) - 1
+                            For j As Integer = 1 To getGroupCde(Lang, "slot", scatterTable.Rows(i).Item("XAis").ToString) - getGroupCde(Lang, "slot", scatterTable.Rows(i - 1).Item("XAis").ToString) - 1
                                 Dim sourcename As String = ""
-                                Dim xname As String = getGroupContext(Lang, "slot", getGroupCde(Lang, "slot", dt3.Rows(x1 - 1).Item("XAis").ToString) + u1)
-                                graph.AddPoint(xname, sourcename, CSng(0))
+                                Dim xname As String = getGroupContext(Lang, "slot", getGroupCde(Lang, "slot", scatterTable.Rows(i - 1).Item("XAis").ToString) + j)
+                                graph.AddPoint(xname, sourcename, 0)
                             Next
                         End If
-                        Dim bgname As String = Format(dt3.Rows(x1).Item("MR_Date"), "d") & " " & Format(dt3.Rows(x1).Item("MR_Time"), "t")
+                        Dim bgname As String = Format(scatterTable.Rows(i).Item("MR_Date"), "d") & " " & Format(scatterTable.Rows(i).Item("MR_Time"), "t")
                         ' Scatter values pass through Round4To5. The average values below do not.
-                        graph.AddPoint(dt3.Rows(x1).Item("XAis").ToString, bgname, Round4To5(chFormValue_BG(CType(dt3.Rows(x1).Item("MR_Value1"), Single))))
-                        x1 = x1 + 1
+                        graph.AddPoint(scatterTable.Rows(i).Item("XAis").ToString, bgname, Round4To5(chFormValue_BG(CType(scatterTable.Rows(i).Item("MR_Value1"), Single))))
+                        i = i + 1
                     End While
                     ' The average series skips gaps by the same rule and inserts the same number
                     ' of zeros, so each average stays in line with its category.
-                    Dim dt4 As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MSlot, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x11 As Integer = 0
-                    While x11 <= dt4.Rows.Count - 1
+                    Dim avgTable As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MSlot, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim avgIndex As Integer = 0
+                    While avgIndex <= avgTable.Rows.Count - 1
                         'xais is normal,gap =1
-                        If x11 > 0 AndAlso getGroupCde(Lang, "slot", dt4.Rows(x11).Item("XAis").ToString) - getGroupCde(Lang, "slot", dt4.Rows(x11 - 1).Item("XAis").ToString) > 1 Then
-                            For u11 As Integer = 1 To getGroupCde(Lang, "slot", dt4.Rows(x11).Item("XAis").ToString) - getGroupCde(Lang, "slot", dt4.Rows(x11 - 1).Item("XAis").ToString) - 1
-                                graph.AddAVGPoint(CSng(0))
+                        If avgIndex > 0 AndAlso getGroupCde(Lang, "slot", avgTable.Rows(avgIndex).Item("XAis").ToString) - getGroupCde(Lang, "slot", avgTable.Rows(avgIndex - 1).Item("XAis").ToString) > 1 Then
+                            For j As Integer = 1 To getGroupCde(Lang, "slot", avgTable.Rows(avgIndex).Item("XAis").ToString) - getGroupCde(Lang, "slot", avgTable.Rows(avgIndex - 1).Item("XAis").ToString) - 1
+                                graph.AddAVGPoint(0)
                             Next
                         End If
-                        graph.AddAVGPoint(chFormValue_BG(CType(dt4.Rows(x11).Item("MR_Avg"), Single)))
-                        x11 = x11 + 1
+                        graph.AddAVGPoint(chFormValue_BG(CType(avgTable.Rows(avgIndex).Item("MR_Avg"), Single)))
+                        avgIndex = avgIndex + 1
                     End While
-                Case 3
-                    graph.XLabel = getGroupContext(Lang, "chartgroup", 3)
+                Case GetData.ChartGroup.MWeek
+                    graph.XLabel = getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MWeek)
                     ' Same gap filling as the slot grouping, using weekday codes from
                     ' "WeekDayName".
-                    Dim dt5 As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MWeek, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x5 As Integer = 0
-                    While x5 <= dt5.Rows.Count - 1
-                        If x5 > 0 AndAlso getGroupCde(Lang, "WeekDayName", dt5.Rows(x5).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", dt5.Rows(x5 - 1).Item("XAis").ToString) > 1 Then
-                            For u5 As Integer = 1 To getGroupCde(Lang, "WeekDayName", dt5.Rows(x5).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", dt5.Rows(x5 - 1).Item("XAis").ToString) - 1
+                    Dim scatterTable As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MWeek, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim i As Integer = 0
+                    While i <= scatterTable.Rows.Count - 1
+                        If i > 0 AndAlso getGroupCde(Lang, "WeekDayName", scatterTable.Rows(i).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", scatterTable.Rows(i - 1).Item("XAis").ToString) > 1 Then
+                            For j As Integer = 1 To getGroupCde(Lang, "WeekDayName", scatterTable.Rows(i).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", scatterTable.Rows(i - 1).Item("XAis").ToString) - 1
                                 Dim sourcename As String = ""
-                                Dim xname As String = getGroupContext(Lang, "WeekDayName", getGroupCde(Lang, "WeekDayName", dt5.Rows(x5 - 1).Item("XAis").ToString) + u5)
-                                graph.AddPoint(xname, sourcename, CSng(0))
+                                Dim xname As String = getGroupContext(Lang, "WeekDayName", getGroupCde(Lang, "WeekDayName", scatterTable.Rows(i - 1).Item("XAis").ToString) + j)
+                                graph.AddPoint(xname, sourcename, 0)
                             Next
                         End If
-                        Dim bgname As String = Format(dt5.Rows(x5).Item("MR_Date"), "d") & " " & Format(dt5.Rows(x5).Item("MR_Time"), "t")
-                        graph.AddPoint(dt5.Rows(x5).Item("XAis").ToString, bgname, Round4To5(chFormValue_BG(CType(dt5.Rows(x5).Item("MR_Value1"), Single))))
-                        x5 = x5 + 1
+                        Dim bgname As String = Format(scatterTable.Rows(i).Item("MR_Date"), "d") & " " & Format(scatterTable.Rows(i).Item("MR_Time"), "t")
+                        graph.AddPoint(scatterTable.Rows(i).Item("XAis").ToString, bgname, Round4To5(chFormValue_BG(CType(scatterTable.Rows(i).Item("MR_Value1"), Single))))
+                        i = i + 1
                     End While
 
-                    Dim dt6 As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MWeek, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x6 As Integer = 0
-                    While x6 <= dt6.Rows.Count - 1
+                    Dim avgTable As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MWeek, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim avgIndex As Integer = 0
+                    While avgIndex <= avgTable.Rows.Count - 1
                         'xais is normal,gap =1
-                        If x6 > 0 AndAlso getGroupCde(Lang, "WeekDayName", dt6.Rows(x6).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", dt6.Rows(x6 - 1).Item("XAis").ToString) > 1 Then
-                            For u5 As Integer = 1 To getGroupCde(Lang, "WeekDayName", dt6.Rows(x6).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", dt6.Rows(x6 - 1).Item("XAis").ToString) - 1
-                                graph.AddAVGPoint(CSng(0))
+                        If avgIndex > 0 AndAlso getGroupCde(Lang, "WeekDayName", avgTable.Rows(avgIndex).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", avgTable.Rows(avgIndex - 1).Item("XAis").ToString) > 1 Then
+                            For j As Integer = 1 To getGroupCde(Lang, "WeekDayName", avgTable.Rows(avgIndex).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", avgTable.Rows(avgIndex - 1).Item("XAis").ToString) - 1
+                                graph.AddAVGPoint(0)
                             Next
                         End If
-                        graph.AddAVGPoint(chFormValue_BG(CType(dt6.Rows(x6).Item("MR_Avg"), Single)))
-                        x6 = x6 + 1
+                        graph.AddAVGPoint(chFormValue_BG(CType(avgTable.Rows(avgIndex).Item("MR_Avg"), Single)))
+                        avgIndex = avgIndex + 1
                     End While
-                Case 2
-                    graph.XLabel = getGroupContext(Lang, "chartgroup", 2)
-                    Dim dt1 As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MTime, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x3 As Integer = 0
-                    While x3 <= dt1.Rows.Count - 1
+                Case GetData.ChartGroup.MTime
+                    graph.XLabel = getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MTime)
+                    Dim scatterTable As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MTime, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim i As Integer = 0
+                    While i <= scatterTable.Rows.Count - 1
                         ' XAis is an integer here, so a gap is filled with the missing integers
                         ' themselves. Example: 7 then 10 inserts 8 and 9.
-                        If x3 > 0 AndAlso CType(dt1.Rows(x3).Item("XAis"), Integer) - CType(dt1.Rows(x3 - 1).Item("XAis"), Integer) > 1 Then
-                            For u1 As Integer = 1 To CType(dt1.Rows(x3).Item("XAis"), Integer) - CType(dt1.Rows(x3 - 1).Item("XAis"), Integer) - 1
+                        If i > 0 AndAlso CType(scatterTable.Rows(i).Item("XAis"), Integer) - CType(scatterTable.Rows(i - 1).Item("XAis"), Integer) > 1 Then
+                            For j As Integer = 1 To CType(scatterTable.Rows(i).Item("XAis"), Integer) - CType(scatterTable.Rows(i - 1).Item("XAis"), Integer) - 1
                                 Dim sourcename As String = ""
-                                graph.AddPoint(CStr(CType(dt1.Rows(x3 - 1).Item("XAis"), Integer) + u1), sourcename, CSng(0))
+                                graph.AddPoint(CStr(CType(scatterTable.Rows(i - 1).Item("XAis"), Integer) + j), sourcename, 0)
                             Next
                         End If
-                        Dim bgname As String = Format(dt1.Rows(x3).Item("MR_Date"), "d") & " " & Format(dt1.Rows(x3).Item("MR_Time"), "t")
-                        graph.AddPoint(dt1.Rows(x3).Item("XAis").ToString, bgname, Round4To5(chFormValue_BG(CType(dt1.Rows(x3).Item("MR_Value1"), Single))))
-                        x3 = x3 + 1
+                        Dim bgname As String = Format(scatterTable.Rows(i).Item("MR_Date"), "d") & " " & Format(scatterTable.Rows(i).Item("MR_Time"), "t")
+                        graph.AddPoint(scatterTable.Rows(i).Item("XAis").ToString, bgname, Round4To5(chFormValue_BG(CType(scatterTable.Rows(i).Item("MR_Value1"), Single))))
+                        i = i + 1
                     End While
 
-                    Dim dt2 As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MTime, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x4 As Integer = 0
-                    While x4 <= dt2.Rows.Count - 1
+                    Dim avgTable As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MTime, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim avgIndex As Integer = 0
+                    While avgIndex <= avgTable.Rows.Count - 1
                         'xais is normal,gap =1
-                        If x4 > 0 AndAlso CType(dt2.Rows(x4).Item("XAis"), Integer) - CType(dt2.Rows(x4 - 1).Item("XAis"), Integer) > 1 Then
-                            For u1 As Integer = 1 To CType(dt2.Rows(x4).Item("XAis"), Integer) - CType(dt2.Rows(x4 - 1).Item("XAis"), Integer) - 1
-                                graph.AddAVGPoint(CSng(0))
+                        If avgIndex > 0 AndAlso CType(avgTable.Rows(avgIndex).Item("XAis"), Integer) - CType(avgTable.Rows(avgIndex - 1).Item("XAis"), Integer) > 1 Then
+                            For j As Integer = 1 To CType(avgTable.Rows(avgIndex).Item("XAis"), Integer) - CType(avgTable.Rows(avgIndex - 1).Item("XAis"), Integer) - 1
+                                graph.AddAVGPoint(0)
                             Next
                         End If
-                        graph.AddAVGPoint(chFormValue_BG(CType(dt2.Rows(x4).Item("MR_Avg"), Single)))
-                        x4 = x4 + 1
+                        graph.AddAVGPoint(chFormValue_BG(CType(avgTable.Rows(avgIndex).Item("MR_Avg"), Single)))
+                        avgIndex = avgIndex + 1
                     End While
-                Case 1
-                    graph.XLabel = getGroupContext(Lang, "chartgroup", 1)
+                Case GetData.ChartGroup.MDate
+                    graph.XLabel = getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MDate)
 
-                    Dim dt1 As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x3 As Integer = 0
-                    While x3 <= dt1.Rows.Count - 1
+                    Dim scatterTable As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim i As Integer = 0
+                    While i <= scatterTable.Rows.Count - 1
                         ' Example: XAis of 3 Jan and then 6 Jan gives a DateDiff of 3, so 4 Jan
                         ' and 5 Jan are inserted as zero points.
-                        If x3 > 0 AndAlso DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) > 1 Then
-                            For u1 As Integer = 1 To DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) - 1
+                        If i > 0 AndAlso DateDiff(DateInterval.Day, CType(scatterTable.Rows(i - 1).Item("XAis"), Date), CType(scatterTable.Rows(i).Item("XAis"), Date)) > 1 Then
+                            For j As Integer = 1 To DateDiff(DateInterval.Day, CType(scatterTable.Rows(i - 1).Item("XAis"), Date), CType(scatterTable.Rows(i).Item("XAis"), Date)) - 1
                                 Dim bgname As String = ""
-                                graph.AddPoint(DateAdd(DateInterval.Day, u1, CType(dt1.Rows(x3 - 1).Item("XAis"), Date)).ToString("d"), bgname, CSng(0))
+                                graph.AddPoint(DateAdd(DateInterval.Day, j, CType(scatterTable.Rows(i - 1).Item("XAis"), Date)).ToString("d"), bgname, 0)
                             Next
                         End If
-                        Dim bgname1 As String = Format(dt1.Rows(x3).Item("MR_Date"), "d") & " " & Format(dt1.Rows(x3).Item("MR_Time"), "t")
+                        Dim bgname1 As String = Format(scatterTable.Rows(i).Item("MR_Date"), "d") & " " & Format(scatterTable.Rows(i).Item("MR_Time"), "t")
                         ' Real points are labelled with the short date format "d".
-                        graph.AddPoint(Format(dt1.Rows(x3).Item("XAis"), "d"), bgname1, Round4To5(chFormValue_BG(CType(dt1.Rows(x3).Item("MR_Value1"), Single))))
-                        x3 = x3 + 1
+                        graph.AddPoint(Format(scatterTable.Rows(i).Item("XAis"), "d"), bgname1, Round4To5(chFormValue_BG(CType(scatterTable.Rows(i).Item("MR_Value1"), Single))))
+                        i = i + 1
                     End While
 
-                    Dim dt2 As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x4 As Integer = 0
-                    While x4 <= dt2.Rows.Count - 1
+                    Dim avgTable As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim avgIndex As Integer = 0
+                    While avgIndex <= avgTable.Rows.Count - 1
                         'xais is normal,gap<>1
-                        If x4 > 0 AndAlso DateDiff(DateInterval.Day, CType(dt2.Rows(x4 - 1).Item("XAis"), Date), CType(dt2.Rows(x4).Item("XAis"), Date)) > 1 Then
-                            For u1 As Integer = 1 To DateDiff(DateInterval.Day, CType(dt2.Rows(x4 - 1).Item("XAis"), Date), CType(dt2.Rows(x4).Item("XAis"), Date)) - 1
-                                graph.AddAVGPoint(CSng(0))
+                        If avgIndex > 0 AndAlso DateDiff(DateInterval.Day, CType(avgTable.Rows(avgIndex - 1).Item("XAis"), Date), CType(avgTable.Rows(avgIndex).Item("XAis"), Date)) > 1 Then
+                            For j As Integer = 1 To DateDiff(DateInterval.Day, CType(avgTable.Rows(avgIndex - 1).Item("XAis"), Date), CType(avgTable.Rows(avgIndex).Item("XAis"), Date)) - 1
+                                graph.AddAVGPoint(0)
                             Next
                         End If
-                        graph.AddAVGPoint(chFormValue_BG(CType(dt2.Rows(x4).Item("MR_Avg"), Single)))
-                        x4 = x4 + 1
+                        graph.AddAVGPoint(chFormValue_BG(CType(avgTable.Rows(avgIndex).Item("MR_Avg"), Single)))
+                        avgIndex = avgIndex + 1
                     End While
 
                 Case Else
-                    graph.XLabel = getGroupContext(Lang, "chartgroup", 1)
+                    graph.XLabel = getGroupContext(Lang, "chartgroup", GetData.ChartGroup.MDate)
 
-                    Dim dt1 As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
+                    Dim scatterTable As DataTable = gsql.getBGChartScatterData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
                     Dim bg As String = ""
-                    Dim x3 As Integer = 0
-                    While x3 <= dt1.Rows.Count - 1
-                        If x3 > 0 AndAlso DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) > 1 Then
-                            For u1 As Integer = 1 To DateDiff(DateInterval.Day, CType(dt1.Rows(x3 - 1).Item("XAis"), Date), CType(dt1.Rows(x3).Item("XAis"), Date)) - 1
+                    Dim i As Integer = 0
+                    While i <= scatterTable.Rows.Count - 1
+                        If i > 0 AndAlso DateDiff(DateInterval.Day, CType(scatterTable.Rows(i - 1).Item("XAis"), Date), CType(scatterTable.Rows(i).Item("XAis"), Date)) > 1 Then
+                            For j As Integer = 1 To DateDiff(DateInterval.Day, CType(scatterTable.Rows(i - 1).Item("XAis"), Date), CType(scatterTable.Rows(i).Item("XAis"), Date)) - 1
                                 bg = ""
-                                graph.AddPoint(DateAdd(DateInterval.Day, u1, CType(dt1.Rows(x3 - 1).Item("XAis"), Date)).ToString("d"), bg, CSng(0))
+                                graph.AddPoint(DateAdd(DateInterval.Day, j, CType(scatterTable.Rows(i - 1).Item("XAis"), Date)).ToString("d"), bg, 0)
                             Next
                         End If
-                        bg = Format(dt1.Rows(x3).Item("MR_Date"), "d") & " " & Format(dt1.Rows(x3).Item("MR_Time"), "t")
-                        graph.AddPoint(Format(dt1.Rows(x3).Item("XAis"), "d"), bg, Round4To5(chFormValue_BG(CType(dt1.Rows(x3).Item("MR_Value1"), Single))))
-                        x3 = x3 + 1
+                        bg = Format(scatterTable.Rows(i).Item("MR_Date"), "d") & " " & Format(scatterTable.Rows(i).Item("MR_Time"), "t")
+                        graph.AddPoint(Format(scatterTable.Rows(i).Item("XAis"), "d"), bg, Round4To5(chFormValue_BG(CType(scatterTable.Rows(i).Item("MR_Value1"), Single))))
+                        i = i + 1
                     End While
 
-                    Dim dt2 As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ReportD)
-                    Dim x4 As Integer = 0
-                    While x4 <= dt2.Rows.Count - 1
+                    Dim avgTable As DataTable = gsql.getBGChartScatterAVGData1(GetData.ChartGroup.MDate, datefrom, dateto, Lang, CType(slot, Int16), ifAll)
+                    Dim avgIndex As Integer = 0
+                    While avgIndex <= avgTable.Rows.Count - 1
                         'xais is normal,gap<>1
-                        If x4 > 0 AndAlso DateDiff(DateInterval.Day, CType(dt2.Rows(x4 - 1).Item("XAis"), Date), CType(dt2.Rows(x4).Item("XAis"), Date)) > 1 Then
-                            For u1 As Integer = 1 To DateDiff(DateInterval.Day, CType(dt2.Rows(x4 - 1).Item("XAis"), Date), CType(dt2.Rows(x4).Item("XAis"), Date)) - 1
-                                graph.AddAVGPoint(CSng(0))
+                        If avgIndex > 0 AndAlso DateDiff(DateInterval.Day, CType(avgTable.Rows(avgIndex - 1).Item("XAis"), Date), CType(avgTable.Rows(avgIndex).Item("XAis"), Date)) > 1 Then
+                            For j As Integer = 1 To DateDiff(DateInterval.Day, CType(avgTable.Rows(avgIndex - 1).Item("XAis"), Date), CType(avgTable.Rows(avgIndex).Item("XAis"), Date)) - 1
+                                graph.AddAVGPoint(0)
                             Next
                         End If
-                        graph.AddAVGPoint(chFormValue_BG(CType(dt2.Rows(x4).Item("MR_Avg"), Single)))
-                        x4 = x4 + 1
+                        graph.AddAVGPoint(chFormValue_BG(CType(avgTable.Rows(avgIndex).Item("MR_Avg"), Single)))
+                        avgIndex = avgIndex + 1
                     End While
             End Select
 
@@ -319,23 +318,22 @@ Public Class BGPrintReport
         ds.Tables(1).Columns.Add("LI_Context", Type.GetType("System.String"))
         ds.Tables(1).Columns.Add("MR_Note", Type.GetType("System.String"))
 
-        Dim ccc As New GetData(UserID)
+        Dim gd As New GetData(UserID)
 
-        Dim ReportD As Boolean
+        Dim ifAll As Boolean
         If CInt(BgDataCondition1.ComboBox1.SelectedValue) = 5 AndAlso BgDataCondition1.RadioButton1.Checked = True Then
-            ReportD = True
-        Else : ReportD = False
+            ifAll = True
+        Else : ifAll = False
         End If
 
-        Dim RDate As Date = BgDataCondition1.DTP_BGFrom.Value()
-        Dim DateFrom As Date = RDate.Date
+        Dim DateFrom As Date = BgDataCondition1.DTP_BGFrom.Value.Date
         Dim DateTo As Date = BgDataCondition1.DTP_BGTo.Value.Date()
         Dim Slot As Integer = CInt(BgDataCondition1.SlotComboBox1.ComboBox1.SelectedValue)
 
-        Dim RData As DataTable = ccc.getBGReportData(DateFrom, DateTo, CType(Slot, Int16), Lang, ReportD)
-        Dim bgu As New GetData
-        bgu.getUSSMeterID(UserID)
-        Dim BGuint As Boolean = True
+        Dim RData As DataTable = gd.getBGReportData(DateFrom, DateTo, CType(Slot, Int16), Lang, ifAll)
+        Dim meterLookup As New GetData
+        meterLookup.getUSSMeterID(UserID)
+        Dim roundStatus As Boolean = True
 
         For x As Integer = 0 To RData.Rows.Count - 1
             Dim dr As DataRow = ds.Tables(1).NewRow
@@ -344,7 +342,7 @@ Public Class BGPrintReport
                 dr.Item(ycou) = RData.Rows(x).Item(ycou)
             Next
             ' Index 3 is MR_Value1, which is a string column here and holds the converted value.
-            dr.Item(3) = BGValueTransfer(CType(dr.Item(3), Single), BGuint)
+            dr.Item(3) = BGValueTransfer(CType(dr.Item(3), Single), roundStatus)
             ds.Tables(1).Rows.Add(dr)
         Next
         Dim report As New BGReport()
@@ -385,7 +383,7 @@ Public Class BGPrintReport
         Dim LT As Integer = getUserTarget(UserID, TargetType.LowerTarget)
         ' Four queries that differ only in the last two arguments: (0,0), (UT,0), (UT,LT) and
         ' (0,LT). Their results fill parameter sets 1 to 4 in that order.
-        Dim stdata As DataTable = ccc.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ReportD, 0, 0)
+        Dim stdata As DataTable = gd.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ifAll, 0, 0)
 
         ' Rows(0) must exist. A DBNull aggregate, as on a range with no readings, is printed as 0.
         report.SetParameterValue("N1", If(IsDBNull(stdata.Rows(0).Item("VCOU")), 0, stdata.Rows(0).Item("VCOU")))
@@ -395,21 +393,21 @@ Public Class BGPrintReport
         report.SetParameterValue("Min1", If(IsDBNull(stdata.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BG(CType(stdata.Rows(0).Item("VMIN"), Single)))))
         report.SetParameterValue("SD1", If(IsDBNull(stdata.Rows(0).Item("VSD")), 0, chFormValue_BG(CType(stdata.Rows(0).Item("VSD"), Single))))
 
-        stdata = ccc.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ReportD, UT, 0)
+        stdata = gd.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ifAll, UT, 0)
         report.SetParameterValue("N2", If(IsDBNull(stdata.Rows(0).Item("VCOU")), 0, stdata.Rows(0).Item("VCOU")))
         report.SetParameterValue("AVG2", If(IsDBNull(stdata.Rows(0).Item("VAVG")), 0, chFormValue_BG(CType(stdata.Rows(0).Item("VAVG"), Single))))
         report.SetParameterValue("Max2", If(IsDBNull(stdata.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BG(CType(stdata.Rows(0).Item("VMAX"), Single)))))
         report.SetParameterValue("Min2", If(IsDBNull(stdata.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BG(CType(stdata.Rows(0).Item("VMIN"), Single)))))
         report.SetParameterValue("SD2", If(IsDBNull(stdata.Rows(0).Item("VSD")), 0, chFormValue_BG(CType(stdata.Rows(0).Item("VSD"), Single))))
 
-        stdata = ccc.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ReportD, UT, LT)
+        stdata = gd.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ifAll, UT, LT)
         report.SetParameterValue("N3", If(IsDBNull(stdata.Rows(0).Item("VCOU")), 0, stdata.Rows(0).Item("VCOU")))
         report.SetParameterValue("AVG3", If(IsDBNull(stdata.Rows(0).Item("VAVG")), 0, chFormValue_BG(CType(stdata.Rows(0).Item("VAVG"), Single))))
         report.SetParameterValue("Max3", If(IsDBNull(stdata.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BG(CType(stdata.Rows(0).Item("VMAX"), Single)))))
         report.SetParameterValue("Min3", If(IsDBNull(stdata.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BG(CType(stdata.Rows(0).Item("VMIN"), Single)))))
         report.SetParameterValue("SD3", If(IsDBNull(stdata.Rows(0).Item("VSD")), 0, chFormValue_BG(CType(stdata.Rows(0).Item("VSD"), Single))))
 
-        stdata = ccc.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ReportD, 0, LT)
+        stdata = gd.getBGReportSTData(DateFrom, DateTo, CType(Slot, Int16), ifAll, 0, LT)
         report.SetParameterValue("N4", If(IsDBNull(stdata.Rows(0).Item("VCOU")), 0, stdata.Rows(0).Item("VCOU")))
         report.SetParameterValue("AVG4", If(IsDBNull(stdata.Rows(0).Item("VAVG")), 0, chFormValue_BG(CType(stdata.Rows(0).Item("VAVG"), Single))))
         report.SetParameterValue("Max4", If(IsDBNull(stdata.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BG(CType(stdata.Rows(0).Item("VMAX"), Single)))))

@@ -82,23 +82,23 @@ Public Class BGResultEditForm
     ''' AddBGData and EditBGData.
     ''' </summary>
     Private Function getParameters() As OleDbParameterCollection
-        Dim Parameters As New OleDbCommand
+        Dim cmd As New OleDbCommand
         ' Seconds are dropped: the date picker's day with the time picker's hour and minute.
         Dim BG_Time As Date = Convert.ToDateTime(DTP_BGEditDate.Value.Date.ToShortDateString & " " & DTP_BGEditTime.Value.Hour.ToString & ":" & DTP_BGEditTime.Value.Minute.ToString)
-        Parameters.Parameters.AddWithValue("MR_Date", DTP_BGEditDate.Value.Date)
-        Parameters.Parameters.AddWithValue("MR_Time", BG_Time)
-        Parameters.Parameters.AddWithValue("MR_Slot", Convert.ToInt32(SlotComboBox1.ComboBox1.SelectedValue))
+        cmd.Parameters.AddWithValue("MR_Date", DTP_BGEditDate.Value.Date)
+        cmd.Parameters.AddWithValue("MR_Time", BG_Time)
+        cmd.Parameters.AddWithValue("MR_Slot", Convert.ToInt32(SlotComboBox1.ComboBox1.SelectedValue))
         If WorkType = FormType.AddNew Then
             ' Typed in the unit the lists show; stored in the database unit.
-            Parameters.Parameters.AddWithValue("MR_Value1", chDBValue_BG(Convert.ToSingle(TB_BGEditValue.Text)))
+            cmd.Parameters.AddWithValue("MR_Value1", chDBValue_BG(Convert.ToSingle(TB_BGEditValue.Text)))
         End If
 
-        Dim inputChar As String = TB_Note.Text
-        Dim actualSize As Integer = inputChar.Length
+        Dim note As String = TB_Note.Text
+        Dim actualSize As Integer = note.Length
         If actualSize > 255 Then actualSize = 255
-        Parameters.Parameters.AddWithValue("MR_Note", inputChar.Substring(0, actualSize))
+        cmd.Parameters.AddWithValue("MR_Note", note.Substring(0, actualSize))
 
-        Return Parameters.Parameters
+        Return cmd.Parameters
     End Function
 
     ''' <summary>

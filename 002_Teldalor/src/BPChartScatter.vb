@@ -1,4 +1,3 @@
-Imports ChartBox
 ''' <summary>
 ''' Shows one user's blood-pressure readings as a scatter chart with averages, grouped by the choice
 ''' in BpChartGroupComboBox1.
@@ -19,22 +18,22 @@ Public Class BPChartScatter
     ''' </summary>
     Private Sub ApplyChart()
         Me.Cursor = Cursors.WaitCursor
-        Dim aflag As Boolean
+        Dim ifAllDate As Boolean
         If BpDataCondition1.RadioButton1.Checked AndAlso CInt(BpDataCondition1.ComboBox1.SelectedValue) = 5 Then
-            aflag = True
+            ifAllDate = True
         Else
-            aflag = False
+            ifAllDate = False
         End If
-        Dim sd As Date = BpDataCondition1.DTP_BGFrom.Value.Date
-        Dim ed As Date = BpDataCondition1.DTP_BGTo.Value.Date
-        Dim bflag As Boolean
+        Dim dateFrom As Date = BpDataCondition1.DTP_BGFrom.Value.Date
+        Dim dateTo As Date = BpDataCondition1.DTP_BGTo.Value.Date
+        Dim ifAllTime As Boolean
         If BpDataCondition1.RadioButton3.Checked AndAlso CInt(BpDataCondition1.ComboBox2.SelectedValue) = 0 Then
-            bflag = True
+            ifAllTime = True
         Else
-            bflag = False
+            ifAllTime = False
         End If
-        Dim vpt1 As Date = BpDataCondition1.DateTimePicker1.Value
-        Dim vpt2 As Date = BpDataCondition1.DateTimePicker2.Value
+        Dim timeFrom As Date = BpDataCondition1.DateTimePicker1.Value
+        Dim timeTo As Date = BpDataCondition1.DateTimePicker2.Value
 
         ' The unit setting is written before the Y label and axis scale below read it. If neither
         ' radio button is checked, the setting becomes 2.
@@ -58,10 +57,10 @@ Public Class BPChartScatter
         ' 3 groups by weekday, 2 by time and 1 by date. Any other value adds no points, but the
         ' targets are still set and the graph is still drawn.
         Select Case CInt(BpDataCondition1.BpChartGroupComboBox1.ComboBox1.SelectedValue)
-            Case 3
-                BP_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", 3)
-                Dim aScatterData1 As DataTable = BPChartTable.getBPChartScatterData1(GetData.ChartGroup.MWeek, Lang, sd, ed, vpt1, vpt2, aflag, bflag)
-                Dim PrevDate As String = ""
+            Case GetData.ChartGroup.MWeek
+                BP_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MWeek)
+                Dim aScatterData1 As DataTable = BPChartTable.getBPChartScatterData1(GetData.ChartGroup.MWeek, Lang, dateFrom, dateTo, timeFrom, timeTo, ifAllDate, ifAllTime)
+                Dim pointLabel As String = ""
                 For i As Integer = 0 To aScatterData1.Rows.Count - 1
                     If i > 0 Then
                         ' Rows are taken to be in ascending weekday-code order. When two
@@ -72,22 +71,22 @@ Public Class BPChartScatter
                         ' before the first row or after the last.
                         If PublicFunction.getGroupCde(Lang, "WeekDayName", aScatterData1.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", aScatterData1.Rows(i - 1).Item("XAis").ToString) > 1 Then
                             For j As Integer = 1 To (PublicFunction.getGroupCde(Lang, "WeekDayName", aScatterData1.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", aScatterData1.Rows(i - 1).Item("XAis").ToString) - 1)
-                                PrevDate = ""
+                                pointLabel = ""
                                 Dim zXAis As String = PublicFunction.getGroupContext(Lang, "WeekDayName", PublicFunction.getGroupCde(Lang, "WeekDayName", aScatterData1.Rows(i - 1).Item("XAis").ToString) + j)
-                                BP_ScatterAVGChart1.AddPoint(zXAis, PrevDate, 0, 0)
+                                BP_ScatterAVGChart1.AddPoint(zXAis, pointLabel, 0, 0)
                             Next
                         End If
                     End If
                     ' This is the point's own date and time, in short culture formats. Filler
                     ' points carry an empty string instead.
-                    PrevDate = Format(aScatterData1.Rows(i).Item("MR_Date"), "d") & " " & Format(aScatterData1.Rows(i).Item("MR_Time"), "t")
+                    pointLabel = Format(aScatterData1.Rows(i).Item("MR_Date"), "d") & " " & Format(aScatterData1.Rows(i).Item("MR_Time"), "t")
                     ' Readings are converted for display and then rounded with Round4To5. The
                     ' averages below are converted but not rounded.
-                    BP_ScatterAVGChart1.AddPoint(aScatterData1.Rows(i).Item("XAis").ToString, PrevDate, PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value1")))), PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value2")))))
+                    BP_ScatterAVGChart1.AddPoint(aScatterData1.Rows(i).Item("XAis").ToString, pointLabel, PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value1")))), PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value2")))))
                 Next
                 ' AddAVGPoint takes no X label, so each average lines up with its category only
                 ' because the same gap-filling rule is repeated here.
-                Dim aScatterAverage As DataTable = BPChartTable.getBPChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, sd, ed, vpt1, vpt2, aflag, bflag)
+                Dim aScatterAverage As DataTable = BPChartTable.getBPChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, dateFrom, dateTo, timeFrom, timeTo, ifAllDate, ifAllTime)
                 For i As Integer = 0 To aScatterAverage.Rows.Count - 1
                     If i > 0 Then
                         If PublicFunction.getGroupCde(Lang, "WeekDayName", aScatterAverage.Rows(i).Item("XAis").ToString) - PublicFunction.getGroupCde(Lang, "WeekDayName", aScatterAverage.Rows(i - 1).Item("XAis").ToString) > 1 Then
@@ -98,26 +97,25 @@ Public Class BPChartScatter
                     End If
                     BP_ScatterAVGChart1.AddAVGPoint(PublicFunction.chFormValue_BP(CSng(aScatterAverage.Rows(i).Item("MR_Avg"))), PublicFunction.chFormValue_BP(CSng(aScatterAverage.Rows(i).Item("MR_Avg2"))))
                 Next
-            Case 2
-                BP_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", 2)
-                Dim aScatterData1 As DataTable = BPChartTable.getBPChartScatterData1(GetData.ChartGroup.MTime, Lang, sd, ed, vpt1, vpt2, aflag, bflag)
-                Dim PrevDate As String = ""
+            Case GetData.ChartGroup.MTime
+                BP_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MTime)
+                Dim aScatterData1 As DataTable = BPChartTable.getBPChartScatterData1(GetData.ChartGroup.MTime, Lang, dateFrom, dateTo, timeFrom, timeTo, ifAllDate, ifAllTime)
+                Dim pointLabel As String = ""
                 For i As Integer = 0 To aScatterData1.Rows.Count - 1
                     If i > 0 Then
                         ' Here XAis is an integer. For example, rows 8 and 11 add zero points
                         ' labelled "9" and "10".
                         If CInt(aScatterData1.Rows(i).Item("XAis")) - CInt(aScatterData1.Rows(i - 1).Item("XAis")) > 1 Then
                             For j As Integer = 1 To (CInt(aScatterData1.Rows(i).Item("XAis")) - CInt(aScatterData1.Rows(i - 1).Item("XAis")) - 1)
-                                PrevDate = ""
-                                BP_ScatterAVGChart1.AddPoint(CStr(CInt(aScatterData1.Rows(i - 1).Item("XAis")) + j), PrevDate, 0, 0)
+                                pointLabel = ""
+                                BP_ScatterAVGChart1.AddPoint(CStr(CInt(aScatterData1.Rows(i - 1).Item("XAis")) + j), pointLabel, 0, 0)
                             Next
                         End If
                     End If
-                    PrevDate = ""
-                    PrevDate = Format(aScatterData1.Rows(i).Item("MR_Date"), "d") & " " & Format(aScatterData1.Rows(i).Item("MR_Time"), "t")
-                    BP_ScatterAVGChart1.AddPoint(aScatterData1.Rows(i).Item("XAis").ToString, PrevDate, PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value1")))), PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value2")))))
+                    pointLabel = Format(aScatterData1.Rows(i).Item("MR_Date"), "d") & " " & Format(aScatterData1.Rows(i).Item("MR_Time"), "t")
+                    BP_ScatterAVGChart1.AddPoint(aScatterData1.Rows(i).Item("XAis").ToString, pointLabel, PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value1")))), PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value2")))))
                 Next
-                Dim aScatterAverage As DataTable = BPChartTable.getBPChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, sd, ed, vpt1, vpt2, aflag, bflag)
+                Dim aScatterAverage As DataTable = BPChartTable.getBPChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, dateFrom, dateTo, timeFrom, timeTo, ifAllDate, ifAllTime)
                 For i As Integer = 0 To aScatterAverage.Rows.Count - 1
                     If i > 0 Then
                         If CInt(aScatterAverage.Rows(i).Item("XAis")) - CInt(aScatterAverage.Rows(i - 1).Item("XAis")) > 1 Then
@@ -128,25 +126,25 @@ Public Class BPChartScatter
                     End If
                     BP_ScatterAVGChart1.AddAVGPoint(PublicFunction.chFormValue_BP(CSng(aScatterAverage.Rows(i).Item("MR_Avg"))), PublicFunction.chFormValue_BP(CSng(aScatterAverage.Rows(i).Item("MR_Avg2"))))
                 Next
-            Case 1
-                BP_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", 1)
-                Dim aScatterData1 As DataTable = BPChartTable.getBPChartScatterData1(GetData.ChartGroup.MDate, Lang, sd, ed, vpt1, vpt2, aflag, bflag)
-                Dim PrevDate As String = ""
+            Case GetData.ChartGroup.MDate
+                BP_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MDate)
+                Dim aScatterData1 As DataTable = BPChartTable.getBPChartScatterData1(GetData.ChartGroup.MDate, Lang, dateFrom, dateTo, timeFrom, timeTo, ifAllDate, ifAllTime)
+                Dim pointLabel As String = ""
                 For i As Integer = 0 To aScatterData1.Rows.Count - 1
                     If i > 0 Then
                         ' Gaps are counted in whole days. A row three days after the previous one
                         ' adds two filler days.
                         If DateDiff(DateInterval.Day, CDate(aScatterData1.Rows(i - 1).Item("XAis")), CDate(aScatterData1.Rows(i).Item("XAis"))) > 1 Then
                             For j As Integer = 1 To (DateDiff(DateInterval.Day, CDate(aScatterData1.Rows(i - 1).Item("XAis")), CDate(aScatterData1.Rows(i).Item("XAis"))) - 1)
-                                PrevDate = ""
-                                BP_ScatterAVGChart1.AddPoint(DateAdd(DateInterval.Day, j, CDate(aScatterData1.Rows(i - 1).Item("XAis"))).ToString("d"), PrevDate, 0, 0)
+                                pointLabel = ""
+                                BP_ScatterAVGChart1.AddPoint(DateAdd(DateInterval.Day, j, CDate(aScatterData1.Rows(i - 1).Item("XAis"))).ToString("d"), pointLabel, 0, 0)
                             Next
                         End If
                     End If
-                    PrevDate = Format(aScatterData1.Rows(i).Item("MR_Date"), "d") & " " & Format(aScatterData1.Rows(i).Item("MR_Time"), "t")
-                    BP_ScatterAVGChart1.AddPoint(Format(aScatterData1.Rows(i).Item("XAis"), "d"), PrevDate, PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value1")))), PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value2")))))
+                    pointLabel = Format(aScatterData1.Rows(i).Item("MR_Date"), "d") & " " & Format(aScatterData1.Rows(i).Item("MR_Time"), "t")
+                    BP_ScatterAVGChart1.AddPoint(Format(aScatterData1.Rows(i).Item("XAis"), "d"), pointLabel, PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value1")))), PublicFunction.Round4To5(PublicFunction.chFormValue_BP(CSng(aScatterData1.Rows(i).Item("MR_Value2")))))
                 Next
-                Dim aScatterAverage As DataTable = BPChartTable.getBPChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, sd, ed, vpt1, vpt2, aflag, bflag)
+                Dim aScatterAverage As DataTable = BPChartTable.getBPChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, dateFrom, dateTo, timeFrom, timeTo, ifAllDate, ifAllTime)
                 For i As Integer = 0 To aScatterAverage.Rows.Count - 1
                     If i > 0 Then
                         If DateDiff(DateInterval.Day, CDate(aScatterAverage.Rows(i - 1).Item("XAis")), CDate(aScatterAverage.Rows(i).Item("XAis"))) > 1 Then
@@ -199,9 +197,9 @@ Public Class BPChartScatter
     ''' </summary>
     Private Sub AdjustObj()
         Select Case My.Settings.SBPUnit
-            Case Is = 1
+            Case 1
                 RadioButton_BP_Unit_1.Checked = True
-            Case Is = 2
+            Case 2
                 RadioButton_BP_Unit_2.Checked = True
         End Select
     End Sub

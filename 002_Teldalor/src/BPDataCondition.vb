@@ -78,14 +78,14 @@ Public Class BPDataCondition
         RadioButton4.Text = MainForm.rm.GetString("Condition_Value_Time")
         Label2.Text = MainForm.rm.GetString("Condition_CharGroup")
 
-        Dim GetData As New GetData
+        Dim db As New GetData
         ' Assigning DataSource can raise SelectedIndexChanged, which already moves the pickers to
         ' that preset.
-        ComboBox1.DataSource = GetData.getLanguageItem("DataRange", Lang)
+        ComboBox1.DataSource = db.getLanguageItem("DataRange", Lang)
         ComboBox1.DisplayMember = "LI_Context"
         ComboBox1.ValueMember = "LI_Cde"
 
-        ComboBox2.DataSource = GetData.getLanguageItem("TimeRange", Lang)
+        ComboBox2.DataSource = db.getLanguageItem("TimeRange", Lang)
         ComboBox2.DisplayMember = "LI_Context"
         ComboBox2.ValueMember = "LI_Cde"
 

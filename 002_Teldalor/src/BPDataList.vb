@@ -42,11 +42,11 @@ Public Class BPDataList
         BPDataGridView1.Visible = bShow
 
         '依篩選方式的不同, 取得資料
-        Dim bUserID_Match As Boolean
+        Dim ifAllDate As Boolean
         If (Me.BpDataCondition1.RadioButton1.Checked = True AndAlso Convert.ToInt32(Me.BpDataCondition1.ComboBox1.SelectedValue) = 5) Then
-            bUserID_Match = True
+            ifAllDate = True
         Else
-            bUserID_Match = False
+            ifAllDate = False
         End If
 
         Dim dFrom, dTo As Date
@@ -55,11 +55,11 @@ Public Class BPDataList
         dFrom = Me.BpDataCondition1.DTP_BGFrom.Value.Date
         dTo = Me.BpDataCondition1.DTP_BGTo.Value.Date
 
-        Dim bOnlyIncludeCount As Boolean
+        Dim ifAllTime As Boolean
         If (Me.BpDataCondition1.RadioButton3.Checked = True AndAlso Convert.ToInt32(Me.BpDataCondition1.ComboBox2.SelectedValue) = 0) Then
-            bOnlyIncludeCount = True
+            ifAllTime = True
         Else
-            bOnlyIncludeCount = False
+            ifAllTime = False
         End If
         Dim tFromTime As Date = Me.BpDataCondition1.DateTimePicker1.Value
         Dim tToTime As Date = Me.BpDataCondition1.DateTimePicker2.Value
@@ -67,7 +67,7 @@ Public Class BPDataList
 
         ' The grid is rebound on every call, so the column setup below must follow the DataSource
         ' assignment.
-        BPDataGridView1.DataSource = BPDataTable.getBPData(dFrom, dTo, tFromTime, tToTime, bUserID_Match, bOnlyIncludeCount)
+        BPDataGridView1.DataSource = BPDataTable.getBPData(dFrom, dTo, tFromTime, tToTime, ifAllDate, ifAllTime)
 
         'key不予顯示
         BPDataGridView1.Columns("MR_AutoID").Visible = False
@@ -119,9 +119,9 @@ Public Class BPDataList
         If (e.RowIndex >= 0) Then
             ' The grid row itself is handed over, so the form sees Sys and Dia as already
             ' rewritten by chFormValue_BP.
-            Dim bpResultEditForm As New BPResultEditForm(BPDataGridView1.Rows(e.RowIndex))
-            bpResultEditForm.ShowDialog()
-            bpResultEditForm.Dispose()
+            Dim editForm As New BPResultEditForm(BPDataGridView1.Rows(e.RowIndex))
+            editForm.ShowDialog()
+            editForm.Dispose()
         End If
         ' The list reloads even after a header double-click, so edits saved in the dialog always
         ' appear.
@@ -129,8 +129,8 @@ Public Class BPDataList
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim bpResultEditForm As New BPResultEditForm(UserID)
-        bpResultEditForm.ShowDialog()
+        Dim editForm As New BPResultEditForm(UserID)
+        editForm.ShowDialog()
 
 
         Apply_Data(True)
@@ -139,8 +139,8 @@ Public Class BPDataList
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         If (Me.BPDataGridView1.SelectedRows.Count > 0) Then
 
-            Dim bpResultEditForm As New BPResultEditForm(BPDataGridView1.SelectedRows(0))
-            bpResultEditForm.ShowDialog()
+            Dim editForm As New BPResultEditForm(BPDataGridView1.SelectedRows(0))
+            editForm.ShowDialog()
         End If
         ' The list reloads even when no row was selected and no dialog opened.
         Me.Apply_Data(True)
@@ -203,7 +203,7 @@ Public Class BPDataList
             Dim Export As New Export
 
             ' Cancelling the dialog also reports Export_Fail.
-            If Export.ShowDialog() = DialogResult.OK = True Then
+            If Export.ShowDialog() = DialogResult.OK Then
 
                 sExFName = Export.tb_Path.Text
 
@@ -227,7 +227,7 @@ Public Class BPDataList
                         contents = contents + FirstLine & (Environment.NewLine)
 
                         Dim j As Int16
-                        For j = 0 To (Me.BPDataGridView1.RowCount - 1) Step 1
+                        For j = 0 To (Me.BPDataGridView1.RowCount - 1)
 
                             'User Name
                             FirstLine = String.Empty
@@ -262,7 +262,7 @@ Public Class BPDataList
                         contents = contents + FirstLine & (Environment.NewLine)
 
                         Dim k As Int16
-                        For k = 0 To (Me.BPDataGridView1.RowCount - 1) Step 1
+                        For k = 0 To (Me.BPDataGridView1.RowCount - 1)
                             'User Name
                             FirstLine = String.Empty
 

@@ -49,26 +49,26 @@ Public Class BPPrintReport
     ''' </summary>
     Private Function getChart() As Byte()
         Try
-            Dim setLastMeasure_Bo As Boolean
+            Dim ifAllDate As Boolean
             ' This flag is True only when RadioButton1 is checked and ComboBox1's value is 5.
             ' PB_OK_Click builds the same flag, so the chart and the report query use matching
             ' conditions.
             If BpDataCondition1.RadioButton1.Checked = True AndAlso Convert.ToInt32(BpDataCondition1.ComboBox1.SelectedValue) = 5 Then
-                setLastMeasure_Bo = True
+                ifAllDate = True
             Else
-                setLastMeasure_Bo = False
+                ifAllDate = False
             End If
-            ' The date pickers are cut to their date part. The time pickers at 199 keep their full
+            ' The date pickers are cut to their date part. The time pickers keep their full
             ' DateTime value.
             Dim setDateFrom_Dt As Date = BpDataCondition1.DTP_BGFrom.Value.Date
             Dim setDateTo_Dt As Date = BpDataCondition1.DTP_BGTo.Value.Date
-            Dim setClockFrom_Bo As Boolean
+            Dim ifAllTime As Boolean
             ' This flag is True only when RadioButton3 is checked and ComboBox2's value is 0. It
             ' is built the same way as in PB_OK_Click.
             If BpDataCondition1.RadioButton3.Checked = True AndAlso Convert.ToInt32(BpDataCondition1.ComboBox2.SelectedValue) = 0 Then
-                setClockFrom_Bo = True
+                ifAllTime = True
             Else
-                setClockFrom_Bo = False
+                ifAllTime = False
             End If
             Dim setTimeFrom_Dt As DateTime = BpDataCondition1.DateTimePicker1.Value
             Dim setTimeTo_Dt As DateTime = BpDataCondition1.DateTimePicker2.Value
@@ -95,7 +95,7 @@ Public Class BPPrintReport
             chart.TitleBackColor = Color.Black
             chart.TitleFontColor = Color.White
             chart.TitleFontSize = 14
-            ' The chart title and the ReportTitle parameter at 392 both use the selected report
+            ' The chart title and the ReportTitle parameter both use the selected report
             ' name text.
             chart.Title = ComboBox1.Text
             chart.PicColor = Color.White
@@ -104,10 +104,10 @@ Public Class BPPrintReport
             ' The chart grouping value picks the x-axis grouping. The grouping number also selects
             ' the XLabel text. Any other value leaves the chart with no points.
             Select Case System.Convert.ToInt32(BpChartGroupComboBox1.ComboBox1.SelectedValue)
-                Case 3
+                Case GetData.ChartGroup.MWeek
                     'x軸用星期幾來當標籤
-                    chart.XLabel = getGroupContext(Lang, "BPChartGroup", 3)
-                    Dim dt As DataTable = gd.getBPChartScatterData1(GetData.ChartGroup.MWeek, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo)
+                    chart.XLabel = getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MWeek)
+                    Dim dt As DataTable = gd.getBPChartScatterData1(GetData.ChartGroup.MWeek, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime)
                     For i = 0 To dt.Rows.Count - 1
                         If i > 0 Then
                             ' A weekday gap of more than one between neighbouring rows is filled
@@ -117,21 +117,21 @@ Public Class BPPrintReport
                             ' repeat or go backwards add no placeholders.
                             If getGroupCde(Lang, "WeekDayName", dt.Rows(i).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) > 1 Then
                                 For j = 1 To getGroupCde(Lang, "WeekDayName", dt.Rows(i).Item("XAis").ToString) - getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) - 1
-                                    Dim jxax1 As String = ""
-                                    Dim jxax2 As String = getGroupContext(Lang, "WeekDayName", getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) + j)
-                                    chart.AddPoint(jxax2, jxax1, 0, 0)
+                                    Dim fillerLabel As String = ""
+                                    Dim fillerXValue As String = getGroupContext(Lang, "WeekDayName", getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) + j)
+                                    chart.AddPoint(fillerXValue, fillerLabel, 0, 0)
                                 Next
                             End If
                         End If
-                        Dim xax1 As String = Format(dt.Rows(i).Item("MR_Date"), "d").ToString _
-                                    & " " & Format(dt.Rows(i).Item("MR_Time"), "t").ToString
+                        Dim pointLabel As String = Format(dt.Rows(i).Item("MR_Date"), "d") _
+                                    & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
                         ' Scatter values are converted and rounded with Round4To5. The average
-                        ' points at 254 are only converted, not rounded.
-                        chart.AddPoint(dt.Rows(i).Item("XAis").ToString, xax1, Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value1")))), Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value2")))))
+                        ' points are only converted, not rounded.
+                        chart.AddPoint(dt.Rows(i).Item("XAis").ToString, pointLabel, Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value1")))), Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value2")))))
 
                     Next
 
-                    Dim dt2 As DataTable = gd.getBPChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo)
+                    Dim dt2 As DataTable = gd.getBPChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime)
                     For i = 0 To dt2.Rows.Count - 1
                         If i > 0 Then
                             ' The average series fills gaps by the same rule as the scatter loop
@@ -145,9 +145,9 @@ Public Class BPPrintReport
                         End If
                         chart.AddAVGPoint(chFormValue_BP(Convert.ToSingle(dt2.Rows(i).Item("MR_Avg"))), chFormValue_BP(Convert.ToSingle(dt2.Rows(i).Item("MR_Avg2"))))
                     Next
-                Case 2
-                    chart.XLabel = getGroupContext(Lang, "BPChartGroup", 2)
-                    Dim dt As DataTable = gd.getBPChartScatterData1(GetData.ChartGroup.MTime, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo)
+                Case GetData.ChartGroup.MTime
+                    chart.XLabel = getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MTime)
+                    Dim dt As DataTable = gd.getBPChartScatterData1(GetData.ChartGroup.MTime, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime)
                     Dim xi = 0
                     While xi <= dt.Rows.Count - 1
                         If xi > 0 Then
@@ -156,23 +156,23 @@ Public Class BPPrintReport
                             ' The placeholder has an empty second label, like the weekday case.
                             If Convert.ToInt32(dt.Rows(xi).Item("XAis")) - Convert.ToInt32(dt.Rows(xi - 1).Item("XAis")) > 1 Then
                                 For j = 1 To Convert.ToInt32(dt.Rows(xi).Item("XAis")) - Convert.ToInt32(dt.Rows(xi - 1).Item("XAis")) - 1
-                                    Dim jxax2 As String = ""
-                                    chart.AddPoint(Convert.ToString(Convert.ToInt32(dt.Rows(xi - 1).Item("XAis")) + j), jxax2, 0, 0)
+                                    Dim fillerLabel As String = ""
+                                    chart.AddPoint(Convert.ToString(Convert.ToInt32(dt.Rows(xi - 1).Item("XAis")) + j), fillerLabel, 0, 0)
                                 Next
                             End If
                         End If
-                        Dim xax1 As String = Format(dt.Rows(xi).Item("MR_Date"), "d").ToString _
-                        & " " & Format(dt.Rows(xi).Item("MR_Time"), "t").ToString
-                        chart.AddPoint(dt.Rows(xi).Item("XAis").ToString, xax1, Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(xi).Item("MR_Value1")))), Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(xi).Item("MR_Value2")))))
+                        Dim pointLabel As String = Format(dt.Rows(xi).Item("MR_Date"), "d") _
+                        & " " & Format(dt.Rows(xi).Item("MR_Time"), "t")
+                        chart.AddPoint(dt.Rows(xi).Item("XAis").ToString, pointLabel, Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(xi).Item("MR_Value1")))), Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(xi).Item("MR_Value2")))))
 
                         xi += 1
                     End While
 
-                    Dim dt2 As DataTable = gd.getBPChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo)
+                    Dim dt2 As DataTable = gd.getBPChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime)
                     xi = 0
                     While xi <= dt2.Rows.Count - 1
                         If xi > 0 Then
-                            ' This mirrors the integer gap filling at 262, so each average stays
+                            ' This mirrors the integer gap filling above, so each average stays
                             ' aligned with its scatter category.
                             If Convert.ToInt32(dt2.Rows(xi).Item("XAis")) - Convert.ToInt32(dt2.Rows(xi - 1).Item("XAis")) > 1 Then
                                 For j = 1 To Convert.ToInt32(dt2.Rows(xi).Item("XAis")) - Convert.ToInt32(dt2.Rows(xi - 1).Item("XAis")) - 1
@@ -184,9 +184,9 @@ Public Class BPPrintReport
                         xi += 1
                     End While
 
-                Case 1
-                    chart.XLabel = getGroupContext(Lang, "BPChartGroup", 1)
-                    Dim dt As DataTable = gd.getBPChartScatterData1(GetData.ChartGroup.MDate, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo)
+                Case GetData.ChartGroup.MDate
+                    chart.XLabel = getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MDate)
+                    Dim dt As DataTable = gd.getBPChartScatterData1(GetData.ChartGroup.MDate, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime)
                     For i = 0 To dt.Rows.Count - 1
                         If i > 0 Then
                             ' Gaps are counted in whole days between the XAis dates. For example,
@@ -194,21 +194,21 @@ Public Class BPPrintReport
                             ' for the 2nd and 3rd.
                             If DateDiff(DateInterval.Day, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis")), Convert.ToDateTime(dt.Rows(i).Item("XAis"))) > 1 Then
                                 For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis")), Convert.ToDateTime(dt.Rows(i).Item("XAis"))) - 1
-                                    Dim jxax1 As String = ""
+                                    Dim fillerLabel As String = ""
                                     ' The placeholder label takes the short date form of the real points.
-                                    Dim jxax2 As String = DateAdd(DateInterval.Day, j, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis"))).ToString("d")
-                                    chart.AddPoint(jxax2, jxax1, 0, 0)
+                                    Dim fillerXValue As String = DateAdd(DateInterval.Day, j, Convert.ToDateTime(dt.Rows(i - 1).Item("XAis"))).ToString("d")
+                                    chart.AddPoint(fillerXValue, fillerLabel, 0, 0)
                                 Next
                             End If
                         End If
-                        Dim xax1 As String = Format(dt.Rows(i).Item("MR_Date"), "d").ToString _
-                        & " " & Format(dt.Rows(i).Item("MR_Time"), "t").ToString
-                        chart.AddPoint(Format(dt.Rows(i).Item("XAis"), "d").ToString, xax1, Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value1")))), Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value2")))))
+                        Dim pointLabel As String = Format(dt.Rows(i).Item("MR_Date"), "d") _
+                        & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
+                        chart.AddPoint(Format(dt.Rows(i).Item("XAis"), "d"), pointLabel, Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value1")))), Round4To5(chFormValue_BP(Convert.ToSingle(dt.Rows(i).Item("MR_Value2")))))
                     Next
-                    Dim dt2 As DataTable = gd.getBPChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo)
+                    Dim dt2 As DataTable = gd.getBPChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime)
                     For i = 0 To dt2.Rows.Count - 1
                         If i > 0 Then
-                            ' This mirrors the day-gap filling at 295, so each average stays
+                            ' This mirrors the day-gap filling above, so each average stays
                             ' aligned with its scatter category.
                             If DateDiff(DateInterval.Day, Convert.ToDateTime(dt2.Rows(i - 1).Item("XAis")), Convert.ToDateTime(dt2.Rows(i).Item("XAis"))) > 1 Then
                                 For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(dt2.Rows(i - 1).Item("XAis")), Convert.ToDateTime(dt2.Rows(i).Item("XAis"))) - 1
@@ -278,25 +278,25 @@ Public Class BPPrintReport
 
 
         Dim gd As New GetData(UserID)
-        Dim setLastMeasure_Bo As Boolean
+        Dim ifAllDate As Boolean
         If BpDataCondition1.RadioButton1.Checked = True AndAlso Convert.ToInt32(BpDataCondition1.ComboBox1.SelectedValue) = 5 Then
-            setLastMeasure_Bo = True
+            ifAllDate = True
         Else
-            setLastMeasure_Bo = False
+            ifAllDate = False
         End If
         Dim setDateFrom_Dt As Date = BpDataCondition1.DTP_BGFrom.Value.Date
         Dim setDateTo_Dt As Date = BpDataCondition1.DTP_BGTo.Value.Date
-        Dim setClockFrom_Bo As Boolean
+        Dim ifAllTime As Boolean
         If BpDataCondition1.RadioButton3.Checked = True AndAlso Convert.ToInt32(BpDataCondition1.ComboBox2.SelectedValue) = 0 Then
-            setClockFrom_Bo = True
+            ifAllTime = True
         Else
-            setClockFrom_Bo = False
+            ifAllTime = False
         End If
         Dim setTimeFrom_Dt As DateTime = BpDataCondition1.DateTimePicker1.Value
         Dim setTimeTo_Dt As DateTime = BpDataCondition1.DateTimePicker2.Value
         ' This uses the same six conditions as the chart, so the table and the chart cover the
         ' same readings.
-        Dim dt As DataTable = gd.getBPReportData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo)
+        Dim dt As DataTable = gd.getBPReportData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime)
         For i = 0 To dt.Rows.Count - 1
             Dim dr_T1 As DataRow = ds.Tables(1).NewRow
             ' Columns are copied by position, not by name. The columns returned by getBPReportData
@@ -355,7 +355,7 @@ Public Class BPPrintReport
         ' The last argument picks the series (1 here, 2 for the diastolic block, 3 for the H
         ' block). The two bounds before it are passed as 0/0, U/0, U/L and 0/L across the four
         ' calls of each series.
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, 0, 0, 1)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, 0, 0, 1)
         ' The code always reads Rows(0). Any DBNull field goes into the report as 0 instead of
         ' failing the conversion.
         BPRpt.SetParameterValue("S_N1", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
@@ -364,19 +364,19 @@ Public Class BPPrintReport
         BPRpt.SetParameterValue("S_Max1", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
         BPRpt.SetParameterValue("S_Min1", If(IsDBNull(dt_S.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMIN"))))))
         BPRpt.SetParameterValue("S_SD1", If(IsDBNull(dt_S.Rows(0).Item("VSD")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VSD")))))
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, Sys_U, 0, 1)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, Sys_U, 0, 1)
         BPRpt.SetParameterValue("S_N2", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
         BPRpt.SetParameterValue("S_AVG2", If(IsDBNull(dt_S.Rows(0).Item("VAVG")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VAVG")))))
         BPRpt.SetParameterValue("S_Max2", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
         BPRpt.SetParameterValue("S_Min2", If(IsDBNull(dt_S.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMIN"))))))
         BPRpt.SetParameterValue("S_SD2", If(IsDBNull(dt_S.Rows(0).Item("VSD")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VSD")))))
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, Sys_U, Sys_L, 1)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, Sys_U, Sys_L, 1)
         BPRpt.SetParameterValue("S_N3", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
         BPRpt.SetParameterValue("S_AVG3", If(IsDBNull(dt_S.Rows(0).Item("VAVG")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VAVG")))))
         BPRpt.SetParameterValue("S_Max3", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
         BPRpt.SetParameterValue("S_Min3", If(IsDBNull(dt_S.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMIN"))))))
         BPRpt.SetParameterValue("S_SD3", If(IsDBNull(dt_S.Rows(0).Item("VSD")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VSD")))))
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, 0, Sys_L, 1)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, 0, Sys_L, 1)
         BPRpt.SetParameterValue("S_N4", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
         BPRpt.SetParameterValue("S_AVG4", If(IsDBNull(dt_S.Rows(0).Item("VAVG")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VAVG")))))
         BPRpt.SetParameterValue("S_Max4", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
@@ -389,31 +389,31 @@ Public Class BPPrintReport
         Dim Dia_L As Integer
         Dia_U = getUserTarget(UserID, TargetType.UpperDiaTarget)
         Dia_L = getUserTarget(UserID, TargetType.LowerDiaTarget)
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, 0, 0, 2)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, 0, 0, 2)
         BPRpt.SetParameterValue("D_N1", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
         BPRpt.SetParameterValue("D_AVG1", If(IsDBNull(dt_S.Rows(0).Item("VAVG")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VAVG")))))
         BPRpt.SetParameterValue("D_Max1", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
         BPRpt.SetParameterValue("D_Min1", If(IsDBNull(dt_S.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMIN"))))))
         BPRpt.SetParameterValue("D_SD1", If(IsDBNull(dt_S.Rows(0).Item("VSD")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VSD")))))
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, Dia_U, 0, 2)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, Dia_U, 0, 2)
         BPRpt.SetParameterValue("D_N2", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
         BPRpt.SetParameterValue("D_AVG2", If(IsDBNull(dt_S.Rows(0).Item("VAVG")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VAVG")))))
         BPRpt.SetParameterValue("D_Max2", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
         BPRpt.SetParameterValue("D_Min2", If(IsDBNull(dt_S.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMIN"))))))
         BPRpt.SetParameterValue("D_SD2", If(IsDBNull(dt_S.Rows(0).Item("VSD")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VSD")))))
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, Dia_U, Dia_L, 2)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, Dia_U, Dia_L, 2)
         BPRpt.SetParameterValue("D_N3", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
         BPRpt.SetParameterValue("D_AVG3", If(IsDBNull(dt_S.Rows(0).Item("VAVG")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VAVG")))))
         BPRpt.SetParameterValue("D_Max3", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
         BPRpt.SetParameterValue("D_Min3", If(IsDBNull(dt_S.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMIN"))))))
         BPRpt.SetParameterValue("D_SD3", If(IsDBNull(dt_S.Rows(0).Item("VSD")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VSD")))))
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, 0, Dia_L, 2)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, 0, Dia_L, 2)
         BPRpt.SetParameterValue("D_N4", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))
         BPRpt.SetParameterValue("D_AVG4", If(IsDBNull(dt_S.Rows(0).Item("VAVG")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VAVG")))))
         BPRpt.SetParameterValue("D_Max4", If(IsDBNull(dt_S.Rows(0).Item("VMAX")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMAX"))))))
         BPRpt.SetParameterValue("D_Min4", If(IsDBNull(dt_S.Rows(0).Item("VMIN")), 0, Round4To5(chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VMIN"))))))
         BPRpt.SetParameterValue("D_SD4", If(IsDBNull(dt_S.Rows(0).Item("VSD")), 0, chFormValue_BP(Convert.ToSingle(dt_S.Rows(0).Item("VSD")))))
-        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, setLastMeasure_Bo, setClockFrom_Bo, 0, 0, 3)
+        dt_S = gd.getBPReportSTData(setDateFrom_Dt, setDateTo_Dt, setTimeFrom_Dt, setTimeTo_Dt, ifAllDate, ifAllTime, 0, 0, 3)
         ' The H figures go to the report exactly as returned, with no BP unit conversion or
         ' Round4To5.
         BPRpt.SetParameterValue("H_N", If(IsDBNull(dt_S.Rows(0).Item("VCOU")), 0, dt_S.Rows(0).Item("VCOU")))

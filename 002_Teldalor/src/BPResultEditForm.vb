@@ -81,7 +81,7 @@ Public Class BPResultEditForm
     End Sub
 
     Private Function getParameters() As OleDbParameterCollection
-        Dim tmp As New OleDbCommand
+        Dim cmd As New OleDbCommand
 
         ' Only the date part of the date picker and the hour and minute of the time picker are
         ' used, so seconds are dropped. For example, date D with time 14:37:52 gives "D 14:37".
@@ -91,23 +91,23 @@ Public Class BPResultEditForm
 
         ' OleDb binds parameters by position, not by name, so this order must match the
         ' placeholders of the statement that uses the collection.
-        tmp.Parameters.AddWithValue("MR_UserID", Me.MR_UserID)
-        tmp.Parameters.AddWithValue("MR_Date", Me.DTP_BPEditDate.Value.Date)
-        tmp.Parameters.AddWithValue("MR_Time", MR_TimeDT)
+        cmd.Parameters.AddWithValue("MR_UserID", Me.MR_UserID)
+        cmd.Parameters.AddWithValue("MR_Date", Me.DTP_BPEditDate.Value.Date)
+        cmd.Parameters.AddWithValue("MR_Time", MR_TimeDT)
 
-        Dim NOTE As String = Me.TB_Note.Text
-        Dim iLeght As Integer = NOTE.Length
+        Dim note As String = Me.TB_Note.Text
+        Dim noteLength As Integer = note.Length
         ' Notes are cut to at most 255 characters. An empty note is passed as an empty string.
-        If iLeght > 255 Then
-            iLeght = 255
+        If noteLength > 255 Then
+            noteLength = 255
         End If
-        tmp.Parameters.AddWithValue("MR_Note", NOTE.Substring(0, iLeght))
+        cmd.Parameters.AddWithValue("MR_Note", note.Substring(0, noteLength))
         ' The key goes last and only for edits, so an add never binds a stray MR_AutoID.
         If Me.WorkType = FormType.Edit Then
-            tmp.Parameters.AddWithValue("MR_AutoID", Me.MR_AutoID)
+            cmd.Parameters.AddWithValue("MR_AutoID", Me.MR_AutoID)
         End If
 
-        Return tmp.Parameters
+        Return cmd.Parameters
     End Function
 
     Private Sub PB_Cancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PB_Cancel.Click
