@@ -1,4 +1,3 @@
-Imports System.Data.Odbc
 Imports System.Data.OleDb
 
 ''' <summary>
@@ -26,7 +25,7 @@ Friend Class DBobj
     ''' <summary>
     ''' Opening an already open connection throws, so a second call without closing returns False.
     ''' </summary>
-    Public Function ConnetDB() As Boolean
+    Public Function ConnectDB() As Boolean
         Try
             objConn.Open()
             Return True
@@ -35,7 +34,7 @@ Friend Class DBobj
         End Try
     End Function
 
-    Public Function DisConnetDB() As Boolean
+    Public Function DisconnectDB() As Boolean
         Try
             If objConn.State <> ConnectionState.Closed Then
                 objConn.Close()
@@ -90,14 +89,12 @@ Friend Class DBobj
         ' Precondition: the user must have a UserProfile row, and UP_Time1 to UP_Time7 must parse
         ' as times. Otherwise Rows(0) or Convert throws, since this method catches nothing.
         Dim userDatatable As DataTable
-        Dim thour As Integer = 0
         Dim UserTimeArr(8) As DateTime
 
-        thour = MTime.Hour
         ' Drops the seconds and the date. Rebuilding from a time-only string puts the value on
         ' today's date, so a reading at 07:30:45 on any day becomes today 07:30, comparable with
         ' the boundaries.
-        MTime = Convert.ToDateTime(thour.ToString & ":" & MTime.Minute.ToString)
+        MTime = Convert.ToDateTime(MTime.Hour.ToString & ":" & MTime.Minute.ToString)
         userDatatable = getUserDataTable(UserID)
 
         UserTimeArr(0) = Convert.ToDateTime("00:00")
@@ -144,11 +141,9 @@ Friend Class DBobj
     ''' <remarks></remarks>
     Public Function getUserSlot(ByVal UserID As String, ByVal MTime As DateTime, ByVal BGType As String) As Int16
         Dim userDatatable As DataTable
-        Dim thour As Integer = 0
         Dim UserTimeArr(8) As DateTime
 
-        thour = MTime.Hour
-        MTime = Convert.ToDateTime(thour.ToString & ":" & MTime.Minute.ToString)
+        MTime = Convert.ToDateTime(MTime.Hour.ToString & ":" & MTime.Minute.ToString)
         userDatatable = getUserDataTable(UserID)
 
         UserTimeArr(0) = Convert.ToDateTime("00:00")
@@ -219,10 +214,8 @@ Friend Class DBobj
     ''' </summary>
     Public Function formatTime(ByVal dt As DateTime) As DateTime
         Dim resultTime As DateTime
-        Dim thour As Integer = 0
 
-        thour = dt.Hour
-        resultTime = Convert.ToDateTime(thour.ToString & ":" & dt.Minute.ToString)
+        resultTime = Convert.ToDateTime(dt.Hour.ToString & ":" & dt.Minute.ToString)
         Return resultTime
     End Function
 

@@ -38,8 +38,8 @@ Public Class DownLoadData
         TT_DownLoad.SetToolTip(PB_Next2, MainForm.rm.GetString("Button_Next"))
         TT_DownLoad.SetToolTip(PB_Back2, MainForm.rm.GetString("Button_Back"))
 
-        Dim obj As New GetData
-        CB_Meter.DataSource = obj.getMeterInfo
+        Dim getdata As New GetData
+        CB_Meter.DataSource = getdata.getMeterInfo
         CB_Meter.DisplayMember = "MeterName"
         CB_Meter.ValueMember = "OrderNo"
         CB_Meter.SelectedValue = My.Settings.SMeter
@@ -55,9 +55,9 @@ Public Class DownLoadData
     End Sub
 
     Private Sub CB_Meter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_Meter.SelectedIndexChanged
-        Dim obj As New GetData
-        isHID = obj.getMeterType(CB_Meter.SelectedIndex + 1)
-        bMultiUser = obj.getMeterUserNo(CB_Meter.SelectedIndex + 1) > 1
+        Dim getdata As New GetData
+        isHID = getdata.getMeterType(CB_Meter.SelectedIndex + 1)
+        bMultiUser = getdata.getMeterUserNo(CB_Meter.SelectedIndex + 1) > 1
     End Sub
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
@@ -113,9 +113,9 @@ Public Class DownLoadData
 
     Private Sub PB_Back2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_Back2.Click
         If DLObj IsNot Nothing Then DLObj.CloseCOMPort()
-        Dim obj As New GetData
+        Dim getdata As New GetData
         ' A failed HID attempt set isHID False, so it is read again.
-        isHID = obj.getMeterType(CB_Meter.SelectedIndex + 1)
+        isHID = getdata.getMeterType(CB_Meter.SelectedIndex + 1)
         Panel1.Visible = True
         Panel3.Visible = False
     End Sub
@@ -167,7 +167,7 @@ Public Class DownLoadData
     ''' out. Returns how many readings were stored.
     ''' </summary>
     Public Function SaveReadings(ByVal dTable As DataTable) As Integer
-        Dim obj As New GetData
+        Dim getdata As New GetData
         Dim dbobj As New DBobj
         Dim iCount As Integer = 0
 
@@ -187,7 +187,7 @@ Public Class DownLoadData
             For i As Integer = 1 To ValCount
                 Para.Parameters.AddWithValue("MR_Value" & i, Convert.ToSingle(drow("MValue" & i)))
             Next
-            If obj.ifExist(ValCount, Para.Parameters) Then Continue For
+            If getdata.ifExist(ValCount, Para.Parameters) Then Continue For
 
             Dim Slot As Int16 = 0
             If MType = 1 Then Slot = dbobj.getUserSlot(UserID, MTime, BGType.ToString)
@@ -203,7 +203,7 @@ Public Class DownLoadData
             Para.Parameters.AddWithValue("MR_BGType", BGType)
             Para.Parameters.AddWithValue("MR_Note", drow("MNote").ToString)
             Para.Parameters.AddWithValue("MR_Now", Date.Now)
-            iCount += obj.AddResult(Para.Parameters)
+            iCount += getdata.AddResult(Para.Parameters)
         Next
         Return iCount
     End Function

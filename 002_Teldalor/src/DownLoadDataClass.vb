@@ -1,5 +1,3 @@
-Imports System.Text
-
 ''' <summary>
 ''' Wraps one TDSPortX port object for one meter model. MeterID comes from the meter name given at
 ''' construction. CheckStr starts as that ID and is then replaced by the model number the port
@@ -36,13 +34,13 @@ Public Class DownLoadDataClass
         ' takes the place of the base ID that the suffix probing below needs.
         CheckStr = MeterID
         If inCOMPort = 0 Then
-            Dim aa As New DetectComport
-            aa.Owner = Form.ActiveForm
-            aa.TextBox1.Text = MainForm.rm.GetString("MSG_DetectCOM")
-            aa.Show()
+            Dim detectForm As New DetectComport
+            detectForm.Owner = Form.ActiveForm
+            detectForm.TextBox1.Text = MainForm.rm.GetString("MSG_DetectCOM")
+            detectForm.Show()
             ' The detect dialog stays up only for the duration of the connect attempt.
             OpenComPort = ComWithMeter()
-            aa.Close()
+            detectForm.Close()
         Else
             OpenComPort = ComWithMeter()
         End If
@@ -85,10 +83,10 @@ Public Class DownLoadDataClass
                     ' A negative result means no link for this suffix. A non-negative result is
                     ' kept as the port, so the next attempt and every later call use it, even when
                     ' the model check then fails.
-                    intValue = Convert.ToInt16(myPort.TDIC_CommWithMeter(inCOMPort, CheckStr & sArr(i).ToString))
+                    intValue = Convert.ToInt16(myPort.TDIC_CommWithMeter(inCOMPort, CheckStr & sArr(i)))
                     If intValue >= 0 Then
                         inCOMPort = intValue
-                        If myPort.TDIC_CheckModelNo(CheckStr & sArr(i).ToString, inCOMPort) = True Then
+                        If myPort.TDIC_CheckModelNo(CheckStr & sArr(i), inCOMPort) = True Then
                             blnSuccess = True
                             ' From here on, reads and clears send the model number reported by the
                             ' port object, not MeterID.
@@ -140,7 +138,7 @@ Public Class DownLoadDataClass
         ' With no port open, closing counts as success.
         If myPort.TDIC_IsOpened Then
             If myPort.TDIC_ClosePort = False Then
-                MsgBox("Close the COM port ...Error", MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox("Close the COM port ...Error", MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return False
             End If
         End If
@@ -148,9 +146,7 @@ Public Class DownLoadDataClass
     End Function
 
     Public Function GetVersion() As String
-        Dim swap As String
-        swap = myPort.TDIC_GetDllVersion
-        Return swap
+        Return myPort.TDIC_GetDllVersion
     End Function
 
 #End Region
@@ -178,35 +174,35 @@ Public Class DownLoadDataClass
         dTable.Columns.Add("MBGType")
         dTable.Columns.Add("MNote")
 
-        Dim form1 As DownLoadState = Nothing
+        Dim stateForm As DownLoadState = Nothing
         Try
             Dim intNum As Integer
             Dim i As Integer
 
-            intNum = myPort.TDIC_ReadStorageNum(Convert.ToString(CheckStr))
+            intNum = myPort.TDIC_ReadStorageNum(CheckStr)
             ' A count of 65535 is handled the same as 0.
             If intNum = 0 Or intNum = 65535 Then
-                MsgBox(MainForm.rm.GetString("Msg_NoDataInMeter"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox(MainForm.rm.GetString("Msg_NoDataInMeter"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return Nothing
             ElseIf intNum < 0 Then
-                MsgBox(MainForm.rm.GetString("Msg_DllError"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox(MainForm.rm.GetString("Msg_DllError"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return Nothing
             End If
 
-            form1 = New DownLoadState
-            form1.Owner = Form.ActiveForm
-            form1.Label1.Text = ""
+            stateForm = New DownLoadState
+            stateForm.Owner = Form.ActiveForm
+            stateForm.Label1.Text = ""
             ' The maximum is capped at the number of records actually read, so the increments
             ' below never push Value past Maximum, which ProgressBar rejects with an exception.
-            form1.ProgressBar1.Maximum = Math.Min(intNum, N)
-            form1.Show()
+            stateForm.ProgressBar1.Maximum = Math.Min(intNum, N)
+            stateForm.Show()
 
             For i = 0 To N - 1
                 If i > intNum - 1 Then
                     Exit For
                 End If
-                form1.Label1.Text = "Download # " & (i + 1).ToString
-                form1.ProgressBar1.Value = form1.ProgressBar1.Value + 1
+                stateForm.Label1.Text = "Download # " & (i + 1).ToString
+                stateForm.ProgressBar1.Value = stateForm.ProgressBar1.Value + 1
                 drow = dTable.NewRow
                 strValue = myPort.TDIC_ReadStorageData(i, CheckStr)
                 ' A record that is blank, "EMPTY" or starts with "-1" is skipped with a message,
@@ -263,13 +259,13 @@ Public Class DownLoadDataClass
                     End Select
                     dTable.Rows.Add(drow)
                 Else
-                    MsgBox(MainForm.rm.GetString("Msg_ReadMeterData"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                    MsgBox(MainForm.rm.GetString("Msg_ReadMeterData"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 End If
             Next
-            form1.Close()
+            stateForm.Close()
             Return dTable
         Catch ex As Exception
-            If form1 IsNot Nothing Then form1.Close()
+            If stateForm IsNot Nothing Then stateForm.Close()
             MessageBox.Show("GetLastNRecord Error" + ex.Message)
             Return Nothing
         End Try
@@ -295,32 +291,32 @@ Public Class DownLoadDataClass
         dTable.Columns.Add("MBGType")
         dTable.Columns.Add("MNote")
 
-        Dim form1 As DownLoadState = Nothing
+        Dim stateForm As DownLoadState = Nothing
         Try
             Dim intNum As Integer
             Dim i As Integer
 
             intNum = myPort.TDIC_ReadStorageNumAdv(CheckStr, UserNo)
             If intNum = 0 Or intNum = 65535 Then
-                MsgBox(MainForm.rm.GetString("Msg_NoDataInMeter"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox(MainForm.rm.GetString("Msg_NoDataInMeter"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return Nothing
             ElseIf intNum < 0 Then
-                MsgBox(MainForm.rm.GetString("Msg_DllError"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox(MainForm.rm.GetString("Msg_DllError"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return Nothing
             End If
 
-            form1 = New DownLoadState
-            form1.Owner = Form.ActiveForm
-            form1.Label1.Text = ""
-            form1.ProgressBar1.Maximum = Math.Min(intNum, N)
-            form1.Show()
+            stateForm = New DownLoadState
+            stateForm.Owner = Form.ActiveForm
+            stateForm.Label1.Text = ""
+            stateForm.ProgressBar1.Maximum = Math.Min(intNum, N)
+            stateForm.Show()
 
             For i = 0 To N - 1
                 If i > intNum - 1 Then
                     Exit For
                 End If
-                form1.Label1.Text = "Download # " & (i + 1).ToString
-                form1.ProgressBar1.Value = form1.ProgressBar1.Value + 1
+                stateForm.Label1.Text = "Download # " & (i + 1).ToString
+                stateForm.ProgressBar1.Value = stateForm.ProgressBar1.Value + 1
                 drow = dTable.NewRow
                 strValue = myPort.TDIC_ReadStorageDataAdv(CheckStr, 0, UserNo, i)
                 If (strValue.Trim <> "") AndAlso (strValue.ToUpper <> "EMPTY") AndAlso (strValue.Substring(0, 1) <> "-") Then
@@ -363,13 +359,13 @@ Public Class DownLoadDataClass
                     End Select
                     dTable.Rows.Add(drow)
                 Else
-                    MsgBox(MainForm.rm.GetString("Msg_ReadMeterData"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                    MsgBox(MainForm.rm.GetString("Msg_ReadMeterData"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 End If
             Next
-            form1.Close()
+            stateForm.Close()
             Return dTable
         Catch ex As Exception
-            If form1 IsNot Nothing Then form1.Close()
+            If stateForm IsNot Nothing Then stateForm.Close()
             MessageBox.Show("GetLastNRecord Error" + ex.Message)
             Return Nothing
         End Try
@@ -387,11 +383,11 @@ Public Class DownLoadDataClass
         Dim strValue2 As String
         Try
             strValue1 = myPort.TDIC_WriteSysClock(SYear, SMonth, SDay, SHour, SMin)
-            strValue2 = Convert.ToString(SYear) & "/" & CoverString2(SMonth.ToString) & "/" & CoverString2(SDay.ToString) & " " & CoverString2(SHour.ToString) & ":" & CoverString2(SMin.ToString)
+            strValue2 = Convert.ToString(SYear) & "/" & PadTo2(SMonth.ToString) & "/" & PadTo2(SDay.ToString) & " " & PadTo2(SHour.ToString) & ":" & PadTo2(SMin.ToString)
             If strValue1 = strValue2 Then
                 Return True
             Else
-                MsgBox(MainForm.rm.GetString("Msg_SetMeterDate"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox(MainForm.rm.GetString("Msg_SetMeterDate"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return False
             End If
         Catch ex As Exception
@@ -413,7 +409,7 @@ Public Class DownLoadDataClass
             If (myPort.TDIC_ClearAllMemory(CheckStr)) Then
                 Return True
             Else
-                MsgBox(MainForm.rm.GetString("Msg_ClearMeterData"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox(MainForm.rm.GetString("Msg_ClearMeterData"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return False
             End If
         Catch ex As Exception
@@ -428,7 +424,7 @@ Public Class DownLoadDataClass
             If (myPort.TDIC_ClearAllMemoryAdv(CheckStr, UserNo)) Then
                 Return True
             Else
-                MsgBox(MainForm.rm.GetString("Msg_ClearMeterData"), MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
+                MsgBox(MainForm.rm.GetString("Msg_ClearMeterData"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 Return False
             End If
         Catch ex As Exception
@@ -446,10 +442,10 @@ Public Class DownLoadDataClass
     ''' Left-pads with "0" to at least two characters: "5" becomes "05", "" becomes "00", and "123"
     ''' is unchanged.
     ''' </summary>
-    Public Function CoverString2(ByVal test As String) As String
+    Public Function PadTo2(ByVal text As String) As String
         Dim i As Integer = 0
-        Dim strTest As String = test
-        i = test.Length
+        Dim strTest As String = text
+        i = text.Length
         Do While i <= 1
             strTest = "0" & strTest
             i += 1

@@ -133,7 +133,7 @@ Public Class DownLoadPCLinkLib
 
     Function getLastNRecord(ByVal N As Int16, ByVal userNo As Int16) As DataTable
         Dim i As Integer
-        Dim genFlag As Boolean = True
+        Dim knownType As Boolean = True
         Dim muserNo As TeldaLor.PcLink.Meter.Record.MeterUserNo
         Dim dState As New DownLoadState
 
@@ -171,100 +171,100 @@ Public Class DownLoadPCLinkLib
             For i = 0 To mRowNO - 1
                 If i > mRowNO - 1 Then Exit For
                 dState.setContent("Download # " & (i + 1).ToString)
-                Dim dBGR As System.Data.DataRow = mTBL.NewRow
-                Dim TempADA As TeldaLor.PcLink.Meter.Record.AbstractRecord
+                Dim row As System.Data.DataRow = mTBL.NewRow
+                Dim record As TeldaLor.PcLink.Meter.Record.AbstractRecord
                 ' Records are read by index from 0. A Nothing record stops the loop, and the rows
                 ' gathered so far are still returned.
-                TempADA = myMeter.GetRecord(i, muserNo)
-                If TempADA Is Nothing Then
+                record = myMeter.GetRecord(i, muserNo)
+                If record Is Nothing Then
                     MsgBox(MainForm.rm.GetString("Msg_ReadMeterData"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                     Exit For
                 End If
                 Dim mDate As DateTime
                 ' This test must stay ahead of the broader BloodGlucose test, because this type
                 ' name also contains "BloodGlucose".
-                If TempADA.GetType().ToString().Contains("Td4222BloodGlucose") Then
-                    Dim TempBGR_3 = DirectCast(TempADA, TeldaLor.PcLink.Meter.Record.Td4222BloodGlucose)
-                    mDate = TempBGR_3.MeasureDateTime
+                If record.GetType().ToString().Contains("Td4222BloodGlucose") Then
+                    Dim td4222Glucose = DirectCast(record, TeldaLor.PcLink.Meter.Record.Td4222BloodGlucose)
+                    mDate = td4222Glucose.MeasureDateTime
                     ' Date and time parts are not zero-padded, so 9:05 is stored as "9:5". MType 1
                     ' is glucose, 2 is pressure, and 60 or 61 is temperature.
-                    dBGR(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
-                    dBGR(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
-                    dBGR(2) = "1"
-                    dBGR(3) = TempBGR_3.Glucose.ToString
-                    dBGR(4) = "0"
-                    dBGR(5) = "0"
+                    row(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
+                    row(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
+                    row(2) = "1"
+                    row(3) = td4222Glucose.Glucose.ToString
+                    row(4) = "0"
+                    row(5) = "0"
                     ' Any BGTypeData value not listed leaves MBGType and MNote unset in the row.
-                    Select Case TempBGR_3.BGTypeData
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.Undefined
-                            dBGR(6) = "0"
-                            dBGR(7) = ""
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.AC
-                            dBGR(6) = "1"
-                            dBGR(7) = "AC"
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.PC
-                            dBGR(6) = "2"
-                            dBGR(7) = "PC"
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.Control
-                            dBGR(6) = "3"
-                            dBGR(7) = ""
+                    Select Case td4222Glucose.BGTypeData
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.Undefined
+                            row(6) = "0"
+                            row(7) = ""
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.AC
+                            row(6) = "1"
+                            row(7) = "AC"
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.PC
+                            row(6) = "2"
+                            row(7) = "PC"
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.Control
+                            row(6) = "3"
+                            row(7) = ""
                     End Select
-                ElseIf TempADA.GetType().ToString().Contains("BloodGlucose") Then
-                    Dim TempBGR = DirectCast(TempADA, TeldaLor.PcLink.Meter.Record.BloodGlucose)
-                    mDate = TempBGR.MeasureDateTime
-                    dBGR(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
-                    dBGR(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
-                    dBGR(2) = "1"
-                    dBGR(3) = TempBGR.Glucose.ToString
-                    dBGR(4) = "0"
-                    dBGR(5) = "0"
-                    Select Case TempBGR.BGTypeData
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.Undefined
-                            dBGR(6) = "0"
-                            dBGR(7) = ""
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.AC
-                            dBGR(6) = "1"
-                            dBGR(7) = "AC"
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.PC
-                            dBGR(6) = "2"
-                            dBGR(7) = "PC"
-                        Case Teldalor.PcLink.Meter.Record.BloodGlucoseType.Control
-                            dBGR(6) = "3"
-                            dBGR(7) = ""
+                ElseIf record.GetType().ToString().Contains("BloodGlucose") Then
+                    Dim glucose = DirectCast(record, TeldaLor.PcLink.Meter.Record.BloodGlucose)
+                    mDate = glucose.MeasureDateTime
+                    row(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
+                    row(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
+                    row(2) = "1"
+                    row(3) = glucose.Glucose.ToString
+                    row(4) = "0"
+                    row(5) = "0"
+                    Select Case glucose.BGTypeData
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.Undefined
+                            row(6) = "0"
+                            row(7) = ""
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.AC
+                            row(6) = "1"
+                            row(7) = "AC"
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.PC
+                            row(6) = "2"
+                            row(7) = "PC"
+                        Case TeldaLor.PcLink.Meter.Record.BloodGlucoseType.Control
+                            row(6) = "3"
+                            row(7) = ""
                     End Select
-                ElseIf TempADA.GetType().ToString().Contains("BloodPressure") Then
-                    Dim TempBGR = DirectCast(TempADA, TeldaLor.PcLink.Meter.Record.BloodPressure)
-                    mDate = TempBGR.MeasureDateTime
-                    dBGR(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
-                    dBGR(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
-                    dBGR(2) = "2"
-                    dBGR(3) = TempBGR.Systolic.ToString
-                    dBGR(4) = TempBGR.Diastolic.ToString
-                    dBGR(5) = TempBGR.Pulse.ToString
-                    dBGR(6) = "0"
-                    dBGR(7) = ""
-                ElseIf TempADA.GetType().ToString().Contains("Temperature") Then
-                    Dim TempBGR = DirectCast(TempADA, TeldaLor.PcLink.Meter.Record.Temperature)
-                    mDate = TempBGR.MeasureDateTime
-                    dBGR(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
-                    dBGR(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
-                    Select Case TempBGR.ObjectType
-                        ' Only ObjectType 1 maps to 61; every other value maps to 60.
-                        Case 0 : dBGR(2) = "60"
-                        Case 1 : dBGR(2) = "61"
-                        Case Else : dBGR(2) = "60"
+                ElseIf record.GetType().ToString().Contains("BloodPressure") Then
+                    Dim pressure = DirectCast(record, TeldaLor.PcLink.Meter.Record.BloodPressure)
+                    mDate = pressure.MeasureDateTime
+                    row(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
+                    row(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
+                    row(2) = "2"
+                    row(3) = pressure.Systolic.ToString
+                    row(4) = pressure.Diastolic.ToString
+                    row(5) = pressure.Pulse.ToString
+                    row(6) = "0"
+                    row(7) = ""
+                ElseIf record.GetType().ToString().Contains("Temperature") Then
+                    Dim temperature = DirectCast(record, TeldaLor.PcLink.Meter.Record.Temperature)
+                    mDate = temperature.MeasureDateTime
+                    row(0) = mDate.Year.ToString + "/" + mDate.Month.ToString + "/" + mDate.Day.ToString
+                    row(1) = mDate.Hour.ToString + ":" + mDate.Minute.ToString
+                    Select Case temperature.ObjectType
+                        ' Only ObjectType Surface (1) maps to 61; every other value maps to 60.
+                        Case TeldaLor.PcLink.Meter.Record.TemperatureType.Ear : row(2) = "60"
+                        Case TeldaLor.PcLink.Meter.Record.TemperatureType.Surface : row(2) = "61"
+                        Case Else : row(2) = "60"
                     End Select
-                    dBGR(3) = Convert.ToString(Convert.ToSingle(TempBGR.ObjectTemperature) * 10)
-                    dBGR(4) = Convert.ToString(Convert.ToSingle(TempBGR.AmbientTemperature) * 10)
-                    dBGR(5) = "0"
-                    dBGR(6) = "0"
-                    dBGR(7) = ""
+                    row(3) = Convert.ToString(Convert.ToSingle(temperature.ObjectTemperature) * 10)
+                    row(4) = Convert.ToString(Convert.ToSingle(temperature.AmbientTemperature) * 10)
+                    row(5) = "0"
+                    row(6) = "0"
+                    row(7) = ""
                 Else
-                    genFlag = False
+                    knownType = False
                 End If
 
-                If genFlag Then
-                    mTBL.Rows.Add(dBGR)
+                If knownType Then
+                    mTBL.Rows.Add(row)
                 Else
                     MsgBox(MainForm.rm.GetString("Msg_ReadMeterData"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                     Exit For

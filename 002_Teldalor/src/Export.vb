@@ -24,7 +24,7 @@ Public Class Export
     Private Sub Export_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call setToolTip()
         ' Load runs on first show, so any path set before showing is replaced with this default.
-        Me.tb_Path.Text = Application.StartupPath.ToString() & "\ExportFile.csv"
+        Me.tb_Path.Text = Application.StartupPath & "\ExportFile.csv"
 
     End Sub
 
@@ -81,7 +81,7 @@ Public Class Export
         Me.sfd_FileName.Filter = "text file (*.txt)|*.txt|csv file (*.csv)|*.csv"
         ' FilterIndex is 1-based, so 2 preselects csv.
         Me.sfd_FileName.FilterIndex = 2
-        Me.sfd_FileName.InitialDirectory = Application.StartupPath.ToString()
+        Me.sfd_FileName.InitialDirectory = Application.StartupPath
         Me.sfd_FileName.DefaultExt = "csv"
         Me.sfd_FileName.AddExtension = True
         ' Puts the process current directory back after the dialog closes.

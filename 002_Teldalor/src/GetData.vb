@@ -233,7 +233,7 @@ Public Class GetData
             ' Deletes by id alone, so any reading type can be removed. Returns the affected-row
             ' count, 0 for no match or on error.
             Dim cmd As String = "delete from MResult where MR_AutoID = " & delID
-            Return Convert.ToInt32(da.ExecuteCmd(cmd))
+            Return da.ExecuteCmd(cmd)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -334,9 +334,9 @@ Public Class GetData
             Dim cmd As String = "select LI_Cde, LI_Context from LanguageItem " & _
                 " where LI_Type =  'slot' " & _
                 " and LI_Language = '" & SqlStr(lang) & "'"
-            ' CBType 2 drops code 0, the value that getBGData and the other slot-filtered queries
+            ' CBType Edit drops code 0, the value that getBGData and the other slot-filtered queries
             ' read as "all slots".
-            If CBType = 2 Then
+            If CBType = SlotComboBox.ComboBoxType.Edit Then
                 cmd &= " and LI_Cde <> 0"
             End If
             cmd &= " order by LI_Cde"
@@ -355,7 +355,7 @@ Public Class GetData
             Dim cmd As String = "select LI_Cde, LI_Context from LanguageItem " & _
                 " where LI_Type =  'TimeRange' " & _
                 " and LI_Language = '" & SqlStr(lang) & "'"
-            If CBType = 2 Then
+            If CBType = SlotComboBox.ComboBoxType.Edit Then
                 cmd &= " and LI_Cde <> 0"
             End If
             cmd &= " order by LI_Cde"
@@ -518,16 +518,16 @@ Public Class GetData
         Try
             Dim da As New DBAccess_OleDB(DataDb)
             Dim cmd As String
-            Dim mID As Boolean = False
+            Dim isHid As Boolean = False
             cmd = "Select IsHID from MeterInfo where Visible = '1' and OrderNo=" & OrderNo & ""
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
 
             If dr.Read() Then
                 ' GetBoolean needs a Yes/No column. No matching row gives False.
-                mID = dr.GetBoolean(0)
+                isHid = dr.GetBoolean(0)
             End If
             dr.Close()
-            Return mID
+            Return isHid
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -539,17 +539,17 @@ Public Class GetData
         Try
             Dim da As New DBAccess_OleDB(DataDb)
             Dim cmd As String
-            Dim mID As Integer = 0
+            Dim userNo As Integer = 0
             cmd = "Select UserNo from MeterInfo where Visible = '1' and OrderNo=" & OrderNo & ""
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
 
             If dr.Read() Then
                 ' Convert.ToInt32 accepts any numeric column type. A null UserNo throws and
                 ' returns 0, the same value as "no row".
-                mID = Convert.ToInt32(dr.GetValue(0))
+                userNo = Convert.ToInt32(dr.GetValue(0))
             End If
             dr.Close()
-            Return mID
+            Return userNo
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -560,15 +560,15 @@ Public Class GetData
         Try
             Dim da As New DBAccess_OleDB(DataDb)
             Dim cmd As String
-            Dim mID As Integer = 0
+            Dim userNo As Integer = 0
             cmd = "Select UserNo from MeterInfo where Visible = '1' and MeterID='" & SqlStr(MeterID) & "'"
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
 
             If dr.Read() Then
-                mID = Convert.ToInt32(dr.GetValue(0))
+                userNo = Convert.ToInt32(dr.GetValue(0))
             End If
             dr.Close()
-            Return mID
+            Return userNo
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -581,12 +581,12 @@ Public Class GetData
             Dim da As New DBAccess_OleDB(DataDb)
             Dim cmd As String = "Select MeterName from MeterInfo where Visible = '1' and OrderNo=" & OrderNo & ""
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
-            Dim mID As String = ""
+            Dim meterName As String = ""
             If dr.Read() Then
-                mID = dr.GetString(0)
+                meterName = dr.GetString(0)
             End If
             dr.Close()
-            Return mID
+            Return meterName
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return ""
@@ -626,13 +626,13 @@ Public Class GetData
 
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
 
-            Dim mID As String = ""
+            Dim showType As String = ""
 
             If dr.Read() Then
-                mID = dr.GetString(0)
+                showType = dr.GetString(0)
             End If
             dr.Close()
-            Return mID
+            Return showType
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return ""
@@ -1462,21 +1462,21 @@ Public Class GetData
                 cmd &= "   And MR_Value3 = @MR_Value3 "
             End If
 
-            ' The reader's first column is the count. No row leaves Num at 0, which means "not
+            ' The reader's first column is the count. No row leaves count at 0, which means "not
             ' found".
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd, Para)
 
-            Dim Num As Int16 = 0
+            Dim count As Int16 = 0
 
             If dr.Read() Then
                 ' A match needs the same user, date, time and values, so two readings with
                 ' identical numbers at the same moment count as one.
-                Num = System.Convert.ToInt16(dr.GetValue(0))
+                count = Convert.ToInt16(dr.GetValue(0))
 
             End If
             dr.Close()
 
-            If Num > 0 Then
+            If count > 0 Then
                 Return True
             Else
                 Return False
@@ -1500,14 +1500,14 @@ Public Class GetData
 
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
 
-            Dim Num As Int16 = 0
+            Dim count As Int16 = 0
 
             If dr.Read() Then
-                Num = Convert.ToInt16(dr.GetValue(0))
+                count = Convert.ToInt16(dr.GetValue(0))
             End If
             dr.Close()
 
-            If Num > 0 Then
+            If count > 0 Then
                 Return True
             Else
                 Return False
@@ -1532,14 +1532,14 @@ Public Class GetData
 
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
 
-            Dim Num As Integer = 0
+            Dim count As Integer = 0
 
             If dr.Read() Then
-                Num = Convert.ToInt32(dr.GetValue(0))
+                count = Convert.ToInt32(dr.GetValue(0))
             End If
             dr.Close()
 
-            If Num > 0 Then
+            If count > 0 Then
                 Return False
             Else
                 Return True
@@ -1563,15 +1563,15 @@ Public Class GetData
 
             Dim dr As OleDbDataReader = da.ExecuteCmdPar(cmd)
 
-            Dim Num As Int16 = 0
+            Dim count As Int16 = 0
 
             If dr.Read() Then
-                Num = Convert.ToInt16(dr.GetValue(0))
+                count = Convert.ToInt16(dr.GetValue(0))
 
             End If
             dr.Close()
 
-            Return Num
+            Return count
 
         Catch ex As Exception
             MessageBox.Show("aaa" & ex.Message)

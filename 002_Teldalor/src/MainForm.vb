@@ -15,7 +15,7 @@ Public Class MainForm
     Private MenuItems As New List(Of MenuItem)
 
     ''' <summary>
-    ''' The numbers are the ones MenuItem passes to OpenPanel.
+    ''' The members are the ones MenuItem passes to OpenPanel.
     ''' </summary>
     Public Enum FormPanel
         Login = 0

@@ -42,27 +42,27 @@ Public Class MenuItem
 
         Me.Panel1.BackgroundImage = Nothing
 
-        Dim gg As Graphics
+        Dim g As Graphics
         ' The bitmap matches the control size. ARGB keeps unpainted pixels transparent, so only
         ' the label text shows.
-        Dim gb As Bitmap = New Bitmap(Me.Width, Me.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
-        gg = Graphics.FromImage(gb)
-        gg.Flush()
+        Dim bmp As Bitmap = New Bitmap(Me.Width, Me.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        g = Graphics.FromImage(bmp)
+        g.Flush()
 
         Me.Invalidate()
 
-        Dim f As Font = New Font("Arial", Cover(LabelStr), FontStyle.Regular)
+        Dim f As Font = New Font("Arial", LabelFontSize(LabelStr), FontStyle.Regular)
         Dim s As Brush = New SolidBrush(Color.Navy)
 
-        Dim m_Height As Single = gg.MeasureString(LabelStr, f).Height
+        Dim m_Height As Single = g.MeasureString(LabelStr, f).Height
         ' Centres the text vertically. Height \ 2 is integer division: with Height 38 and a text
         ' height of 14, the top is 19 - 7 = 12.
         m_Height = Me.Height \ 2 - m_Height / 2
 
         ' Text starts at x = 0, so long labels are clipped on the right rather than wrapped.
-        gg.DrawString(LabelStr, f, s, 0, m_Height)
+        g.DrawString(LabelStr, f, s, 0, m_Height)
 
-        Me.Panel1.BackgroundImage = gb
+        Me.Panel1.BackgroundImage = bmp
 
         Me.Panel1.Refresh()
         Me.Panel1.BringToFront()
@@ -73,15 +73,15 @@ Public Class MenuItem
     ''' drawn on top.
     ''' </summary>
     Sub DrawImage()
-        Dim gg As Graphics
-        Dim gb As Bitmap = New Bitmap(Me.Width, Me.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
-        gg = Graphics.FromImage(gb)
-        gg.Flush()
+        Dim g As Graphics
+        Dim bmp As Bitmap = New Bitmap(Me.Width, Me.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        g = Graphics.FromImage(bmp)
+        g.Flush()
 
         Dim curve As Single = 2.5F
 
         Me.Invalidate()
-        Dim rect As Rectangle = New Rectangle(0.0!, 0.0!, Me.Width, Me.Height)
+        Dim rect As Rectangle = New Rectangle(0, 0, Me.Width, Me.Height)
 
         Dim gp As System.Drawing.Drawing2D.GraphicsPath = New System.Drawing.Drawing2D.GraphicsPath
 
@@ -99,20 +99,20 @@ Public Class MenuItem
         gp.AddLine(0, Me.Height - (curve * 2), 0, curve * 2)    'Left
         Dim br As System.Drawing.Drawing2D.LinearGradientBrush = New System.Drawing.Drawing2D.LinearGradientBrush(rect, Color.White, Color.SteelBlue, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
 
-        gg.FillPath(br, gp)
+        g.FillPath(br, gp)
 
         Dim s As Brush = New SolidBrush(Color.Navy)
 
-        Dim f As Font = New Font("Arial", Cover(LabelStr), FontStyle.Regular)
+        Dim f As Font = New Font("Arial", LabelFontSize(LabelStr), FontStyle.Regular)
 
-        Dim m_Height As Single = gg.MeasureString(LabelStr, f).Height
+        Dim m_Height As Single = g.MeasureString(LabelStr, f).Height
         m_Height = Me.Height \ 2 - m_Height / 2
 
-        gg.DrawString(LabelStr, f, s, 0, m_Height)
-        gg.Dispose() : br.Dispose() : s.Dispose() : f.Dispose() : gp.Dispose()
+        g.DrawString(LabelStr, f, s, 0, m_Height)
+        g.Dispose() : br.Dispose() : s.Dispose() : f.Dispose() : gp.Dispose()
 
         If Me.Panel1.BackgroundImage IsNot Nothing Then Me.Panel1.BackgroundImage.Dispose()
-        Me.Panel1.BackgroundImage = gb
+        Me.Panel1.BackgroundImage = bmp
 
         Me.Panel1.Refresh()
 
@@ -129,23 +129,23 @@ Public Class MenuItem
         If Me.Panel1.BackgroundImage IsNot Nothing Then Me.Panel1.BackgroundImage.Dispose()
         Me.Panel1.BackgroundImage = Nothing
 
-        Dim gg As Graphics
-        Dim gb As Bitmap = New Bitmap(Me.Width, Me.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
-        gg = Graphics.FromImage(gb)
-        gg.Flush()
+        Dim g As Graphics
+        Dim bmp As Bitmap = New Bitmap(Me.Width, Me.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        g = Graphics.FromImage(bmp)
+        g.Flush()
 
         Me.Invalidate()
 
-        Dim f As Font = New Font("Arial", Cover(LabelStr), FontStyle.Regular)
+        Dim f As Font = New Font("Arial", LabelFontSize(LabelStr), FontStyle.Regular)
         Dim s As Brush = New SolidBrush(Color.Navy)
 
-        Dim m_Height As Single = gg.MeasureString(LabelStr, f).Height
+        Dim m_Height As Single = g.MeasureString(LabelStr, f).Height
         m_Height = Me.Height \ 2 - m_Height / 2
 
-        gg.DrawString(LabelStr, f, s, 0, m_Height)
-        gg.Dispose() : s.Dispose() : f.Dispose()
+        g.DrawString(LabelStr, f, s, 0, m_Height)
+        g.Dispose() : s.Dispose() : f.Dispose()
 
-        Me.Panel1.BackgroundImage = gb
+        Me.Panel1.BackgroundImage = bmp
 
         Me.Panel1.Refresh()
         Me.Panel1.BringToFront()
@@ -167,36 +167,36 @@ Public Class MenuItem
         Me.Location = New Point(Me.Location.X - 1, Me.Location.Y - 1)
     End Sub
     Private Sub Panel1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Panel1.MouseClick
-        ' Panel numbers do not follow enum order. For example BPDataList (2) opens panel 5 and
-        ' BGChar (4) opens panel 3. A type with no Case here does nothing on click, so a new enum
-        ' member needs its own entry.
+        ' Panels do not follow enum order. For example BPDataList (2) opens FormPanel.BPDataList (5)
+        ' and BGChar (4) opens FormPanel.BGChartScatter (3). A type with no Case here does nothing
+        ' on click, so a new enum member needs its own entry.
         Select Case WType
             Case MenuItemType.DownLoadData
-                MainForm.OpenPanel(1)
+                MainForm.OpenPanel(MainForm.FormPanel.DownLoadData)
             Case MenuItemType.BGDataList
-                MainForm.OpenPanel(2)
+                MainForm.OpenPanel(MainForm.FormPanel.BGDataList)
             Case MenuItemType.BGChar
-                MainForm.OpenPanel(3)
+                MainForm.OpenPanel(MainForm.FormPanel.BGChartScatter)
             Case MenuItemType.BGReport
-                MainForm.OpenPanel(4)
+                MainForm.OpenPanel(MainForm.FormPanel.BGPrintReport)
             Case MenuItemType.BPDataList
-                MainForm.OpenPanel(5)
+                MainForm.OpenPanel(MainForm.FormPanel.BPDataList)
             Case MenuItemType.BPChar
-                MainForm.OpenPanel(6)
+                MainForm.OpenPanel(MainForm.FormPanel.BPChartScatter)
             Case MenuItemType.BPReport
-                MainForm.OpenPanel(7)
+                MainForm.OpenPanel(MainForm.FormPanel.BPPrintReport)
             Case MenuItemType.SetMeter
-                MainForm.OpenPanel(8)
+                MainForm.OpenPanel(MainForm.FormPanel.MeterSet)
             Case MenuItemType.SetSoftware
-                MainForm.OpenPanel(9)
+                MainForm.OpenPanel(MainForm.FormPanel.SoftwareSet)
             Case MenuItemType.SetUserProfile
-                MainForm.OpenPanel(10)
+                MainForm.OpenPanel(MainForm.FormPanel.UserProfile)
             Case MenuItemType.ThermoDataList
-                MainForm.OpenPanel(11)
+                MainForm.OpenPanel(MainForm.FormPanel.ThermoDataList)
             Case MenuItemType.ThermoChart
-                MainForm.OpenPanel(12)
+                MainForm.OpenPanel(MainForm.FormPanel.ThermoChartScatter)
             Case MenuItemType.ThermoReport
-                MainForm.OpenPanel(13)
+                MainForm.OpenPanel(MainForm.FormPanel.ThermoPrintReport)
         End Select
     End Sub
 
@@ -214,21 +214,21 @@ Public Class MenuItem
     ''' Maps the SLang setting to a font size in points; any unlisted value gives 10. The LabelStr
     ''' argument is not read.
     ''' </summary>
-    Function Cover(ByVal LabelStr As String) As Integer
-        Dim tempstring As Integer = 0
+    Function LabelFontSize(ByVal LabelStr As String) As Integer
+        Dim fontSize As Integer = 0
         Select Case My.Settings.SLang
             Case 9
-                tempstring = 5
+                fontSize = 5
             Case 4, 5, 6, 8, 12
-                tempstring = 7
+                fontSize = 7
             Case 13
-                tempstring = 8
+                fontSize = 8
             Case 11
-                tempstring = 9
+                fontSize = 9
             Case Else
-                tempstring = 10
+                fontSize = 10
         End Select
-        Return tempstring
+        Return fontSize
     End Function
 
 End Class

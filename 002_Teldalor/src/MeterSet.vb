@@ -1,6 +1,3 @@
-Imports System.Text
-Imports Teldalor.DownLoadData
-Imports Teldalor.MainForm
 ''' <summary>
 ''' Two-tab wizard: clearing meter memory and setting the meter clock. On each tab the step panels
 ''' sit at the same location, and only one is visible at a time.
@@ -50,12 +47,12 @@ Public Class MeterSet
     ''' My.Settings.SMeter.
     ''' </summary>
     Private Sub getComboboxData()
-        Dim obj As New GetData
-        CB_Meter.DataSource = obj.getMeterInfo
+        Dim getdata As New GetData
+        CB_Meter.DataSource = getdata.getMeterInfo
         CB_Meter.DisplayMember = "MeterName"
         CB_Meter.ValueMember = "OrderNo"
 
-        TCB_Meter.DataSource = obj.getMeterInfo
+        TCB_Meter.DataSource = getdata.getMeterInfo
         TCB_Meter.DisplayMember = "MeterName"
         TCB_Meter.ValueMember = "OrderNo"
 
@@ -109,11 +106,11 @@ Public Class MeterSet
             TTB_Com.Text = Convert.ToString(My.Settings.SCom)
         End If
 
-        Dim obj As New GetData
+        Dim getdata As New GetData
         ' At load, availability on both tabs comes from the TCB_Meter selection. More than one
         ' user slot marks the meter as multi-user.
-        Dim MeterID As String = obj.getMeterID(Convert.ToInt32(TCB_Meter.SelectedValue))
-        If obj.getMeterUserNo(MeterID) > 1 Then
+        Dim MeterID As String = getdata.getMeterID(Convert.ToInt32(TCB_Meter.SelectedValue))
+        If getdata.getMeterUserNo(MeterID) > 1 Then
             bMultiUser = True
         Else
             bMultiUser = False
@@ -242,7 +239,7 @@ Public Class MeterSet
                 End If
             End If
             ' Text is at most two digits here, so the value fits Int16.
-            ComNo = Convert.ToInt16(Convert.ToInt32(TB_Com.Text))
+            ComNo = Convert.ToInt16(TB_Com.Text)
 
             Me.Cursor = Cursors.WaitCursor
 
@@ -251,7 +248,7 @@ Public Class MeterSet
                 'Try to all ports
                 Dim ComList As String() = IO.Ports.SerialPort.GetPortNames
                 Dim myList As New List(Of Int16)
-                Dim bStaring As Boolean = False
+                Dim bLinked As Boolean = False
 
                 myList.Clear()
                 For iCount As Integer = 0 To ComList.Length - 1
@@ -275,12 +272,12 @@ Public Class MeterSet
                     ' DLObj keeps the last object tried, even when no port opened.
                     DLObj = New DownLoadDataClass(MeterName, myList(i))
                     If DLObj.OpenComPort = True Then
-                        bStaring = True
+                        bLinked = True
                         Exit For
                     End If
                 Next
 
-                If bStaring = True Then
+                If bLinked = True Then
                     MsgBox(MainForm.rm.GetString("Msg_ComOK"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                     Panel3.Visible = True
                     Panel1.Visible = False
@@ -325,8 +322,8 @@ Public Class MeterSet
             ' the user's stored meter differs from the selected one, the slot is reset to 1 and
             ' saved before clearing.
             If bMultiUser = True Then
-                Dim obj As New GetData
-                Dim dtMeter As DataTable = obj.GetUserNo(UserID)
+                Dim getdata As New GetData
+                Dim dtMeter As DataTable = getdata.GetUserNo(UserID)
                 ' Only the first row of the user's record is read. US_Meter is compared with the
                 ' selected OrderNo.
                 Dim iMeterNo As Integer = Convert.ToInt32(dtMeter.Rows(0).Item("US_Meter").ToString())
@@ -379,10 +376,10 @@ Public Class MeterSet
     End Sub
 
     Private Sub PB_Back2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_Back2.Click
-        Dim obj As New GetData
+        Dim getdata As New GetData
         ' isHID is read again because a failed HID attempt set it False. getMeterType is keyed by
         ' the 1-based list position of CB_Meter.
-        isHID = obj.getMeterType(CB_Meter.SelectedIndex + 1)
+        isHID = getdata.getMeterType(CB_Meter.SelectedIndex + 1)
         Panel1.Visible = True
         Panel3.Visible = False
     End Sub
@@ -415,10 +412,10 @@ Public Class MeterSet
     ''' </summary>
     Private Sub TCB_Meter_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCB_Meter.DropDownClosed
 
-        Dim obj As New GetData
-        Dim MeterID As String = obj.getMeterID(TCB_Meter.Text)
-        Dim ClearMeterID As String = obj.getMeterID(CB_Meter.Text)
-        If obj.getMeterUserNo(ClearMeterID) > 1 Then
+        Dim getdata As New GetData
+        Dim MeterID As String = getdata.getMeterID(TCB_Meter.Text)
+        Dim ClearMeterID As String = getdata.getMeterID(CB_Meter.Text)
+        If getdata.getMeterUserNo(ClearMeterID) > 1 Then
             bMultiUser = True
         Else
             bMultiUser = False
@@ -468,9 +465,9 @@ Public Class MeterSet
     End Sub
 
     Private Sub TPB_Back_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TPB_Back.Click
-        Dim obj As New GetData
+        Dim getdata As New GetData
         ' TisHID is read again after a failed HID attempt, keyed by the 1-based list position.
-        TisHID = obj.getMeterType(TCB_Meter.SelectedIndex + 1)
+        TisHID = getdata.getMeterType(TCB_Meter.SelectedIndex + 1)
         Panel2.Visible = True
         Panel6.Visible = False
     End Sub
@@ -485,7 +482,7 @@ Public Class MeterSet
         Dim iDay As Int16
         Dim iHour As Int16
         Dim iMinute As Int16
-        Dim newDatatime As DateTime
+        Dim newDateTime As DateTime
 
 
         If RB_SysTime.Checked = True Then
@@ -494,7 +491,7 @@ Public Class MeterSet
             iDay = Convert.ToInt16(Today.Day)
             iHour = Convert.ToInt16(DateTime.Now.Hour)
             iMinute = Convert.ToInt16(DateTime.Now.Minute)
-            newDatatime = DateTime.Now
+            newDateTime = DateTime.Now
         Else
             iYear = Convert.ToInt16(DTP_Date.Value.Year)
             iMonth = Convert.ToInt16(DTP_Date.Value.Month)
@@ -505,7 +502,7 @@ Public Class MeterSet
             ' Joins the date from DTP_Date with the time from DTP_Time as "y/M/d H:m:s".
             ' Convert.ToDateTime parses it with the current culture. Seconds reach only the HID
             ' path.
-            newDatatime = Convert.ToDateTime((DTP_Date.Value.Year.ToString() & "/" & DTP_Date.Value.Month.ToString() & "/" & DTP_Date.Value.Day.ToString() & " " & DTP_Time.Value.Hour.ToString() & ":" & DTP_Time.Value.Minute.ToString() & ":" & DTP_Time.Value.Second.ToString()))
+            newDateTime = Convert.ToDateTime((DTP_Date.Value.Year.ToString() & "/" & DTP_Date.Value.Month.ToString() & "/" & DTP_Date.Value.Day.ToString() & " " & DTP_Time.Value.Hour.ToString() & ":" & DTP_Time.Value.Minute.ToString() & ":" & DTP_Time.Value.Second.ToString()))
 
         End If
 
@@ -514,7 +511,7 @@ Public Class MeterSet
         If TisHID = True Then
             If DLHID.ComWithMeter = True Then
 
-                If DLHID.setTime(newDatatime) = True Then
+                If DLHID.setTime(newDateTime) = True Then
                     Label7.Text = MainForm.rm.GetString("UpdateMeterTime_Finish")
                     Panel4.Visible = True
                     Panel6.Visible = False
@@ -693,7 +690,7 @@ Public Class MeterSet
 
                 End If
             End If
-            ComNo = Convert.ToInt16(Convert.ToInt32(Me.TTB_Com.Text))
+            ComNo = Convert.ToInt16(Me.TTB_Com.Text)
 
             Me.Cursor = Cursors.WaitCursor
 
@@ -701,7 +698,7 @@ Public Class MeterSet
                 'Try to all ports
                 Dim ComList As String() = IO.Ports.SerialPort.GetPortNames
                 Dim myList As New List(Of Int16)
-                Dim bStaring As Boolean = False
+                Dim bLinked As Boolean = False
 
                 myList.Clear()
                 For iCount As Integer = 0 To ComList.Length - 1
@@ -720,13 +717,13 @@ Public Class MeterSet
 
                     DLObj = New DownLoadDataClass(MeterName, myList(i))
                     If DLObj.OpenComPort = True Then
-                        bStaring = True
+                        bLinked = True
                         Exit For
                     End If
 
                 Next
 
-                If bStaring = True Then
+                If bLinked = True Then
                     MsgBox(MainForm.rm.GetString("Msg_ComOK"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                     Panel6.Visible = True
                     Panel2.Visible = False
@@ -759,9 +756,9 @@ Public Class MeterSet
     ''' Unlike TCB_Meter_DropDownClosed, this refreshes only the clear tab.
     ''' </summary>
     Private Sub CB_Meter_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_Meter.DropDownClosed
-        Dim obj As New GetData()
-        Dim MeterID As String = obj.getMeterID(CB_Meter.Text)
-        If obj.getMeterUserNo(MeterID) > 1 Then
+        Dim getdata As New GetData()
+        Dim MeterID As String = getdata.getMeterID(CB_Meter.Text)
+        If getdata.getMeterUserNo(MeterID) > 1 Then
             bMultiUser = True
         Else
             bMultiUser = False
@@ -785,12 +782,12 @@ Public Class MeterSet
     ''' bound and SelectedValue is set in MeterSet_Load.
     ''' </summary>
     Private Sub CB_Meter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_Meter.SelectedIndexChanged
-        Dim obj As New GetData
-        isHID = obj.getMeterType(CB_Meter.SelectedIndex + 1)
+        Dim getdata As New GetData
+        isHID = getdata.getMeterType(CB_Meter.SelectedIndex + 1)
     End Sub
 
     Private Sub TCB_Meter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TCB_Meter.SelectedIndexChanged
-        Dim obj As New GetData
-        TisHID = obj.getMeterType(TCB_Meter.SelectedIndex + 1)
+        Dim getdata As New GetData
+        TisHID = getdata.getMeterType(TCB_Meter.SelectedIndex + 1)
     End Sub
 End Class

@@ -1,4 +1,3 @@
-Imports Teldalor
 Imports System
 Imports System.Collections.Generic
 Imports System.Net
@@ -9,14 +8,14 @@ Namespace Global.My_AutoUpdate_TEST
 
 Class Teldalor_AutoUpdate
     Private myWebClient As WebClient
-    Dim LsitOfArgs As List(Of String)
+    Dim ListOfArgs As List(Of String)
     Private sProductName As String = ""
     Private sfile As String = "Teldalor_Update.xml"
 
     Private sRemoteUri As String = ""
     Public COMMAND As String = ""
     Private doc_Update As New System.Xml.XmlDocument
-    Private HT As New Hashtable
+    Private updateItems As New Hashtable
 
     Function AutoUpdate(ByVal sRemotePath As String, _
                            ByVal sProductName As String) As Integer
@@ -27,25 +26,25 @@ Class Teldalor_AutoUpdate
 
         Try
 
-            HT.Clear()
+            updateItems.Clear()
             myWebClient.DownloadFile(sRemoteUri + sfile, Application.StartupPath + "/" + sfile)
             doc_Update.Load(Application.StartupPath + "/" + sfile)
             Dim childnodeColl As XmlNodeList = doc_Update.DocumentElement.ChildNodes
             For Each xmlnode As XmlNode In childnodeColl
 
-                HT.Add(xmlnode.Name, xmlnode.InnerText)
+                updateItems.Add(xmlnode.Name, xmlnode.InnerText)
             Next
         Catch
             MessageBox.Show("下載更新檔(Teldalor_Update.xml) 錯誤!!")
             Return -2
         End Try
 
-        If HT.Count = 0 Then
+        If updateItems.Count = 0 Then
             Return 0
         End If
 
-        Dim sNewVersion As String = HT("Version").ToString()
-        Dim sOldVersion As String = Application.ProductVersion.ToString()
+        Dim sNewVersion As String = updateItems("Version").ToString()
+        Dim sOldVersion As String = Application.ProductVersion
         If sNewVersion = sOldVersion Then
             Return 1
         End If
@@ -92,7 +91,7 @@ Class Teldalor_AutoUpdate
         Return True
 
     End Function
-    Private Function CoverStringTOList(ByVal temp As String(), ByVal TempList As List(Of String)) As List(Of String)
+    Private Function ConvertStringToList(ByVal temp As String(), ByVal TempList As List(Of String)) As List(Of String)
         Dim i As Integer = 0
         For i = 0 To temp.Length - 1
             TempList.Add(temp(i))
