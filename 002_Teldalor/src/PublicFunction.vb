@@ -18,7 +18,7 @@ Friend NotInheritable Class PublicFunction
 #Region " Const function "
 
     Public Shared Function IsNumeric(ByVal InputString As String) As Boolean
-        Dim intResult As Boolean = False
+        Dim result As Boolean = False
         Dim dn As Double
         Dim Exp As String = ""
 
@@ -33,10 +33,10 @@ Friend NotInheritable Class PublicFunction
 
             If InputString <> String.Empty AndAlso Not Regex.IsMatch(InputString, Exp) Then
                 If Double.TryParse(InputString, NumberStyles.Any, NumberFormatInfo.CurrentInfo, dn) Then
-                    intResult = True
+                    result = True
                 End If
             End If
-            Return intResult
+            Return result
 
 
         Catch
@@ -50,17 +50,17 @@ Friend NotInheritable Class PublicFunction
     ''' range still pass, e.g. "12345678901" returns True.
     ''' </summary>
     Public Shared Function IsWholeNumber(ByVal InputString As String) As Boolean
-        Dim intResult As Boolean = False
+        Dim result As Boolean = False
 
         'Checks for a match with this regular expression
         If InputString <> String.Empty AndAlso Not Regex.IsMatch(InputString, "[^0-9]") Then
             'Checks to make sure that a numeric value was passed
             Dim dn As Double
             If Double.TryParse(InputString, NumberStyles.Integer, NumberFormatInfo.InvariantInfo, dn) Then
-                intResult = True
+                result = True
             End If
         End If
-        Return intResult
+        Return result
     End Function
 
 #End Region
@@ -222,7 +222,6 @@ Friend NotInheritable Class PublicFunction
     ''' </summary>
     Public Shared Function getUserSlot(ByVal UserID As String, ByVal MTime As DateTime) As Short
         Dim getdata As New GetData
-        Dim dbobj As New DBobj
 
         ' Drops the date and seconds, so both sides of each comparison carry the same date and
         ' only hours and minutes count.
@@ -268,7 +267,6 @@ Friend NotInheritable Class PublicFunction
     ''' </summary>
     Public Shared Function GetFormControlByName(ByVal srcForm As TableLayoutPanel, ByVal strName As String) As DateTimePicker
         Dim i As Integer = 0
-        i = 0
         Do While i < srcForm.Controls.Count
             If srcForm.Controls.Item(i).Name = strName Then
                 Return CType(srcForm.Controls.Item(i), DateTimePicker)
@@ -289,7 +287,7 @@ Friend NotInheritable Class PublicFunction
 
 #End Region
 
-#Region " Metter "
+#Region " Meter "
 
     Public Shared Function IfOfferUpdateTime(ByVal MeterID As String) As Boolean
         Select Case MeterID
@@ -491,22 +489,22 @@ Friend NotInheritable Class PublicFunction
     ''' up: 5.96 gives 6, while 5.94 gives 5.
     ''' </summary>
     Public Shared Function my_NON_FLOAT_Round(ByVal m As Single) As Single
-        Dim n As Single
-        Dim n2 As Single
-        Dim n3 As Single
-        Dim n5 As Single
-        n = Fix(m * 100)
-        n2 = Fix(m * 10)
-        Dim n6 As Single
-        n3 = n2 * 10
-        n6 = n - n3
-        If n6 > 4 Then
-            n5 = (n2 + 1) / 10
+        Dim hundredths As Single
+        Dim tenths As Single
+        Dim tenthsInHundredths As Single
+        Dim rounded As Single
+        hundredths = Fix(m * 100)
+        tenths = Fix(m * 10)
+        Dim hundredthsDigit As Single
+        tenthsInHundredths = tenths * 10
+        hundredthsDigit = hundredths - tenthsInHundredths
+        If hundredthsDigit > 4 Then
+            rounded = (tenths + 1) / 10
         Else
-            n5 = n2 / 10
+            rounded = tenths / 10
         End If
 
-        Return CSng(Math.Floor(n5))
+        Return CSng(Math.Floor(rounded))
 
     End Function
 
@@ -515,8 +513,7 @@ Friend NotInheritable Class PublicFunction
     ''' </summary>
     Public Shared Function myRound(ByVal m As Single) As Single
         Dim n As Single = Fix(m * 10)
-        Dim a As Single = n / 10
-        Return a
+        Return n / 10
     End Function
 
     ''' <summary>
@@ -532,30 +529,29 @@ Friend NotInheritable Class PublicFunction
         Else
             n = Fix(m * 10 + 1)
         End If
-        Dim a As Single = (n) / 10
-        Return a
+        Return (n) / 10
     End Function
 
     'up_grade round
     Public Shared Function Round4To5(ByVal m As Single) As Single
-        Dim n As Single
-        Dim n2 As Single
-        Dim n3 As Single
-        Dim n5 As Single
+        Dim hundredths As Single
+        Dim tenths As Single
+        Dim tenthsInHundredths As Single
+        Dim rounded As Single
 
         'round(8.662)==>86.7=>8.7
-        n = Fix(m * 100)
-        n2 = Fix(m * 10)
-        Dim n6 As Single
-        n3 = n2 * 10
-        n6 = n - n3
-        If n6 > 4 Then
-            n5 = (n2 + 1) / 10
+        hundredths = Fix(m * 100)
+        tenths = Fix(m * 10)
+        Dim hundredthsDigit As Single
+        tenthsInHundredths = tenths * 10
+        hundredthsDigit = hundredths - tenthsInHundredths
+        If hundredthsDigit > 4 Then
+            rounded = (tenths + 1) / 10
         Else
-            n5 = n2 / 10
+            rounded = tenths / 10
         End If
 
-        Return (n5)
+        Return (rounded)
 
     End Function
 
@@ -564,22 +560,14 @@ Friend NotInheritable Class PublicFunction
 #Region " Authority "
     Public Shared Function showAddNew() As Boolean
         Dim getData As New GetData
-        Dim blnResult As Boolean = False
-        blnResult = getData.ifFirstLogin
-        If blnResult = True Then
-            Return True
-        Else
-            Return False
-        End If
+        Return getData.ifFirstLogin
     End Function
     ''' <summary>
     ''' With the limit of 5, the fifth user can still be added while four exist.
     ''' </summary>
     Public Shared Function canAddNew() As Boolean
         Dim getData As New GetData
-        Dim intNum As Short = 0
-        intNum = getData.getUserNum
-        If intNum < MaxUsers Then Return True Else Return False
+        If getData.getUserNum < MaxUsers Then Return True Else Return False
     End Function
     Public Shared Function objMetter(ByVal MNo As Short) As Short
         Return MNo

@@ -191,10 +191,10 @@ Public Class SoftwareSet
     Private Sub CB_Auto_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_Auto.CheckedChanged
         If CB_Auto.Checked = True Then
             TB_COM.Enabled = False
-            ' Unchecking auto-detect starts the manual port at 1.
             TB_COM.Text = "0"
         Else
             TB_COM.Enabled = True
+            ' Unchecking auto-detect starts the manual port at 1.
             TB_COM.Text = "1"
         End If
     End Sub
@@ -264,15 +264,15 @@ Public Class SoftwareSet
             MsgBox(MainForm.rm.GetString("Msg_ComportNum"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         Else
             Dim getData As New GetData
-            Dim rtnDate As Int16 = 0
+            Dim rowsAffected As Int16 = 0
             If WType = SoftwareSetType.AddNew Then
-                rtnDate = Convert.ToInt16(getData.AddUserSystemSet(getParameters))
+                rowsAffected = Convert.ToInt16(getData.AddUserSystemSet(getParameters))
             ElseIf WType = SoftwareSetType.Edit Then
-                rtnDate = Convert.ToInt16(getData.EditUserSystemSet(getParameters))
+                rowsAffected = Convert.ToInt16(getData.EditUserSystemSet(getParameters))
             End If
             ' Local settings and the language refresh happen only when the Add or Edit call
             ' returns a positive result.
-            If rtnDate > 0 Then
+            If rowsAffected > 0 Then
                 MsgBox(MainForm.rm.GetString("SoftwareSet_SaveOK"), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
                 My.Settings.SLang = Convert.ToInt32(CB_Language.SelectedValue)
                 My.Settings.SBGUnit = Convert.ToInt32(CB_BGUnit.SelectedValue)
@@ -283,7 +283,7 @@ Public Class SoftwareSet
                 My.Settings.SMeter = Convert.ToInt32(CB_Meter.SelectedValue)
                 ' When cb_UserNo is empty, SelectedIndex is -1, so this stores 0, the same as
                 ' US_UserNo for single-slot meters.
-                My.Settings.SUserNo = Convert.ToInt32(cb_UserNo.SelectedIndex) + 1
+                My.Settings.SUserNo = cb_UserNo.SelectedIndex + 1
                 My.Settings.SCom = Convert.ToInt32(TB_COM.Text)
                 My.Settings.Save()
 
@@ -322,7 +322,7 @@ Public Class SoftwareSet
     Private Sub TB_COM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TB_COM.KeyPress
         ' Only digits and backspace reach the box. Every other key is swallowed.
         If e.KeyChar < "0"c OrElse "9"c < e.KeyChar Then
-            If e.KeyChar <> Convert.ToChar(vbBack) Then
+            If e.KeyChar <> ControlChars.Back Then
                 e.Handled = True
             End If
         End If
@@ -331,7 +331,6 @@ Public Class SoftwareSet
 #Region "選擇儀器後 取得總人數 並設定預設選項為顯示user設定"
 
     Private Sub CB_Meter_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_Meter.SelectionChangeCommitted
-        Dim getData As New GetData
     End Sub
 
     Private Sub CB_Meter_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_Meter.SelectedIndexChanged
@@ -347,7 +346,7 @@ Public Class SoftwareSet
         Try
             cb_UserNo.Items.Clear()
             Dim meterusrno As Integer
-            meterusrno = getData.getMeterUserNo(Convert.ToInt32(CB_Meter.SelectedIndex + 1))
+            meterusrno = getData.getMeterUserNo(CB_Meter.SelectedIndex + 1)
             If meterusrno > 1 Then
                 cb_UserNo.Enabled = True
                 Dim i As Integer
@@ -363,7 +362,7 @@ Public Class SoftwareSet
             ' The picture is loaded last, so a missing file leaves the user list set up. The
             ' previous picture is let go, which unlocks its file.
             If PB_MeterPicture.Image IsNot Nothing Then PB_MeterPicture.Image.Dispose()
-            PB_MeterPicture.Image = Image.FromFile("image\" & getData.getMeterName(Convert.ToInt32(CB_Meter.SelectedIndex + 1)) & ".jpg")
+            PB_MeterPicture.Image = Image.FromFile("image\" & getData.getMeterName(CB_Meter.SelectedIndex + 1) & ".jpg")
         Catch
             PB_MeterPicture.Image = Nothing
             PB_MeterPicture.BackColor = Color.LightSteelBlue

@@ -24,27 +24,27 @@ Public Class ThermoChartScatter
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
 
-        Dim hostilityFlag As Boolean
+        Dim ifAllDate As Boolean
 
 
         '參數設定
         If (Me.ThermoDataCondition1.RadioButton1.Checked AndAlso CInt(Me.ThermoDataCondition1.ComboBox1.SelectedValue) = 5) Then
-            hostilityFlag = True
+            ifAllDate = True
         Else
-            hostilityFlag = False
+            ifAllDate = False
         End If
 
 
-        Dim chkm As Boolean
+        Dim ifAllTime As Boolean
         ' .Date drops the time part, so the period filter works on whole days. The hour pickers
         ' below keep their time of day.
         Dim qTimeFrom As Date = Me.ThermoDataCondition1.DTP_BGFrom.Value.Date
         Dim qTimeTo As Date = Me.ThermoDataCondition1.DTP_BGTo.Value.Date
 
         If (Me.ThermoDataCondition1.RadioButton3.Checked AndAlso CInt(Me.ThermoDataCondition1.ComboBox2.SelectedValue) = 0) Then
-            chkm = True
+            ifAllTime = True
         Else
-            chkm = False
+            ifAllTime = False
         End If
 
         Dim qHourFrom As Date = Me.ThermoDataCondition1.DateTimePicker1.Value
@@ -83,10 +83,10 @@ Public Class ThermoChartScatter
         Select Case CInt(Me.ThermoDataCondition1.BpChartGroupComboBox1.ComboBox1.SelectedValue)
             '    '---按星期份類---
             Case GetData.ChartGroup.MWeek
-                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(GetData.ChartGroup.MWeek))
+                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MWeek)
                 Dim dt As DataTable
-                dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MWeek, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
-                Dim xAis_Label As String = ""
+                dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MWeek, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, ifAllDate, ifAllTime)
+                Dim xLabel As String = ""
                 For i As Integer = 0 To dt.Rows.Count - 1
                     '空白資料補0
                     If i > 0 Then
@@ -98,18 +98,18 @@ Public Class ThermoChartScatter
                         PublicFunction.getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) > 1) Then
                             For m As Integer = 1 To PublicFunction.getGroupCde(Lang, "WeekDayName", dt.Rows(i).Item("XAis").ToString) - _
                                 PublicFunction.getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) - 1
-                                xAis_Label = ""
-                                Dim xaisCde As String = PublicFunction.getGroupContext(Lang, "WeekDayName", PublicFunction.getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) + m)
-                                Me.thermo_ScatterAVGChart1.AddPoint(xaisCde, xAis_Label, 0)
+                                xLabel = ""
+                                Dim weekdayName As String = PublicFunction.getGroupContext(Lang, "WeekDayName", PublicFunction.getGroupCde(Lang, "WeekDayName", dt.Rows(i - 1).Item("XAis").ToString) + m)
+                                Me.thermo_ScatterAVGChart1.AddPoint(weekdayName, xLabel, 0)
                             Next
                         End If
                     End If
-                    xAis_Label = Format(dt.Rows(i).Item("MR_Date"), "d") & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
-                    Me.thermo_ScatterAVGChart1.AddPoint(dt.Rows(i).Item("XAis").ToString, xAis_Label, PublicFunction.chFormValue_Thermo(CSng(dt.Rows(i).Item("MR_Value1"))))
+                    xLabel = Format(dt.Rows(i).Item("MR_Date"), "d") & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
+                    Me.thermo_ScatterAVGChart1.AddPoint(dt.Rows(i).Item("XAis").ToString, xLabel, PublicFunction.chFormValue_Thermo(CSng(dt.Rows(i).Item("MR_Value1"))))
                 Next
 
                 Dim avgDT As DataTable
-                avgDT = Me.ThermoChartTable.getThermoChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
+                avgDT = Me.ThermoChartTable.getThermoChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, ifAllDate, ifAllTime)
                 For i As Integer = 0 To avgDT.Rows.Count - 1
                     '空白資料補0
                     If i > 0 Then
@@ -127,10 +127,10 @@ Public Class ThermoChartScatter
                 Next
                 '2--------畫出每日散佈圖-------------
             Case GetData.ChartGroup.MTime
-                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(GetData.ChartGroup.MTime))
+                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MTime)
                 Dim dt As DataTable
-                dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MTime, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
-                Dim xAis_Label As String = ""
+                dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MTime, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, ifAllDate, ifAllTime)
+                Dim xLabel As String = ""
                 For i As Integer = 0 To dt.Rows.Count - 1
                     '空白資料補0
                     If i > 0 Then
@@ -139,18 +139,17 @@ Public Class ThermoChartScatter
                         ' extra.
                         If (CInt(dt.Rows(i).Item("XAis")) - CInt(dt.Rows(i - 1).Item("XAis")) > 1) Then
                             For m As Integer = 1 To CInt(dt.Rows(i).Item("XAis")) - CInt(dt.Rows(i - 1).Item("XAis")) - 1
-                                xAis_Label = ""
-                                Me.thermo_ScatterAVGChart1.AddPoint(CStr(CInt(dt.Rows(i - 1).Item("XAis")) + m), xAis_Label, 0)
+                                xLabel = ""
+                                Me.thermo_ScatterAVGChart1.AddPoint(CStr(CInt(dt.Rows(i - 1).Item("XAis")) + m), xLabel, 0)
                             Next
                         End If
                     End If
-                    xAis_Label = ""
-                    xAis_Label = Format(dt.Rows(i).Item("MR_Date"), "d") & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
-                    Me.thermo_ScatterAVGChart1.AddPoint(dt.Rows(i).Item("XAis").ToString, xAis_Label, PublicFunction.chFormValue_Thermo(CSng(dt.Rows(i).Item("MR_Value1"))))
+                    xLabel = Format(dt.Rows(i).Item("MR_Date"), "d") & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
+                    Me.thermo_ScatterAVGChart1.AddPoint(dt.Rows(i).Item("XAis").ToString, xLabel, PublicFunction.chFormValue_Thermo(CSng(dt.Rows(i).Item("MR_Value1"))))
                 Next
 
                 Dim avgDT As DataTable
-                avgDT = Me.ThermoChartTable.getThermoChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
+                avgDT = Me.ThermoChartTable.getThermoChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, ifAllDate, ifAllTime)
                 For i As Integer = 0 To avgDT.Rows.Count - 1
                     '空白資料補0
                     If i > 0 Then
@@ -165,10 +164,10 @@ Public Class ThermoChartScatter
 
                 '3--------畫出每日散佈圖-------------
             Case GetData.ChartGroup.MDate
-                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", CInt(GetData.ChartGroup.MDate))
+                Me.thermo_ScatterAVGChart1.XLabel = PublicFunction.getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MDate)
                 Dim dt As DataTable
-                dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MDate, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
-                Dim xAis_Label As String = ""
+                dt = Me.ThermoChartTable.getThermoChartScatterData1(GetData.ChartGroup.MDate, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, ifAllDate, ifAllTime)
+                Dim xLabel As String = ""
                 For i As Integer = 0 To dt.Rows.Count - 1
                     '空白資料補0
                     If i > 0 Then
@@ -177,17 +176,17 @@ Public Class ThermoChartScatter
                         ' format as real rows.
                         If (DateDiff(DateInterval.Day, CDate(dt.Rows(i - 1).Item("XAis")), CDate(dt.Rows(i).Item("XAis"))) > 1) Then
                             For m As Integer = 1 To DateDiff(DateInterval.Day, CDate(dt.Rows(i - 1).Item("XAis")), CDate(dt.Rows(i).Item("XAis"))) - 1
-                                xAis_Label = ""
-                                Me.thermo_ScatterAVGChart1.AddPoint(Format(DateAdd(DateInterval.Day, m, CDate(dt.Rows(i - 1).Item("XAis"))), "d"), xAis_Label, 0)
+                                xLabel = ""
+                                Me.thermo_ScatterAVGChart1.AddPoint(Format(DateAdd(DateInterval.Day, m, CDate(dt.Rows(i - 1).Item("XAis"))), "d"), xLabel, 0)
                             Next
                         End If
                     End If
-                    xAis_Label = Format(dt.Rows(i).Item("MR_Date"), "d") & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
-                    Me.thermo_ScatterAVGChart1.AddPoint(Format(dt.Rows(i).Item("XAis"), "d"), xAis_Label, PublicFunction.chFormValue_Thermo(CSng(dt.Rows(i).Item("MR_Value1"))))
+                    xLabel = Format(dt.Rows(i).Item("MR_Date"), "d") & " " & Format(dt.Rows(i).Item("MR_Time"), "t")
+                    Me.thermo_ScatterAVGChart1.AddPoint(Format(dt.Rows(i).Item("XAis"), "d"), xLabel, PublicFunction.chFormValue_Thermo(CSng(dt.Rows(i).Item("MR_Value1"))))
                 Next
 
                 Dim avgDT As DataTable
-                avgDT = Me.ThermoChartTable.getThermoChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, hostilityFlag, chkm)
+                avgDT = Me.ThermoChartTable.getThermoChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, qTimeFrom, qTimeTo, qHourFrom, qHourTo, ifAllDate, ifAllTime)
                 For i As Integer = 0 To avgDT.Rows.Count - 1
                     '空白資料補0
                     If i > 0 Then
@@ -234,7 +233,7 @@ Public Class ThermoChartScatter
         Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 
-    Private Sub BGChart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ThermoChartScatter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The combo boxes are filled before ApplyChart reads their SelectedValue. If nothing is
         ' selected, CInt gives 0, which matches no group case, and no points are added.
         Me.ThermoDataCondition1.addComboBoxData()
@@ -263,19 +262,19 @@ Public Class ThermoChartScatter
     ''' pressed, and the plain image on leave.
     ''' </summary>
     Private Sub PB_OK_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_OK.MouseEnter
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK_Move
+        Me.PB_OK.Image = My.Resources.Button_OK_Move
     End Sub
 
     Private Sub PB_OK_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_OK.MouseDown
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK_Enter
+        Me.PB_OK.Image = My.Resources.Button_OK_Enter
     End Sub
 
     Private Sub PB_OK_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_OK.MouseUp
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK_Move
+        Me.PB_OK.Image = My.Resources.Button_OK_Move
     End Sub
 
     Private Sub PB_OK_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_OK.MouseLeave
-        Me.PB_OK.Image = Global.Teldalor.My.Resources.Button_OK
+        Me.PB_OK.Image = My.Resources.Button_OK
     End Sub
 
     Private Sub GroupBox2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class ThermoDataList
     Private UserID As String
-    Private BPDataTable As GetData
+    Private ThermoDataTable As GetData
     Private Lang As String = "en"
 
     Private sExFName As String = ""
@@ -15,10 +15,10 @@ Public Class ThermoDataList
     Public Sub New(ByVal user As String)
         InitializeComponent()
         UserID = user
-        BPDataTable = New GetData(UserID)
+        ThermoDataTable = New GetData(UserID)
         ' Takes the name from the first row of the user's record, so a user with no row throws
         ' here. It fills the first column of every exported line.
-        UserName = BPDataTable.getUserDataTable(UserID).Rows(0).Item("UP_Name").ToString
+        UserName = ThermoDataTable.getUserDataTable(UserID).Rows(0).Item("UP_Name").ToString
     End Sub
 
 
@@ -46,29 +46,29 @@ Public Class ThermoDataList
     Private Sub Apply_Data(ByVal bShow As Boolean)
         Me.Cursor = Cursors.WaitCursor
         BPDataGridView1.Visible = bShow
-        Dim Thermo3 As Boolean
+        Dim ifAllDate As Boolean
         ' True only when RadioButton1 is checked and ComboBox1's value is 5.
         If BpDataCondition1.RadioButton1.Checked = True AndAlso Convert.ToInt32(BpDataCondition1.ComboBox1.SelectedValue) = 5 Then
-            Thermo3 = True
+            ifAllDate = True
         Else
-            Thermo3 = False
+            ifAllDate = False
         End If
 
         ' Date pickers are cut to midnight, but the time pickers below are passed whole, date part
         ' included.
         Dim StartDate As DateTime = BpDataCondition1.DTP_BGFrom.Value.Date
         Dim EndDate As DateTime = BpDataCondition1.DTP_BGTo.Value.Date
-        Dim MR_Type As Boolean
+        Dim ifAllTime As Boolean
         If BpDataCondition1.RadioButton3.Checked = True AndAlso Convert.ToInt32(BpDataCondition1.ComboBox2.SelectedValue) = 0 Then
-            MR_Type = True
+            ifAllTime = True
         Else
-            MR_Type = False
+            ifAllTime = False
         End If
 
         Dim StartTime As DateTime = BpDataCondition1.DateTimePicker1.Value
         Dim EndTime As DateTime = BpDataCondition1.DateTimePicker2.Value
 
-        BPDataGridView1.DataSource = BPDataTable.getThermoData(StartDate, EndDate, StartTime, EndTime, Thermo3, MR_Type)
+        BPDataGridView1.DataSource = ThermoDataTable.getThermoData(StartDate, EndDate, StartTime, EndTime, ifAllDate, ifAllTime)
 
         ' These column names must come back from getThermoData. A missing one makes Columns(...)
         ' return Nothing and throws.
@@ -105,9 +105,9 @@ Public Class ThermoDataList
 
     Private Sub BPDataGridView1_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles BPDataGridView1.CellDoubleClick
         If e.RowIndex >= 0 Then 'avoid double click on the header
-            Dim oBPEditForm As ThermoResultEditForm1 = New ThermoResultEditForm1(Me.BPDataGridView1.Rows(e.RowIndex))
-            oBPEditForm.ShowDialog()
-            oBPEditForm.Dispose()
+            Dim oEditForm As ThermoResultEditForm1 = New ThermoResultEditForm1(Me.BPDataGridView1.Rows(e.RowIndex))
+            oEditForm.ShowDialog()
+            oEditForm.Dispose()
         End If
         ' The list reloads after the dialog closes so edits show, and also after a header
         ' double-click.
@@ -122,15 +122,15 @@ Public Class ThermoDataList
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If BPDataGridView1.SelectedRows.Count > 0 Then
-            Dim oBPEditForm As ThermoResultEditForm1 = New ThermoResultEditForm1(Me.BPDataGridView1.SelectedRows(0))
-            oBPEditForm.ShowDialog()
+            Dim oEditForm As ThermoResultEditForm1 = New ThermoResultEditForm1(Me.BPDataGridView1.SelectedRows(0))
+            oEditForm.ShowDialog()
         End If
         Me.Apply_Data(True)
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Me.BPDataGridView1.SelectedRows.Count = 0 Then Exit Sub
-        Dim retSuccess As Integer = BPDataTable.delBGData(Convert.ToInt32(Me.BPDataGridView1.SelectedRows(0).Cells("MR_AutoID").Value))
+        Dim retSuccess As Integer = ThermoDataTable.delBGData(Convert.ToInt32(Me.BPDataGridView1.SelectedRows(0).Cells("MR_AutoID").Value))
         If retSuccess > 0 Then
             MsgBox("OK!", MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
         Else

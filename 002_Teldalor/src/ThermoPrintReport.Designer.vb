@@ -127,7 +127,7 @@ Partial Class ThermoPrintReport
         Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.Name = "ThermoPrintReport"
         Me.Size = New System.Drawing.Size(718, 584)
-        AddHandler Me.Load, AddressOf Me.BGPrintReport_Load
+        AddHandler Me.Load, AddressOf Me.ThermoPrintReport_Load
         CType(Me.PB_OK, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()

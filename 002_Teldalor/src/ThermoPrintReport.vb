@@ -20,7 +20,7 @@ Public Class ThermoPrintReport
     ''' The combo boxes are filled on Load and not in the constructor, so their data is read when
     ''' the control is first shown.
     ''' </summary>
-    Private Sub BGPrintReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ThermoPrintReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ThermoDataCondition1.addComboBoxData()
         ChartGroupComboBox1.addBPChartGroupData()
 
@@ -44,25 +44,25 @@ Public Class ThermoPrintReport
     Public Function getChart() As Byte()
         Try
 
-            Dim IsTagOnly As Boolean
-            ' Tag-only filtering needs both the first radio button and the combo value 5. Either
-            ' alone leaves it off.
+            Dim ifAllDate As Boolean
+            ' All dates (no date filter) only when RadioButton1 is set and the range combo is 5.
+            ' Either alone keeps the date filter.
             If ThermoDataCondition1.RadioButton1.Checked = True And Convert.ToInt32(ThermoDataCondition1.ComboBox1.SelectedValue) = 5 Then
-                IsTagOnly = True
+                ifAllDate = True
             Else
-                IsTagOnly = False
+                ifAllDate = False
             End If
             ' Only the calendar part of the date pickers is kept. The time-of-day filter comes
             ' from the separate time pickers.
             Dim FromDate As DateTime = ThermoDataCondition1.DTP_BGFrom.Value.Date
             Dim ToDate As DateTime = ThermoDataCondition1.DTP_BGTo.Value.Date
-            Dim IsTimeRange As Boolean
-            ' The time range applies only when the third radio button is set and the second combo
-            ' value is 0. FromTime and ToTime are read in either case.
+            Dim ifAllTime As Boolean
+            ' All hours (no hour filter) only when RadioButton3 is set and the time combo is 0.
+            ' FromTime and ToTime are read in either case.
             If ThermoDataCondition1.RadioButton3.Checked = True And Convert.ToInt32(ThermoDataCondition1.ComboBox2.SelectedValue) = 0 Then
-                IsTimeRange = True
+                ifAllTime = True
             Else
-                IsTimeRange = False
+                ifAllTime = False
             End If
             Dim FromTime As Date = ThermoDataCondition1.DateTimePicker1.Value
             Dim ToTime As Date = ThermoDataCondition1.DateTimePicker2.Value
@@ -105,8 +105,8 @@ Public Class ThermoPrintReport
 
             Dim getData1 As New GetData(UserID)
 
-            Dim BGData As DataTable
-            Dim BGAVGData As DataTable
+            Dim thermoData As DataTable
+            Dim thermoAVGData As DataTable
 
             ' If the selected group matches none of the cases, no points are added. The chart is
             ' still drawn with its target lines.
@@ -116,120 +116,118 @@ Public Class ThermoPrintReport
 
                     Chart1.XLabel = getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MWeek)
 
-                    BGData = getData1.getThermoChartScatterData1(GetData.ChartGroup.MWeek, Lang, FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange)
+                    thermoData = getData1.getThermoChartScatterData1(GetData.ChartGroup.MWeek, Lang, FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime)
 
-                    Dim XAis As String = ""
+                    Dim xLabel As String = ""
                     ' Rows must come sorted by weekday code. When the next row's code jumps by
                     ' more than one, the skipped days get 0-valued points so every weekday keeps a
                     ' slot on the axis. For example, codes 2 and 5 add placeholders for 3 and 4.
                     ' Descending codes give a negative difference and add nothing.
-                    For i = 0 To BGData.Rows.Count - 1
+                    For i = 0 To thermoData.Rows.Count - 1
                         If i > 0 AndAlso
-                            getGroupCde(Lang, "WeekDayName", BGData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", BGData.Rows(i - 1)("XAis").ToString) > 1 Then
-                            For j = 1 To getGroupCde(Lang, "WeekDayName", BGData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", BGData.Rows(i - 1)("XAis").ToString) - 1
-                                XAis = ""
-                                Dim wStr As String = getGroupContext(Lang, "WeekDayName", getGroupCde(Lang, "WeekDayName", BGData.Rows(i - 1)("XAis").ToString) + j)
-                                Chart1.AddPoint(wStr, XAis, 0)
+                            getGroupCde(Lang, "WeekDayName", thermoData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", thermoData.Rows(i - 1)("XAis").ToString) > 1 Then
+                            For j = 1 To getGroupCde(Lang, "WeekDayName", thermoData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", thermoData.Rows(i - 1)("XAis").ToString) - 1
+                                xLabel = ""
+                                Dim weekdayName As String = getGroupContext(Lang, "WeekDayName", getGroupCde(Lang, "WeekDayName", thermoData.Rows(i - 1)("XAis").ToString) + j)
+                                Chart1.AddPoint(weekdayName, xLabel, 0)
                             Next
                         End If
 
                         ' Each point carries its reading's short date and short time as its label.
                         ' The category comes from XAis.
-                        XAis = Format(BGData.Rows(i)("MR_Date"), "d") & " " & Format(BGData.Rows(i)("MR_Time"), "t")
+                        xLabel = Format(thermoData.Rows(i)("MR_Date"), "d") & " " & Format(thermoData.Rows(i)("MR_Time"), "t")
 
-                        Chart1.AddPoint(BGData.Rows(i)("XAis").ToString, XAis, chFormValue_Thermo(Convert.ToSingle(BGData.Rows(i)("MR_Value1"))))
+                        Chart1.AddPoint(thermoData.Rows(i)("XAis").ToString, xLabel, chFormValue_Thermo(Convert.ToSingle(thermoData.Rows(i)("MR_Value1"))))
                     Next
 
-                    BGAVGData = getData1.getThermoChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange)
+                    thermoAVGData = getData1.getThermoChartScatterAVGData1(GetData.ChartGroup.MWeek, Lang, FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime)
 
                     ' Averages are padded with 0 by the same gap rule as the scatter points. This
                     ' keeps each average on the same category as its readings, so both loops must
                     ' use one grouping and sort order.
-                    For i = 0 To BGAVGData.Rows.Count - 1
+                    For i = 0 To thermoAVGData.Rows.Count - 1
                         If i > 0 AndAlso
-                                getGroupCde(Lang, "WeekDayName", BGAVGData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", BGAVGData.Rows(i - 1)("XAis").ToString) > 1 Then
-                            For j = 1 To getGroupCde(Lang, "WeekDayName", BGAVGData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", BGAVGData.Rows(i - 1)("XAis").ToString) - 1
+                                getGroupCde(Lang, "WeekDayName", thermoAVGData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", thermoAVGData.Rows(i - 1)("XAis").ToString) > 1 Then
+                            For j = 1 To getGroupCde(Lang, "WeekDayName", thermoAVGData.Rows(i)("XAis").ToString) - getGroupCde(Lang, "WeekDayName", thermoAVGData.Rows(i - 1)("XAis").ToString) - 1
                                 Chart1.AddAVGPoint(0)
                             Next
                         End If
 
-                        Chart1.AddAVGPoint(chFormValue_Thermo(Convert.ToSingle(BGAVGData.Rows(i)("MR_Avg"))))
+                        Chart1.AddAVGPoint(chFormValue_Thermo(Convert.ToSingle(thermoAVGData.Rows(i)("MR_Avg"))))
                     Next
 
                 Case GetData.ChartGroup.MTime
 
                     Chart1.XLabel = getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MTime)
 
-                    BGData = getData1.getThermoChartScatterData1(GetData.ChartGroup.MTime, Lang, FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange)
+                    thermoData = getData1.getThermoChartScatterData1(GetData.ChartGroup.MTime, Lang, FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime)
 
-                    Dim XAis As String = ""
+                    Dim xLabel As String = ""
                     ' XAis is read as an integer here, and the gaps are filled with its text form.
                     ' For example, rows at 8 and 11 add empty points "9" and "10" before 11.
-                    For i = 0 To BGData.Rows.Count - 1
+                    For i = 0 To thermoData.Rows.Count - 1
                         If i > 0 AndAlso
-                            Convert.ToInt32(BGData.Rows(i)("XAis")) - Convert.ToInt32(BGData.Rows(i - 1)("XAis")) > 1 Then
-                            For j = 1 To Convert.ToInt32(BGData.Rows(i)("XAis")) - Convert.ToInt32(BGData.Rows(i - 1)("XAis")) - 1
-                                XAis = ""
-                                Chart1.AddPoint(Convert.ToString(Convert.ToInt32(BGData.Rows(i - 1)("XAis")) + j), XAis, 0)
+                            Convert.ToInt32(thermoData.Rows(i)("XAis")) - Convert.ToInt32(thermoData.Rows(i - 1)("XAis")) > 1 Then
+                            For j = 1 To Convert.ToInt32(thermoData.Rows(i)("XAis")) - Convert.ToInt32(thermoData.Rows(i - 1)("XAis")) - 1
+                                xLabel = ""
+                                Chart1.AddPoint(Convert.ToString(Convert.ToInt32(thermoData.Rows(i - 1)("XAis")) + j), xLabel, 0)
                             Next
                         End If
 
-                        XAis = ""
+                        xLabel = Format(thermoData.Rows(i)("MR_Date"), "d") & " " & Format(thermoData.Rows(i)("MR_Time"), "t")
 
-                        XAis = Format(BGData.Rows(i)("MR_Date"), "d") & " " & Format(BGData.Rows(i)("MR_Time"), "t")
-
-                        Chart1.AddPoint(BGData.Rows(i)("XAis").ToString, XAis, chFormValue_Thermo(Convert.ToSingle(BGData.Rows(i)("MR_Value1"))))
+                        Chart1.AddPoint(thermoData.Rows(i)("XAis").ToString, xLabel, chFormValue_Thermo(Convert.ToSingle(thermoData.Rows(i)("MR_Value1"))))
                     Next
 
-                    BGAVGData = getData1.getThermoChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange)
+                    thermoAVGData = getData1.getThermoChartScatterAVGData1(GetData.ChartGroup.MTime, Lang, FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime)
 
-                    For i = 0 To BGAVGData.Rows.Count - 1
+                    For i = 0 To thermoAVGData.Rows.Count - 1
                         If i > 0 AndAlso
-                            Convert.ToInt32(BGAVGData.Rows(i)("XAis")) - Convert.ToInt32(BGAVGData.Rows(i - 1)("XAis")) > 1 Then
-                            For j = 1 To Convert.ToInt32(BGAVGData.Rows(i)("XAis")) - Convert.ToInt32(BGAVGData.Rows(i - 1)("XAis")) - 1
+                            Convert.ToInt32(thermoAVGData.Rows(i)("XAis")) - Convert.ToInt32(thermoAVGData.Rows(i - 1)("XAis")) > 1 Then
+                            For j = 1 To Convert.ToInt32(thermoAVGData.Rows(i)("XAis")) - Convert.ToInt32(thermoAVGData.Rows(i - 1)("XAis")) - 1
                                 Chart1.AddAVGPoint(0)
                             Next
                         End If
 
-                        Chart1.AddAVGPoint(chFormValue_Thermo(Convert.ToSingle(BGAVGData.Rows(i)("MR_Avg"))))
+                        Chart1.AddAVGPoint(chFormValue_Thermo(Convert.ToSingle(thermoAVGData.Rows(i)("MR_Avg"))))
                     Next
 
                 Case GetData.ChartGroup.MDate
 
                     Chart1.XLabel = getGroupContext(Lang, "BPChartGroup", GetData.ChartGroup.MDate)
 
-                    BGData = getData1.getThermoChartScatterData1(GetData.ChartGroup.MDate, Lang, FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange)
+                    thermoData = getData1.getThermoChartScatterData1(GetData.ChartGroup.MDate, Lang, FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime)
 
-                    Dim XAis As String = ""
+                    Dim xLabel As String = ""
                     ' Gaps are counted in whole days between consecutive XAis dates. Rows three
                     ' days apart add two 0-valued placeholder days.
-                    For i = 0 To BGData.Rows.Count - 1
+                    For i = 0 To thermoData.Rows.Count - 1
                         If i > 0 AndAlso
-                           DateDiff(DateInterval.Day, Convert.ToDateTime(BGData.Rows(i - 1)("XAis")), Convert.ToDateTime(BGData.Rows(i)("XAis"))) > 1 Then
-                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(BGData.Rows(i - 1)("XAis")), Convert.ToDateTime(BGData.Rows(i)("XAis"))) - 1
-                                XAis = ""
-                                Chart1.AddPoint(DateAdd(DateInterval.Day, j, Convert.ToDateTime(BGData.Rows(i - 1)("XAis"))).ToString("d"), XAis, 0)
+                           DateDiff(DateInterval.Day, Convert.ToDateTime(thermoData.Rows(i - 1)("XAis")), Convert.ToDateTime(thermoData.Rows(i)("XAis"))) > 1 Then
+                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(thermoData.Rows(i - 1)("XAis")), Convert.ToDateTime(thermoData.Rows(i)("XAis"))) - 1
+                                xLabel = ""
+                                Chart1.AddPoint(DateAdd(DateInterval.Day, j, Convert.ToDateTime(thermoData.Rows(i - 1)("XAis"))).ToString("d"), xLabel, 0)
                             Next
                         End If
 
-                        XAis = Format(BGData.Rows(i)("MR_Date"), "d") & " " & Format(BGData.Rows(i)("MR_Time"), "t")
+                        xLabel = Format(thermoData.Rows(i)("MR_Date"), "d") & " " & Format(thermoData.Rows(i)("MR_Time"), "t")
 
                         ' Date categories use the short date format, so all readings from one day
                         ' share one category.
-                        Chart1.AddPoint(Format(BGData.Rows(i)("XAis"), "d"), XAis, chFormValue_Thermo(Convert.ToSingle(BGData.Rows(i)("MR_Value1"))))
+                        Chart1.AddPoint(Format(thermoData.Rows(i)("XAis"), "d"), xLabel, chFormValue_Thermo(Convert.ToSingle(thermoData.Rows(i)("MR_Value1"))))
                     Next
 
-                    BGAVGData = getData1.getThermoChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange)
+                    thermoAVGData = getData1.getThermoChartScatterAVGData1(GetData.ChartGroup.MDate, Lang, FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime)
 
-                    For i = 0 To BGAVGData.Rows.Count - 1
+                    For i = 0 To thermoAVGData.Rows.Count - 1
                         If i > 0 AndAlso
-                           DateDiff(DateInterval.Day, Convert.ToDateTime(BGAVGData.Rows(i - 1)("XAis")), Convert.ToDateTime(BGAVGData.Rows(i)("XAis"))) > 1 Then
-                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(BGAVGData.Rows(i - 1)("XAis")), Convert.ToDateTime(BGAVGData.Rows(i)("XAis"))) - 1
+                           DateDiff(DateInterval.Day, Convert.ToDateTime(thermoAVGData.Rows(i - 1)("XAis")), Convert.ToDateTime(thermoAVGData.Rows(i)("XAis"))) > 1 Then
+                            For j = 1 To DateDiff(DateInterval.Day, Convert.ToDateTime(thermoAVGData.Rows(i - 1)("XAis")), Convert.ToDateTime(thermoAVGData.Rows(i)("XAis"))) - 1
                                 Chart1.AddAVGPoint(0)
                             Next
                         End If
 
-                        Chart1.AddAVGPoint(chFormValue_Thermo(Convert.ToSingle(BGAVGData.Rows(i)("MR_Avg"))))
+                        Chart1.AddAVGPoint(chFormValue_Thermo(Convert.ToSingle(thermoAVGData.Rows(i)("MR_Avg"))))
                     Next
             End Select
 
@@ -272,8 +270,7 @@ Public Class ThermoPrintReport
         Dim imRow As DataRow = Ds.Tables(0).NewRow()
         ' getChart shows any error itself and returns Nothing. The rest of the report is still
         ' built afterwards.
-        Dim ch As Byte() = getChart()
-        imRow(0) = ch
+        imRow(0) = getChart()
         Ds.Tables(0).Rows.Add(imRow)
 
         Ds.Tables.Add("DataResult")
@@ -285,27 +282,27 @@ Public Class ThermoPrintReport
 
         Dim getdata1 As New GetData(UserID)
 
-        Dim IsTagOnly As Boolean
+        Dim ifAllDate As Boolean
         ' These conditions must match the ones in getChart. Otherwise the chart image and the
         ' table and summary rows would cover different readings.
         If ThermoDataCondition1.RadioButton1.Checked = True And Convert.ToInt32(ThermoDataCondition1.ComboBox1.SelectedValue) = 5 Then
-            IsTagOnly = True
+            ifAllDate = True
         Else
-            IsTagOnly = False
+            ifAllDate = False
         End If
         Dim FromDate As DateTime = ThermoDataCondition1.DTP_BGFrom.Value.Date
         Dim ToDate As DateTime = ThermoDataCondition1.DTP_BGTo.Value.Date
-        Dim IsTimeRange As Boolean
+        Dim ifAllTime As Boolean
         If ThermoDataCondition1.RadioButton3.Checked = True And Convert.ToInt32(ThermoDataCondition1.ComboBox2.SelectedValue) = 0 Then
-            IsTimeRange = True
+            ifAllTime = True
         Else
-            IsTimeRange = False
+            ifAllTime = False
         End If
         Dim FromTime As Date = ThermoDataCondition1.DateTimePicker1.Value
         Dim ToTime As Date = ThermoDataCondition1.DateTimePicker2.Value
 
         Dim thermoTable As System.Data.DataTable
-        thermoTable = getdata1.getThermoReportData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange)
+        thermoTable = getdata1.getThermoReportData(FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime)
 
         Dim getUSSMeterName1 As New GetData
 
@@ -365,28 +362,28 @@ Public Class ThermoPrintReport
         ' suffix 2 passes upper and 0, suffix 3 passes upper and lower, and suffix 4 passes 0 and
         ' lower. Each call must return at least one row. A DBNull aggregate is shown as 0, so an
         ' empty range reports zeros.
-        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange, 0, 0)
+        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime, 0, 0)
         ThermoReport1.SetParameterValue("N1", If(IsDBNull(thermoSummary.Rows(0)("VCOU")), 0, thermoSummary.Rows(0)("VCOU")))
         ThermoReport1.SetParameterValue("AVG1", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max1", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))
         ThermoReport1.SetParameterValue("Min1", If(IsDBNull(thermoSummary.Rows(0)("VMIN")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMIN")))))
         ThermoReport1.SetParameterValue("SD1", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, chFormSpread_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD")))))
 
-        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange, upperTarget, 0)
+        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime, upperTarget, 0)
         ThermoReport1.SetParameterValue("N2", If(IsDBNull(thermoSummary.Rows(0)("VCOU")), 0, thermoSummary.Rows(0)("VCOU")))
         ThermoReport1.SetParameterValue("AVG2", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max2", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))
         ThermoReport1.SetParameterValue("Min2", If(IsDBNull(thermoSummary.Rows(0)("VMIN")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMIN")))))
         ThermoReport1.SetParameterValue("SD2", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, chFormSpread_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD")))))
 
-        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange, upperTarget, lowerTarget)
+        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime, upperTarget, lowerTarget)
         ThermoReport1.SetParameterValue("N3", If(IsDBNull(thermoSummary.Rows(0)("VCOU")), 0, thermoSummary.Rows(0)("VCOU")))
         ThermoReport1.SetParameterValue("AVG3", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max3", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))
         ThermoReport1.SetParameterValue("Min3", If(IsDBNull(thermoSummary.Rows(0)("VMIN")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMIN")))))
         ThermoReport1.SetParameterValue("SD3", If(IsDBNull(thermoSummary.Rows(0)("VSD")), 0, chFormSpread_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VSD")))))
 
-        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, IsTagOnly, IsTimeRange, 0, lowerTarget)
+        thermoSummary = getdata1.getThermoReportSTData(FromDate, ToDate, FromTime, ToTime, ifAllDate, ifAllTime, 0, lowerTarget)
         ThermoReport1.SetParameterValue("N4", If(IsDBNull(thermoSummary.Rows(0)("VCOU")), 0, thermoSummary.Rows(0)("VCOU")))
         ThermoReport1.SetParameterValue("AVG4", If(IsDBNull(thermoSummary.Rows(0)("VAVG")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VAVG")))))
         ThermoReport1.SetParameterValue("Max4", If(IsDBNull(thermoSummary.Rows(0)("VMAX")), 0, chFormValue_Thermo(Convert.ToSingle(thermoSummary.Rows(0)("VMAX")))))

@@ -9,10 +9,10 @@ Public Partial Class ThermoResultEditForm1
     Private MR_Date As Date
     Private MR_Time As Date
     Private MR_Slot As Integer
-    Private MR_BG As Single
+    Private MR_Value1 As Single
     Private MR_Note As String
     Private WorkType As FormType
-    Private BGDataTable As GetData
+    Private ThermoData As GetData
     Private Lang As String = getGroupContext("en", "Language", My.Settings.SLang)
 
 
@@ -50,7 +50,7 @@ Public Partial Class ThermoResultEditForm1
         MR_AutoID = Convert.ToInt32(GridData.Cells("MR_AutoID").Value)
         MR_Date = Convert.ToDateTime(GridData.Cells("MR_Date").Value)
         MR_Time = Convert.ToDateTime(GridData.Cells("MR_Time").Value)
-        MR_BG = Convert.ToSingle(GridData.Cells("MR_Value1").Value)
+        MR_Value1 = Convert.ToSingle(GridData.Cells("MR_Value1").Value)
         ' A Nothing cell becomes an empty string, so TB_Note never receives Nothing.
         MR_Note = Convert.ToString(If(GridData.Cells("MR_Note").Value Is Nothing, "", GridData.Cells("MR_Note").Value))
 
@@ -58,7 +58,7 @@ Public Partial Class ThermoResultEditForm1
         TB_Note.Focus()
     End Sub
 
-    Private Sub BGResultEditForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ThermoResultEditForm1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Label1.Text = MainForm.rm.GetString("BGDataList_DataGridView_Date")
 
@@ -70,7 +70,7 @@ Public Partial Class ThermoResultEditForm1
             Case FormType.Edit
                 DTP_BGEditDate.Value = MR_Date
                 DTP_BGEditTime.Value = MR_Time
-                TB_BGEditValue.Text = MR_BG.ToString
+                TB_BGEditValue.Text = MR_Value1.ToString
                 TB_Note.Text = MR_Note
             Case FormType.AddNew
                 ' Today has no time part. The time picker supplies the hour and minute.
@@ -91,23 +91,23 @@ Public Partial Class ThermoResultEditForm1
     ''' </summary>
     Private Function getParameters() As OleDbParameterCollection
 
-        Dim Parameters As New OleDbCommand
-        Dim BG_Time As Date
+        Dim oleDbcomm As New OleDbCommand
+        Dim readingTime As Date
         ' Seconds are dropped, and the hour comes from the 24-hour Hour property, so the picker's
         ' "tt hh" display has no effect. A picker at 9:05 PM gives "21:5" after the date, read
         ' back as 21:05.
-        BG_Time = Convert.ToDateTime(DTP_BGEditDate.Value.Date.ToShortDateString & " " & DTP_BGEditTime.Value.Hour.ToString & ":" & DTP_BGEditTime.Value.Minute.ToString)
-        Parameters.Parameters.AddWithValue("MR_Date", DTP_BGEditDate.Value.Date)
-        Parameters.Parameters.AddWithValue("MR_Time", BG_Time)
+        readingTime = Convert.ToDateTime(DTP_BGEditDate.Value.Date.ToShortDateString & " " & DTP_BGEditTime.Value.Hour.ToString & ":" & DTP_BGEditTime.Value.Minute.ToString)
+        oleDbcomm.Parameters.AddWithValue("MR_Date", DTP_BGEditDate.Value.Date)
+        oleDbcomm.Parameters.AddWithValue("MR_Time", readingTime)
 
-        Dim inputChar As String = TB_Note.Text
-        Dim actualSize As Integer = inputChar.Length
+        Dim noteText As String = TB_Note.Text
+        Dim actualSize As Integer = noteText.Length
         ' Notes longer than 255 characters are cut to their first 255. Shorter or empty notes pass
         ' unchanged.
         If actualSize > 255 Then actualSize = 255
-        Parameters.Parameters.AddWithValue("MR_Note", inputChar.Substring(0, actualSize))
+        oleDbcomm.Parameters.AddWithValue("MR_Note", noteText.Substring(0, actualSize))
 
-        Return Parameters.Parameters
+        Return oleDbcomm.Parameters
     End Function
 
     Private Sub BGResultFormCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -125,7 +125,7 @@ Public Partial Class ThermoResultEditForm1
         ' Only the digits 0 to 9 and Backspace get through, so a decimal point or minus sign is
         ' rejected.
         If e.KeyChar < "0"c OrElse e.KeyChar > "9"c Then
-            If e.KeyChar <> Convert.ToChar(vbBack) Then
+            If e.KeyChar <> ControlChars.Back Then
                 e.Handled = True
             End If
         End If
@@ -172,14 +172,14 @@ Public Partial Class ThermoResultEditForm1
     ''' The form has no border, so the click point in client coordinates is also its offset from the
     ''' form's top-left corner.
     ''' </summary>
-    Private Sub BGResultEditForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub ThermoResultEditForm1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         mouse_offset = New Point(-e.X, -e.Y)
     End Sub
 
     ''' <summary>
     ''' Clicking at (40,10) and dragging the cursor to screen (500,300) puts the form at (460,290).
     ''' </summary>
-    Private Sub BGResultEditForm_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub ThermoResultEditForm1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim mousePos As Point = Control.MousePosition
             mousePos.Offset(mouse_offset.X, mouse_offset.Y)
@@ -204,13 +204,13 @@ Public Partial Class ThermoResultEditForm1
     End Sub
 
     Private Sub PB_Save_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_Save.Click
-        BGDataTable = New GetData(MR_UserID)
+        ThermoData = New GetData(MR_UserID)
         Dim result As Integer = 0
         Select Case WorkType
             Case FormType.AddNew
-                result = BGDataTable.AddBGData(MR_UserID, getParameters)
+                result = ThermoData.AddBGData(MR_UserID, getParameters)
             Case FormType.Edit
-                result = BGDataTable.EditThermoData(MR_AutoID, getParameters)
+                result = ThermoData.EditThermoData(MR_AutoID, getParameters)
         End Select
         ' Only a positive count shows success. The form closes whether saving succeeded or not.
         If result > 0 Then

@@ -13,11 +13,11 @@ Public Class MeterTests
     Public Sub New()
         FreshDatabase()
         Environment.SetEnvironmentVariable("TELDALOR_METER", MeterFile)
-        Dim obj As New GetData
+        Dim data As New GetData
         ' A single-user serial meter of the seed that takes its own ID as model (not TD4225/TD3215).
-        For Each row As DataRow In obj.getMeterInfo.Rows
+        For Each row As DataRow In data.getMeterInfo.Rows
             Dim order As Integer = Convert.ToInt32(row("OrderNo"))
-            If Not obj.getMeterType(order) AndAlso obj.getMeterUserNo(order) <= 1 AndAlso Not {"TD4225", "TD3215"}.Contains(row("MeterID").ToString) AndAlso SerialName Is Nothing Then
+            If Not data.getMeterType(order) AndAlso data.getMeterUserNo(order) <= 1 AndAlso Not {"TD4225", "TD3215"}.Contains(row("MeterID").ToString) AndAlso SerialName Is Nothing Then
                 SerialName = row("MeterName").ToString
                 SerialID = row("MeterID").ToString
             End If
