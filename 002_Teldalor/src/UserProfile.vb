@@ -272,10 +272,10 @@ Public Class UserProfile
             e.Cancel = True
             Exit Sub
         Else
-            Dim uPiker As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName.Substring(0, 8) & Convert.ToString(Convert.ToInt32(ObjName.Substring(8, 1)) + 1) & "_B")
+            Dim uPicker As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName.Substring(0, 8) & Convert.ToString(Convert.ToInt32(ObjName.Substring(8, 1)) + 1) & "_B")
             ' Keeps the slots contiguous: the next slot always begins one minute after this one
             ' ends.
-            uPiker.Value = DateAdd(DateInterval.Minute, 1, CType(sender, DateTimePicker).Value)
+            uPicker.Value = DateAdd(DateInterval.Minute, 1, CType(sender, DateTimePicker).Value)
         End If
     End Sub
 
@@ -287,16 +287,16 @@ Public Class UserProfile
         DTP_Time1_checking = True
         For index As Integer = 1 To 7
             Dim ObjName As String = "DTP_Time" & index.ToString
-            Dim SenderObj As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName.ToString)
+            Dim SenderObj As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName)
             Dim B_Picker As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName.Substring(0, 9) & "_B")
             Dim L_Picker As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName.Substring(0, 8) & Convert.ToString(Convert.ToInt32(ObjName.Substring(8, 1)) + 1))
             If formatTime(SenderObj.Value) <= formatTime(B_Picker.Value) OrElse formatTime(SenderObj.Value) >= formatTime(DateAdd(DateInterval.Minute, -1, L_Picker.Value)) Then
                 DTP_Time1_checking = False
             Else
-                Dim uPiker As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName.Substring(0, 8) & Convert.ToString(Convert.ToInt32(ObjName.Substring(8, 1)) + 1) & "_B")
+                Dim uPicker As DateTimePicker = GetFormControlByName(Me.TableLayoutPanel2, ObjName.Substring(0, 8) & Convert.ToString(Convert.ToInt32(ObjName.Substring(8, 1)) + 1) & "_B")
                 ' Updates the next begin inside the loop, so the following iteration checks
                 ' against the begin just derived from this end.
-                uPiker.Value = DateAdd(DateInterval.Minute, 1, SenderObj.Value)
+                uPicker.Value = DateAdd(DateInterval.Minute, 1, SenderObj.Value)
             End If
         Next
         If Not DTP_Time1_checking Then MsgBox(MainForm.rm.GetString("Msg_SetSlotErr"), 0, MainForm.rm.GetString("FormTitle"))
@@ -441,7 +441,7 @@ Public Class UserProfile
             TB_TargetL.Focus()
             Exit Sub
         End If
-        If Not Check_Glucose_Height() Then
+        If Not Check_Glucose_High() Then
             TB_TargetU.Focus()
             Exit Sub
         End If
@@ -458,7 +458,7 @@ Public Class UserProfile
             TB_Sys_TragetL.Focus()
             Exit Sub
         End If
-        If Not Check_SysBlood_Height() Then
+        If Not Check_SysBlood_High() Then
             TB_Sys_TragetU.Focus()
             Exit Sub
         End If
@@ -472,7 +472,7 @@ Public Class UserProfile
             TB_Thermo_TargetL.Focus()
             Exit Sub
         End If
-        If Not Check_Thermo_Height() Then
+        If Not Check_Thermo_High() Then
             TB_Thermo_TargetU.Focus()
             Exit Sub
         End If
@@ -486,7 +486,7 @@ Public Class UserProfile
             TB_Dia_TragetL.Focus()
             Exit Sub
         End If
-        If Not Check_DiaBlood_Height() Then
+        If Not Check_DiaBlood_High() Then
             TB_Dia_TragetU.Focus()
             Exit Sub
         End If
@@ -563,8 +563,8 @@ Public Class UserProfile
     ''' Returns the localized message when low is greater than high, and an empty string otherwise.
     ''' Both arguments must already be numeric.
     ''' </summary>
-    Private Function Compare2Num(ByVal low As String, ByVal height As String) As String
-        If Convert.ToSingle(low) > Convert.ToSingle(height) Then
+    Private Function Compare2Num(ByVal low As String, ByVal high As String) As String
+        If Convert.ToSingle(low) > Convert.ToSingle(high) Then
             Compare2Num = MainForm.rm.GetString("MSG_Upper_Lower")
         Else
             Compare2Num = ""
@@ -578,7 +578,7 @@ Public Class UserProfile
     Private Function Check_Height() As Boolean
         TB_Height.Text = TB_Height.Text.Trim
         If IsNumeric(TB_Height.Text) Then
-            TB_Height.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Height.Text.ToString)))
+            TB_Height.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Height.Text)))
             Dim x As Double
             ' Parses the already rounded text with invariant format before the range check.
             If Double.TryParse(TB_Height.Text, NumberStyles.Any, System.Globalization.NumberFormatInfo.InvariantInfo, x) Then
@@ -601,7 +601,7 @@ Public Class UserProfile
     Private Function Check_Inch() As Boolean
         TB_Height1.Text = TB_Height1.Text.Trim
         If IsNumeric(TB_Height1.Text) Then
-            TB_Height1.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Height1.Text.ToString)))
+            TB_Height1.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Height1.Text)))
             Dim x As Double
             If Double.TryParse(TB_Height1.Text, NumberStyles.Any, System.Globalization.NumberFormatInfo.InvariantInfo, x) Then
                 If Not CheckTypeAndRange2(TB_Height1.Text, 0, 999) Then
@@ -623,7 +623,7 @@ Public Class UserProfile
     Private Function Check_Weight() As Boolean
         TB_Weight.Text = TB_Weight.Text.Trim
         If IsNumeric(TB_Weight.Text) Then
-            TB_Weight.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Weight.Text.ToString)))
+            TB_Weight.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Weight.Text)))
             Dim x As Double
             If Double.TryParse(TB_Weight.Text, NumberStyles.Any, System.Globalization.NumberFormatInfo.InvariantInfo, x) Then
                 If Not CheckTypeAndRange2(TB_Weight.Text, 0, 999) Then
@@ -653,7 +653,7 @@ Public Class UserProfile
             MSG_ID = "MSG_Integer"
         End If
         If IsNumeric(TB_TargetL.Text) Then
-            TB_TargetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_TargetL.Text.ToString)))
+            TB_TargetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_TargetL.Text)))
             If My.Settings.SBGUnit = 1 Then
                 If Not IsWholeNumber(TB_TargetL.Text) Then
                     MsgBox(MainForm.rm.GetString(MSG_ID), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
@@ -672,14 +672,14 @@ Public Class UserProfile
         End If
     End Function
 
-    Private Function Check_Glucose_Height() As Boolean
+    Private Function Check_Glucose_High() As Boolean
         TB_TargetU.Text = TB_TargetU.Text.Trim
         Dim MSG_ID As String = "MSG_Numeric"
         If My.Settings.SBGUnit = 1 Then
             MSG_ID = "MSG_Integer"
         End If
         If IsNumeric(TB_TargetU.Text) Then
-            TB_TargetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_TargetU.Text.ToString)))
+            TB_TargetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_TargetU.Text)))
             If My.Settings.SBGUnit = 1 Then
                 If Not IsWholeNumber(TB_TargetU.Text) Then
                     MsgBox(MainForm.rm.GetString(MSG_ID), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
@@ -709,7 +709,7 @@ Public Class UserProfile
             MSG_ID = "MSG_Integer"
         End If
         If IsNumeric(TB_Sys_TragetL.Text) Then
-            TB_Sys_TragetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Sys_TragetL.Text.ToString)))
+            TB_Sys_TragetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Sys_TragetL.Text)))
             If My.Settings.SBPUnit = 1 Then
                 If Not IsWholeNumber(TB_Sys_TragetL.Text) Then
                     MsgBox(MainForm.rm.GetString(MSG_ID), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
@@ -728,14 +728,14 @@ Public Class UserProfile
         End If
     End Function
 
-    Private Function Check_SysBlood_Height() As Boolean
+    Private Function Check_SysBlood_High() As Boolean
         TB_Sys_TragetU.Text = TB_Sys_TragetU.Text.Trim
         Dim MSG_ID As String = "MSG_Numeric"
         If My.Settings.SBPUnit = 1 Then
             MSG_ID = "MSG_Integer"
         End If
         If IsNumeric(TB_Sys_TragetU.Text) Then
-            TB_Sys_TragetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Sys_TragetU.Text.Trim.ToString)))
+            TB_Sys_TragetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Sys_TragetU.Text.Trim)))
             If My.Settings.SBPUnit = 1 Then
                 If Not IsWholeNumber(TB_Sys_TragetU.Text) Then
                     MsgBox(MainForm.rm.GetString(MSG_ID), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
@@ -761,7 +761,7 @@ Public Class UserProfile
             MSG_ID = "MSG_Integer"
         End If
         If IsNumeric(TB_Dia_TragetL.Text) Then
-            TB_Dia_TragetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Dia_TragetL.Text.Trim.ToString)))
+            TB_Dia_TragetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Dia_TragetL.Text.Trim)))
             If My.Settings.SBPUnit = 1 Then
                 If Not IsWholeNumber(TB_Dia_TragetL.Text) Then
                     MsgBox(MainForm.rm.GetString(MSG_ID), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
@@ -780,14 +780,14 @@ Public Class UserProfile
         End If
     End Function
 
-    Private Function Check_DiaBlood_Height() As Boolean
+    Private Function Check_DiaBlood_High() As Boolean
         TB_Dia_TragetU.Text = TB_Dia_TragetU.Text.Trim
         Dim MSG_ID As String = "MSG_Numeric"
         If My.Settings.SBPUnit = 1 Then
             MSG_ID = "MSG_Integer"
         End If
         If IsNumeric(TB_Dia_TragetU.Text) Then
-            TB_Dia_TragetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Dia_TragetU.Text.ToString)))
+            TB_Dia_TragetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Dia_TragetU.Text)))
             If My.Settings.SBPUnit = 1 Then
                 If Not IsWholeNumber(TB_Dia_TragetU.Text) Then
                     MsgBox(MainForm.rm.GetString(MSG_ID), MsgBoxStyle.OkOnly, MainForm.rm.GetString("FormTitle"))
@@ -813,7 +813,7 @@ Public Class UserProfile
     Private Function Check_Thermo_Low() As Boolean
         TB_Thermo_TargetL.Text = TB_Thermo_TargetL.Text.Trim
         If IsNumeric(TB_Thermo_TargetL.Text) Then
-            TB_Thermo_TargetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Thermo_TargetL.Text.ToString)))
+            TB_Thermo_TargetL.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Thermo_TargetL.Text)))
             Dim x As Double
             If Double.TryParse(TB_Thermo_TargetL.Text, NumberStyles.Any, System.Globalization.NumberFormatInfo.InvariantInfo, x) Then
                 If Not CheckTypeAndRange2(TB_Thermo_TargetL.Text, 0, 999) Then
@@ -832,10 +832,10 @@ Public Class UserProfile
         End If
     End Function
 
-    Private Function Check_Thermo_Height() As Boolean
+    Private Function Check_Thermo_High() As Boolean
         TB_Thermo_TargetU.Text = TB_Thermo_TargetU.Text.Trim
         If IsNumeric(TB_Thermo_TargetU.Text) Then
-            TB_Thermo_TargetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Thermo_TargetU.Text.ToString)))
+            TB_Thermo_TargetU.Text = Convert.ToString(Round4To5(Convert.ToSingle(TB_Thermo_TargetU.Text)))
             Dim x As Double
             If Double.TryParse(TB_Thermo_TargetU.Text, NumberStyles.Any, System.Globalization.NumberFormatInfo.InvariantInfo, x) Then
                 If Not CheckTypeAndRange2(TB_Thermo_TargetU.Text, 0, 999) Then
