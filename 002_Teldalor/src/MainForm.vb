@@ -35,7 +35,7 @@ Public Class MainForm
     End Enum
 
     ''' <summary>
-    ''' The window the application runs, which is also the default instance the panels call.
+    ''' The window the application runs (My.Forms.MainForm), for callers outside this assembly.
     ''' </summary>
     Public Shared ReadOnly Property [Default]() As MainForm
         Get
